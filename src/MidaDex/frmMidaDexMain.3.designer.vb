@@ -1,0 +1,80 @@
+Namespace MidaDex
+Partial Class frmMidaDexMain
+    Inherits System.Windows.Forms.RibbonForm
+
+    Friend WithEvents miWindowCascade As System.Windows.Forms.MenuItem
+    Friend WithEvents miEditSeperator5 As System.Windows.Forms.MenuItem
+    Friend WithEvents miEditDelete As System.Windows.Forms.MenuItem
+    Friend WithEvents tbTopToolBar As ToolBar
+    Friend WithEvents tbbNew As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbbOpen As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbbSeparator1 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents imglstToolBar1 As System.Windows.Forms.ImageList
+    Friend WithEvents tbSave As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbPrint As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbUndo As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbRedo As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbSeparator2 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbPrintPreview As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAddText As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAddImage As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAddBarcode As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAddShapeEllipse As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAddShapeRectangle As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbSeparator3 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbSeparator4 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbDelete As System.Windows.Forms.ToolBarButton
+    Friend WithEvents miFilePrintPreview As System.Windows.Forms.MenuItem
+    Friend WithEvents miTools As System.Windows.Forms.MenuItem
+    Friend WithEvents miEditSelectAll As System.Windows.Forms.MenuItem
+    Friend WithEvents tbCopy As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbPaste As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbSeparator5 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbSeparator6 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbZoomIn As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbZoomOut As System.Windows.Forms.ToolBarButton
+    Friend WithEvents miView As System.Windows.Forms.MenuItem
+    Friend WithEvents miViewZoomIn As System.Windows.Forms.MenuItem
+    Friend WithEvents miViewZoomOut As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents miViewUnitsInInches As System.Windows.Forms.MenuItem
+    Friend WithEvents miViewUnitsInCentimeters As System.Windows.Forms.MenuItem
+    Friend WithEvents miHelpOnlineHelp As System.Windows.Forms.MenuItem
+    Friend WithEvents miHelpOrderCopies As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileLabelStockProperties As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileSaveAs As System.Windows.Forms.MenuItem
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents tbLeftToolBar As System.Windows.Forms.ToolBar
+    Friend WithEvents tbAlignLefts As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAlignCenters As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAlignRights As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAlignSeperator1 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAlignTops As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAlignMiddles As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAlignBottoms As System.Windows.Forms.ToolBarButton
+    Friend WithEvents miToolsExportLabel As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents miViewShowGridLines As System.Windows.Forms.MenuItem
+    Friend WithEvents miToolsConfigurePrinter As System.Windows.Forms.MenuItem
+    Friend WithEvents tbAddLine As System.Windows.Forms.ToolBarButton
+    Friend WithEvents miEditAddItemLine As System.Windows.Forms.MenuItem
+    Friend WithEvents imglstAlignment_Rotation As System.Windows.Forms.ImageList
+    Friend WithEvents tbAlignRotationSeperator1 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbRotationRotateClockwise As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbRotationRotateCounterCLockwise As System.Windows.Forms.ToolBarButton
+    Friend WithEvents cmLines As System.Windows.Forms.ContextMenu
+    Friend WithEvents miHorizontalLine As System.Windows.Forms.MenuItem
+    Friend WithEvents miVerticalLine As System.Windows.Forms.MenuItem
+    Friend WithEvents miEditAddItemLineHorizontal As System.Windows.Forms.MenuItem
+    Friend WithEvents miEditAddItemLineVertical As System.Windows.Forms.MenuItem
+    Friend WithEvents miEditAddItemLineDiagonal As System.Windows.Forms.MenuItem
+    Friend WithEvents miFilePrinterSelection As System.Windows.Forms.MenuItem
+    Friend WithEvents tbAddBarcode_DataMatrix As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAddBarcode_PDF417 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAddBarcode_Maxicode As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbADDBarCode_Databar As System.Windows.Forms.ToolBarButton
+    Friend WithEvents miEditAddItemBarcodeLinear As System.Windows.Forms.MenuItem
+    Friend WithEvents miEditAddItemBarcodePDF417 As System.Windows.Forms.MenuItem
+
+End Class
+End Namespace

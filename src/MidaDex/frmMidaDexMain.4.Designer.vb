@@ -1,0 +1,69 @@
+Namespace MidaDex
+Partial Class frmMidaDexMain
+    Inherits System.Windows.Forms.RibbonForm
+
+    Friend WithEvents miEditAddItemBarcodeMaxicode As System.Windows.Forms.MenuItem
+    Friend WithEvents miEditAddItemBarcodeDataMatrix As System.Windows.Forms.MenuItem
+    Friend WithEvents miEditAddItemBarcodeRSS As System.Windows.Forms.MenuItem
+    Friend WithEvents miToolsDataSetsCreateExternalData As System.Windows.Forms.MenuItem
+    Friend WithEvents miToolsDataSetsLinkExternalData As System.Windows.Forms.MenuItem
+    Friend WithEvents miToolsDataSetsEditDataSet As System.Windows.Forms.MenuItem
+    Friend WithEvents miToolsDataSets As System.Windows.Forms.MenuItem
+    Friend WithEvents miToolsDataSetsManageDataSets As System.Windows.Forms.MenuItem
+    Friend WithEvents myHelpProvider1 As MidaDex.myHelpProvider
+    Friend WithEvents miFileSeperator3 As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileSeperator4 As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileRecentFiles As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileRecentFiles1 As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileRecentFiles2 As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileRecentFiles3 As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileRecentFiles4 As System.Windows.Forms.MenuItem
+    Friend WithEvents tbRFIDEncoding As System.Windows.Forms.ToolBarButton
+    Friend WithEvents miEditRFIDEncoding As System.Windows.Forms.MenuItem
+    Friend WithEvents miToolsRemoveRFID As System.Windows.Forms.MenuItem
+    Friend WithEvents StatusBar1 As System.Windows.Forms.StatusBar
+    Friend WithEvents miEditAddItemRFID As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileRecentFiles5 As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileRecentFiles6 As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileRecentFiles7 As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileRecentFiles8 As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileRecentFiles9 As System.Windows.Forms.MenuItem
+    Friend WithEvents miFileRecentFiles10 As System.Windows.Forms.MenuItem
+    Friend WithEvents miHelpPrintableUserManual As System.Windows.Forms.MenuItem
+    Friend WithEvents StatusBarPanel3 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel4 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents miToolsSeperatePrintJobsByLabel As System.Windows.Forms.MenuItem
+    Friend WithEvents miHelpSeperator2 As System.Windows.Forms.MenuItem
+    Friend WithEvents miHelpReportABug As System.Windows.Forms.MenuItem
+    Friend WithEvents miHelpRequestAFeature As System.Windows.Forms.MenuItem
+    Friend WithEvents miEditAddItemMICR As System.Windows.Forms.MenuItem
+    Friend WithEvents tbAddMicr As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbSeparator7 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbDBRefresh As System.Windows.Forms.ToolBarButton
+    Friend WithEvents miToolsAdvancedRenderingOptions As System.Windows.Forms.MenuItem
+    Friend WithEvents butClosePreview As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents miEditAddItemBarcodeAztec As System.Windows.Forms.MenuItem
+    Friend WithEvents tbAddBarcode_Aztec As System.Windows.Forms.ToolBarButton
+    Friend WithEvents tbAddBarcode_QRCode As System.Windows.Forms.ToolBarButton
+    Friend WithEvents miEditAddItemBarcodeQRCode As System.Windows.Forms.MenuItem
+    Friend WithEvents Ribbon1 As System.Windows.Forms.Ribbon
+    Friend WithEvents ribButQuickAccessNew As System.Windows.Forms.RibbonButton
+    Friend WithEvents ribTabHome As System.Windows.Forms.RibbonTab
+    Friend WithEvents ribPanelClipboard As System.Windows.Forms.RibbonPanel
+    Friend WithEvents ribPanelZoom As System.Windows.Forms.RibbonPanel
+    Friend WithEvents ribTabView As System.Windows.Forms.RibbonTab
+    Friend WithEvents RibbonTab1 As System.Windows.Forms.RibbonTab
+    Friend WithEvents RibbonSeparator1 As System.Windows.Forms.RibbonSeparator
+    Friend WithEvents RibbonOrbMenuItem1 As System.Windows.Forms.RibbonOrbMenuItem
+    Friend WithEvents RibbonOrbMenuItem2 As System.Windows.Forms.RibbonOrbMenuItem
+    Friend WithEvents ribOrbMenuItemNew As System.Windows.Forms.RibbonOrbMenuItem
+    Friend WithEvents ribOrbMenuItemOpen As System.Windows.Forms.RibbonOrbMenuItem
+    Friend WithEvents ribOrbRecentItem1 As System.Windows.Forms.RibbonOrbRecentItem
+    Friend WithEvents RibbonOrbOptionButton1 As System.Windows.Forms.RibbonOrbOptionButton
+    Friend WithEvents ribButZoomIn As System.Windows.Forms.RibbonButton
+    Friend WithEvents ribPanelArrange As System.Windows.Forms.RibbonPanel
+    Friend WithEvents ribButAlignLeft As System.Windows.Forms.RibbonButton
+    Friend WithEvents ribButAlignCenter As System.Windows.Forms.RibbonButton
+End Class
+End Namespace
