@@ -95,7 +95,7 @@ Public Class frmDemoAlert
         e.Cancel = Not okToClose
     End Sub
 
-    Private Sub lnklblDemo2_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnklblDemo2_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnklblDemo2.LinkClicked
         System.Diagnostics.Process.Start("http://www.midadex.com/")
     End Sub
 End Class

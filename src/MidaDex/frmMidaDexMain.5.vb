@@ -145,7 +145,7 @@ errorOut:
 
             Dim ThisPrinterConfig As New frmPrinterConfig(printerUnit, testLabelString)
             ' On OK, every open document reloads its known printers, not just the active one.
-            If ThisPrinterConfig.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            If ThisPrinterConfig.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
                 Dim mainChild As Form
                 For Each mainChild In Me.MdiChildren
                     If TypeOf (mainChild) Is frmMidaDexDocument Then CType(mainChild, frmMidaDexDocument).DesignSpace1.LabelComponent1.PrintingLayout.KnownPrinterSpecs.loadKnownPrinters()
@@ -165,8 +165,8 @@ errorOut:
             If Me.Visible = False Then Exit Sub
 
             Dim RenderingMethodDialog As New frmRenderingOptions()
-            Dim res As Windows.Forms.DialogResult = RenderingMethodDialog.ShowDialog(Me)
-            If res = Windows.Forms.DialogResult.OK Then
+            Dim res As System.Windows.Forms.DialogResult = RenderingMethodDialog.ShowDialog(Me)
+            If res = System.Windows.Forms.DialogResult.OK Then
                 Dim mainChild As Form
                 For Each mainChild In Me.MdiChildren
                     ' The chosen method is applied to every open document. Any result other than
@@ -588,7 +588,7 @@ errorOut:
             ' pixel less than the virtual screen width. For example, a 1920x1080 virtual screen
             ' gives (0, -8, 1919, 1096). The virtual screen spans all monitors, not just the
             ' current one.
-            MaximizedBounds = New Rectangle(0, 0 - pad, Windows.Forms.SystemInformation.VirtualScreen.Width - 1, Windows.Forms.SystemInformation.VirtualScreen.Height + pad * 2)
+            MaximizedBounds = New Rectangle(0, 0 - pad, System.Windows.Forms.SystemInformation.VirtualScreen.Width - 1, System.Windows.Forms.SystemInformation.VirtualScreen.Height + pad * 2)
             ' The window is cycled through both states so it is re-laid out with the new margins
             ' and MaximizedBounds, and it ends in the state it started in.
             If WindowState = FormWindowState.Maximized Then

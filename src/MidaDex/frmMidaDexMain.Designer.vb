@@ -2,6 +2,12 @@ Namespace MidaDex
 Partial Class frmMidaDexMain
     Inherits System.Windows.Forms.RibbonForm
 
+    Private components As System.ComponentModel.IContainer
+    ''' <summary>
+    ''' True while the ribbon view is shown, False in the classic view.
+    ''' </summary>
+    Private useRibbonsTheme As Boolean
+
     Friend WithEvents ribButDropDownQuickAccess_New As System.Windows.Forms.RibbonButton
 
     Friend WithEvents RibbonSeparator6 As System.Windows.Forms.RibbonSeparator

@@ -145,7 +145,7 @@ ByVal Redraw As Boolean)
                 Dim ret As DialogResult = wizard.ShowDialog()
 
                 ' On Cancel the document is never shown.
-                If ret = Windows.Forms.DialogResult.Cancel Then
+                If ret = System.Windows.Forms.DialogResult.Cancel Then
 
                     Exit While
                 End If

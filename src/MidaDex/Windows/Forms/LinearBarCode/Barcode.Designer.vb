@@ -14,5 +14,10 @@ Partial Class Barcode
 
     Private components As System.ComponentModel.Container
 
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        Me.Name = "Barcode"
+    End Sub
+
 End Class
 End Namespace

@@ -663,7 +663,7 @@ Public Class CalculateSizePaint
         Dim purpleBrush As New SolidBrush(captionTopColor)
         Dim rect As New RectangleF(mXOffset, mYOffset + topMarginPixels, CanvasSize.Width, CaptionTextFontHeightAbove)
 
-        Dim cStringFormat As StringFormat = StringFormat.GenericTypographic
+        Dim cStringFormat As StringFormat = New StringFormat(StringFormat.GenericTypographic)
         cStringFormat.Alignment = captionTopAlignment
         cStringFormat.FormatFlags = StringFormatFlags.MeasureTrailingSpaces
         grfx.DrawString(captionAbove, actualCaptionFontAbove, purpleBrush, rect, cStringFormat)
@@ -720,7 +720,7 @@ Public Class CalculateSizePaint
         End If
 
         Dim rect As New RectangleF(mXOffset, HeightSum + mYOffset, CanvasSize.Width, CaptionTextFontHeightBelow)
-        Dim cStringFormat As StringFormat = StringFormat.GenericTypographic
+        Dim cStringFormat As StringFormat = New StringFormat(StringFormat.GenericTypographic)
         cStringFormat.FormatFlags = StringFormatFlags.MeasureTrailingSpaces
         cStringFormat.Alignment = captionBottomAlignment
         purpleBrush.Color = captionBottomColor
@@ -1184,7 +1184,7 @@ Public Class CalculateSizePaint
         TextToDraw = SpliceText(New StringBuilder(TextToDraw)).ToString
         Dim myMode As SmoothingMode = grfx.SmoothingMode
         Dim myInterpolationMode As TextRenderingHint = grfx.TextRenderingHint
-        Dim myFormat As StringFormat = StringFormat.GenericTypographic
+        Dim myFormat As StringFormat = New StringFormat(StringFormat.GenericTypographic)
         grfx.SmoothingMode = SmoothingMode.AntiAlias 'turn on for fonts
         grfx.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
 

@@ -293,24 +293,6 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
 
 #Region " Intelligent Mail "
 
-        ''' <summary>
-        ''' These tables and counters are Shared, so they are common to all instances of the
-        ''' control.
-        ''' </summary>
-        Private Shared _
-            CodewordArray As NumberRecordType(), _
-            Table2of13 As Integer(), _
-            Table5of13 As Integer(), _
-            Table2of13ArrayPtr As Integer(), _
-            Table2of13InitializedFlag As Boolean, _
-            Table5of13ArrayPtr As Integer(), _
-            Table5of13InitializedFlag As Boolean, _
-            NumberOf5of13TableEntries As Integer, _
-            NumberOf2of13TableEntries As Integer, _
-            BarTopCharacterIndexArray As Integer(), _
-            BarBottomCharacterIndexArray As Integer(), _
-            BarTopCharacterShiftArray As Integer(), _
-            BarBottomCharacterShiftArray As Integer()
 
         'Translated from C
         Private Shared Function MultiplyBytesByShort( _

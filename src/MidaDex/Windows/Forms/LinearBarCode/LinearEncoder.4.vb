@@ -185,7 +185,7 @@ Partial Public Class LinearEncoder
 			Dim c As Integer = AscW(chars(i))
 			' Each character expands to its set39Ext sequence. The check below is summed over that
 			' expanded text, not over the user's characters.
-			If c <= 128 Then
+			If c < 128 Then
 				EncodedData.Append(set39Ext(c))
 				' Control characters are not shown in the readable text, except CR and Tab, which
 				' appear as a space.
@@ -672,13 +672,13 @@ Partial Public Class LinearEncoder
 		Dim strChar As String = ""
 		For x As Integer = 0 To UserData.Length - 1
 			c = AscW(chars(x))
-			' A space is encoded as itself. Other characters up to code 128 expand through
+			' A space is encoded as itself. Other characters below code 128 expand through
 			' set93Ext, and anything higher is dropped.
-			If c <> ASCII_SPACE_CHARACTER AndAlso c <= 128 Then
+			If c <> ASCII_SPACE_CHARACTER AndAlso c < 128 Then
 				strChar = set93Ext(c)
 				EncodedData.Append(strChar)
 				HRText.Append(UserData, x, 1)
-			ElseIf c <= 128 Then
+			ElseIf c < 128 Then
 				EncodedData.Append(" ")
 				HRText.Append(" ")
 			End If
@@ -691,7 +691,7 @@ Partial Public Class LinearEncoder
 			chars = UserData.ToCharArray()
 			For x As Integer = UserData.Length - 1 To 0 Step -1
 				c = AscW(chars(x))
-				If c <= 128 Then
+				If c < 128 Then
 					strCharacter = set93Ext(c)
 					' A three-character expansion is a two-character code plus one character.
 					' These take two weight positions, and the leading code gets the higher
@@ -739,7 +739,7 @@ Partial Public Class LinearEncoder
 			firstPos += 1
 			For x As Integer = UserData.Length - 1 To 0 Step -1
 				cellValue = AscW(chars(x))
-				If cellValue <= 128 Then
+				If cellValue < 128 Then
 					strCharacter = set93Ext(cellValue)
 					If strCharacter.Length = 3 Then
 						cellValue = findChar(set93, strCharacter.Substring(0, 2))

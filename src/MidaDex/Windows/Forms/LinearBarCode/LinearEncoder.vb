@@ -45,49 +45,22 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
 		Friend Const TELEPEN_DLE_CHAR As Integer = 16
 
 		'Code39:
-		Friend set39()() As String
-		Friend set25()() As String
-		Friend setMSI()() As String
-		Friend set11()() As String
-		Friend setCODABAR()() As String
 		'*******************************************************************
 
 		'UPCA:
-		Friend setUPCALeft()() As String
-		Friend setUPCARight()() As String
-		Friend setUPCEOdd()() As String
-		Friend setUPCEEven()() As String
-		Friend set39Ext() As String
 		'*******************************************************************
 
 
 		'Code 93
-		Friend set93()() As String
-		Friend set93Ext() As String
 		'*******************************************************************
 
 		'UPCEAN:
-		Friend UPCESystem0() As String
-		Friend UPCESystem1() As String
 		'*******************************************************************
 
 		'EANEncode:
-		Friend setEANLeftA()() As String
-		Friend setEANLeftB()() As String
-		Friend setEANRight()() As String
-		Friend setEANCode() As String
-		Friend fiveSuplement() As String
 		'*******************************************************************
 
-		Friend set128() As String
-		Friend set128A() As String
-		Friend set128B() As String
-		Friend set128C() As String
 
-		Friend setPOSTNET()() As String
-		Friend setPLANET()() As String
-		Friend setTELEPEN() As String
-		Friend setCompressedTELEPEN() As String
 
 		Friend symbology As Symbologies = Symbologies.Code39
 		Friend UserData As String = "123456789012"
@@ -96,8 +69,6 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
 		Friend TELEPEN_START As String = ""
 		Friend TELEPEN_STOP As String = ""
 
-		Friend HRText As System.Text.StringBuilder
-		Friend CheckDigit As System.Text.StringBuilder
 
 		Friend CODABAR_Start_Character As Char = "A"C
 		Friend CODABAR_Stop_Character As Char = "B"C
@@ -107,8 +78,6 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
 
 		Friend Code128CharacterSet As Code128CharacterSets
 		Friend UPCEANSupplement As String = ""
-		Friend blnUPCEANSupplement2 As Boolean
-		Friend blnUPCEANSupplement5 As Boolean
 		Friend applyTilde As Boolean = True
 
 		Private checkCharacterInText As Boolean

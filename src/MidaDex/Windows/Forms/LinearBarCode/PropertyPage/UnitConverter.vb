@@ -1,4 +1,11 @@
 Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
+    Public Enum supportedUnits
+        inch
+        centimeter
+        cm = centimeter
+        display
+    End Enum
+
     Public Class UnitConverter
 
         ''' <summary>

@@ -1,0 +1,19 @@
+Namespace MidaDex
+''' <summary>
+''' Makes a new label in the given document: the label stock dialog is shown, and on OK the
+''' document gets its design space and is shown. On Cancel the document stays hidden.
+''' </summary>
+Public Class NewDocumentWizard
+
+    Public Sub New(ByVal doc As frmMidaDexDocument)
+        Dim space As New DesignSpace()
+        If space.LabelComponent1.PrintingLayout.LabelStockDefinition.ShowDialog(True, space.units, "") = DialogResult.OK Then
+            doc.setDesignSpace(space)
+            doc.Show()
+        Else
+            space.Dispose()
+        End If
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,177 @@
+Namespace MidaDex
+''' <summary>
+''' A label document: an MDI child of the main window holding the design space of one label.
+''' </summary>
+Public Class frmMidaDexDocument
+
+    Private Const fileFilter As String = "MidaDex Label (*.mdxl)|*.mdxl|All files (*.*)|*.*"
+    Private Shared newLabelCount As Integer = 0
+    ''' <summary>
+    ''' The label file; "" until the label is first saved or opened.
+    ''' </summary>
+    Public fileName As String = ""
+    ''' <summary>
+    ''' Forms opened for this document (data editors): they close with it.
+    ''' </summary>
+    Private spawnedForms As New List(Of Form)
+
+    Public Sub New()
+        InitializeComponent()
+        newLabelCount += 1
+        Me.Text = "Label" & newLabelCount
+    End Sub
+
+    Private ReadOnly Property mainWindow() As frmMidaDexMain
+        Get
+            Return TryCast(Me.MdiParent, frmMidaDexMain)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Puts a design space (a new or an opened label) into this document.
+    ''' </summary>
+    Friend Sub setDesignSpace(ByVal space As DesignSpace)
+        DesignSpace1 = space
+        space.Dock = DockStyle.Fill
+        Me.Controls.Add(space)
+        space.BringToFront()
+        sbPnlZoom.Text = "Zoom: 100%"
+    End Sub
+
+    ''' <summary>
+    ''' Asks for a label file and opens it; False when cancelled or when it cannot be opened.
+    ''' </summary>
+    Public Function open() As Boolean
+        Using dlg As New OpenFileDialog()
+            dlg.Filter = fileFilter
+            If dlg.ShowDialog() <> DialogResult.OK Then Return False
+            Return openFromFile(dlg.FileName)
+        End Using
+    End Function
+
+    Public Function openFromFile(ByVal path As String) As Boolean
+        Try
+            Dim space As New DesignSpace()
+            space.loadFromFile(path)
+            setDesignSpace(space)
+            fileName = path
+            Me.Text = IO.Path.GetFileName(path)
+            RecentFiles.addRecentFile(path)
+            updateLabelControls()
+            Return True
+        Catch ex As Exception
+            MsgBox("The file '" & path & "' could not be opened." & vbCr & ex.Message, MsgBoxStyle.Exclamation, "Open")
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Saves to the label's file, or asks for one when it has none yet. False when cancelled.
+    ''' </summary>
+    Public Function save() As Boolean
+        If fileName = "" Then Return saveAs()
+        DesignSpace1.saveToFile(fileName)
+        RecentFiles.addRecentFile(fileName)
+        Return True
+    End Function
+
+    Public Function saveAs() As Boolean
+        Using dlg As New SaveFileDialog()
+            dlg.Filter = fileFilter
+            dlg.FileName = IO.Path.GetFileNameWithoutExtension(Me.Text)
+            If dlg.ShowDialog() <> DialogResult.OK Then Return False
+            fileName = dlg.FileName
+        End Using
+        Me.Text = IO.Path.GetFileName(fileName)
+        Return save()
+    End Function
+
+    ''' <summary>
+    ''' Sets the label number range from the data, and shows the number box (and the document's
+    ''' window buttons) on the ribbon while this document is maximized there.
+    ''' </summary>
+    Public Sub updateLabelControls()
+        If DesignSpace1 Is Nothing Then Exit Sub
+        nudCurrentLabelNumber.Maximum = DesignSpace1.LabelComponent1.labelCount
+        If mainWindow Is Nothing Then Exit Sub
+        If mainWindow.Ribbon1.Visible AndAlso Me.WindowState = FormWindowState.Maximized AndAlso mainWindow.ActiveMdiChild Is Me Then
+            mainWindow.addLabelNumberControls(Me)
+        Else
+            mainWindow.hideLabelNumberControls()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Shared by the document's number box and its ribbon copy: the sender holds the new label
+    ''' number; both boxes are kept in step and the label shows that record.
+    ''' </summary>
+    Public Sub nudCurrentLabelNumber_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudCurrentLabelNumber.ValueChanged
+        Dim value As Decimal = CType(sender, NumericUpDown).Value
+        If nudCurrentLabelNumber.Value <> value Then nudCurrentLabelNumber.Value = value
+        If mainWindow IsNot Nothing AndAlso mainWindow.activeDocumentLabelNumber_NumericUpDown IsNot Nothing AndAlso mainWindow.ActiveMdiChild Is Me Then
+            With mainWindow.activeDocumentLabelNumber_NumericUpDown
+                If .Maximum < nudCurrentLabelNumber.Maximum Then .Maximum = nudCurrentLabelNumber.Maximum
+                If .Value <> value Then .Value = value
+            End With
+        End If
+        If DesignSpace1 Is Nothing Then Exit Sub
+        DesignSpace1.LabelComponent1.currentRecord = CInt(value)
+        DesignSpace1.LabelComponent1.DDCanvas1.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' Keeps a form opened for this document (Nothing is ignored): it closes with the document, and
+    ''' when it closes the document takes in its data.
+    ''' </summary>
+    Public Sub AttachASpawedForm(ByVal aForm As Form)
+        If aForm Is Nothing Then Exit Sub
+        spawnedForms.Add(aForm)
+        AddHandler aForm.FormClosed, AddressOf spawnedForm_FormClosed
+    End Sub
+
+    Private Sub spawnedForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+        spawnedForms.Remove(CType(sender, Form))
+        If DesignSpace1 Is Nothing OrElse Not TypeOf sender Is frmExternalDataEditor Then Exit Sub
+        With DesignSpace1.LabelComponent1
+            If .ExternalDataSet Is Nothing Then .ExternalDataSet = New LinkedDataSet()
+            .ExternalDataSet.takeIn(CType(sender, frmExternalDataEditor).Data)
+            .DDCanvas1.Invalidate()
+        End With
+        DesignSpace1.isChanged = True
+        updateLabelControls()
+        If mainWindow IsNot Nothing Then mainWindow.updateContextDependentDataSetOptions()
+    End Sub
+
+    Private Sub frmMidaDexDocument_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        If DesignSpace1 Is Nothing OrElse mainWindow Is Nothing Then Exit Sub
+        mainWindow.UpdateMainMenuItemsAndToolBarButtons(True, Me)
+        updateLabelControls()
+    End Sub
+
+    Private Sub frmMidaDexDocument_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        If Me.Visible Then updateLabelControls()
+    End Sub
+
+    ''' <summary>
+    ''' A changed label asks to be saved; Cancel keeps the document open.
+    ''' </summary>
+    Private Sub frmMidaDexDocument_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If DesignSpace1 IsNot Nothing AndAlso DesignSpace1.isChanged Then
+            Select Case MsgBox("Save the changes to " & Me.Text & "?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Close")
+                Case MsgBoxResult.Yes
+                    If Not save() Then e.Cancel = True : Exit Sub
+                Case MsgBoxResult.Cancel
+                    e.Cancel = True : Exit Sub
+            End Select
+        End If
+        For Each aForm As Form In spawnedForms.ToArray()
+            aForm.Close()
+        Next
+    End Sub
+
+    Private Sub frmMidaDexDocument_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If mainWindow IsNot Nothing Then mainWindow.hideLabelNumberControls()
+    End Sub
+
+End Class
+End Namespace

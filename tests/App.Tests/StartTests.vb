@@ -1,0 +1,53 @@
+Imports MidaDex
+
+Public Class StartTests
+
+    <Fact>
+    Public Sub DebugArgumentSetsThresholdAndBadOneShowsUsage()
+        Assert.Equal("label.mdxl", MidaDexApp.parseArguments({"/D=8193", "label.mdxl"}))
+        Assert.Equal(8193, Debugger.debugThreshHold)
+        Dim shown As String = ""
+        answerNext(Sub(f)
+                       shown = f.Text
+                       f.Close()
+                   End Sub)
+        Assert.Equal("", MidaDexApp.parseArguments({"/D=x"}))
+        Assert.Equal("Debug levels", shown)
+        Debugger.debugThreshHold = 0
+    End Sub
+
+    <Fact>
+    Public Sub ThemeSwitchShowsClassicViewAndIsSaved()
+        Using main = newMainWindow()
+            main.miViewThemeChange.PerformClick()
+            Assert.False(MidaDexApp.registryUseRibbonsTheme)
+            Assert.Same(main.MainMenu1, main.Menu)
+            Assert.True(main.tbTopToolBar.Visible)
+            Assert.False(main.Ribbon1.Visible)
+            main.miViewThemeChange.PerformClick()
+            Assert.True(MidaDexApp.registryUseRibbonsTheme)
+            Assert.True(main.Ribbon1.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QuickAccessDropDownTogglesAndSavesItem()
+        Using main = newMainWindow()
+            Dim shown As Boolean = main.ribButQuickAccessSave.Visible
+            click(main.ribButDropDownQuickAccess_Save)
+            Assert.Equal(Not shown, main.ribButQuickAccessSave.Visible)
+            Assert.Equal(Not shown, MidaDexApp.showQuickAccessItem("Save"))
+            click(main.ribButDropDownQuickAccess_Save)
+            Assert.Equal(shown, MidaDexApp.showQuickAccessItem("Save"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LicenceCheckRefusesWrongCodesAndMissingFile()
+        Assert.False(AppLicencing.isLicensed())
+        Dim product As String = "MidaDex Free Barcode Label Design Application"
+        Assert.False(AppLicencing.verifyLicense("1234-5678-9012-3456-7890", product, Application.ProductVersion))
+        Assert.False(AppLicencing.verifyLicense("0000-0000-0000-0000-0001", product, Application.ProductVersion))
+    End Sub
+
+End Class
