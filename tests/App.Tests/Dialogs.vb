@@ -40,6 +40,41 @@ Public Module Dialogs
     End Function
 
     ''' <summary>
+    ''' A new label document in main, made as File > New makes it (label stock dialog: OK).
+    ''' </summary>
+    Public Function newDocument(ByVal main As MidaDex.frmMidaDexMain) As MidaDex.frmMidaDexDocument
+        Dim doc As New MidaDex.frmMidaDexDocument With {.MdiParent = main}
+        closeNext(DialogResult.OK)
+        Dim wizard As New MidaDex.NewDocumentWizard(doc)
+        Return doc
+    End Function
+
+    ''' <summary>
+    ''' Runs action and closes each form of type T that shows meanwhile (none may show).
+    ''' </summary>
+    Public Sub closeWhile(Of T As Form)(ByVal action As Action)
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       For Each f As T In Application.OpenForms.OfType(Of T)().ToList()
+                                           f.Close()
+                                       Next
+                                   End Sub
+            timer.Start()
+            action()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next file dialog as a person does: types path as the file name, presses OK.
+    ''' </summary>
+    Public Sub answerFileDialog(ByVal path As String)
+        answerNext(Sub(f)
+                       f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                       CType(f.AcceptButton, Button).PerformClick()
+                   End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Clicks a ribbon item as a user would.
     ''' </summary>
     Public Sub click(ByVal item As Object)

@@ -1,3 +1,5 @@
+Imports System.Drawing.Drawing2D
+Imports System.Drawing.Text
 Imports System.Xml
 
 Namespace MidaDex
@@ -7,17 +9,47 @@ Namespace MidaDex
 Public Class DDCanvas
     Inherits DDSubComponent
 
-    Public selectedDDComponents As New Collection
-    Public containedDDComponents As New Collection
     Public RenderingMethod As RenderingMethods = RenderingMethods.HighQuality
     Friend LabelComponent As LabelComponent
     Private mShowGridLines As Boolean
+    ''' <summary>
+    ''' The items in z-order (the last on top) and the selection (the first is the primary).
+    ''' </summary>
+    Private items As New List(Of DDComponent)
+    Private selection As New List(Of DDComponent)
+    Private dragging, dragMoved As Boolean
+    Private dragFrom As PointF
 
     Public Sub New(ByVal owner As LabelComponent)
         LabelComponent = owner
         Me.BackColor = Color.White
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.ResizeRedraw, True)
     End Sub
+
+    ''' <summary>
+    ''' The selected items (1-based), the primary first.
+    ''' </summary>
+    Public ReadOnly Property selectedDDComponents() As Collection
+        Get
+            Return toCollection(selection)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The items (1-based) in z-order, the front one last.
+    ''' </summary>
+    Public ReadOnly Property containedDDComponents() As Collection
+        Get
+            Return toCollection(items)
+        End Get
+    End Property
+
+    Private Shared Function toCollection(ByVal list As List(Of DDComponent)) As Collection
+        toCollection = New Collection()
+        For Each c As DDComponent In list
+            toCollection.Add(c)
+        Next
+    End Function
 
     Public ReadOnly Property isClipboardFull() As Boolean
         Get
@@ -28,7 +60,7 @@ Public Class DDCanvas
 
     Public ReadOnly Property canExecuteAnEvenSpacingOperation() As Boolean
         Get
-            Return selectedDDComponents.Count >= 3
+            Return selection.Count >= 3
         End Get
     End Property
 
@@ -42,132 +74,397 @@ Public Class DDCanvas
         End Set
     End Property
 
+    Friend ReadOnly Property units() As supportedUnits
+        Get
+            Return LabelComponent.DesignSpace.units
+        End Get
+    End Property
+
+    Friend ReadOnly Property screenPixelsPerInch() As Single
+        Get
+            Return 96 * LabelComponent.DesignSpace.Zoom
+        End Get
+    End Property
+
+#Region "Drawing"
     ''' <summary>
     ''' Draws the label with its items showing the given record (1-based), its top left corner at
-    ''' the origin of g, at pixelsPerInch. Used for the screen, printing and export.
+    ''' the origin of g, at pixelsPerInch. Used for the screen, printing and export. g's PageUnit
+    ''' must be Pixel (its transform may move or scale the label).
     ''' </summary>
     Public Sub drawLabel(ByVal g As Graphics, ByVal pixelsPerInch As Single, ByVal record As Integer)
+        Dim state As GraphicsState = g.Save()
+        If RenderingMethod = RenderingMethods.HighQuality Then
+            g.SmoothingMode = SmoothingMode.AntiAlias
+            g.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
+            g.InterpolationMode = InterpolationMode.HighQualityBicubic
+        Else
+            g.SmoothingMode = SmoothingMode.HighSpeed
+            g.TextRenderingHint = TextRenderingHint.SingleBitPerPixelGridFit
+            g.InterpolationMode = InterpolationMode.NearestNeighbor
+        End If
         With LabelComponent.PrintingLayout.LabelStockDefinition
             g.FillRectangle(Brushes.White, 0, 0, .LabelWidth * pixelsPerInch, .LabelHeight * pixelsPerInch)
         End With
+        For Each c As DDComponent In items
+            c.Item.draw(g, pixelsPerInch, record)
+        Next
+        g.Restore(state)
     End Sub
 
+    ''' <summary>
+    ''' The label, then (on the screen only) the grid and the selection frames, the primary in red.
+    ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        drawLabel(e.Graphics, 96 * LabelComponent.DesignSpace.Zoom, LabelComponent.currentRecord)
+        Dim ppi As Single = screenPixelsPerInch
+        drawLabel(e.Graphics, ppi, LabelComponent.currentRecord)
+        If mShowGridLines Then
+            Dim gridStep As Single = If(units = supportedUnits.inch, 0.25F, 0.5F / 2.54F) * ppi
+            Using pen As New Pen(Color.LightSteelBlue)
+                For x As Single = gridStep To Width Step gridStep
+                    e.Graphics.DrawLine(pen, x, 0, x, Height)
+                Next
+                For y As Single = gridStep To Height Step gridStep
+                    e.Graphics.DrawLine(pen, 0, y, Width, y)
+                Next
+            End Using
+        End If
+        For Each c As DDComponent In selection
+            Using pen As New Pen(If(c Is selection(0), Color.Red, Color.Blue)) With {.DashStyle = DashStyle.Dash}
+                e.Graphics.DrawRectangle(pen, c.X * ppi - 1, c.Y * ppi - 1, c.Width * ppi + 2, c.Height * ppi + 2)
+            End Using
+        Next
+    End Sub
+#End Region
+
+#Region "Mouse"
+    ''' <summary>
+    ''' Click selects the item under the mouse (the top one), Ctrl+click adds or removes it, a click
+    ''' on the empty label clears the selection; pressing on a selected item starts a drag.
+    ''' </summary>
+    Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+        MyBase.OnMouseDown(e)
+        Dim ppi As Single = screenPixelsPerInch
+        Dim pt As New PointF(e.X / ppi, e.Y / ppi)
+        Dim hit As DDComponent = items.LastOrDefault(Function(c) RectangleF.Inflate(c.Bounds, 3 / ppi, 3 / ppi).Contains(pt))
+        If (ModifierKeys And Keys.Control) = Keys.Control Then
+            If hit IsNot Nothing AndAlso Not selection.Remove(hit) Then selection.Add(hit)
+        ElseIf hit Is Nothing Then
+            selection.Clear()
+        ElseIf Not selection.Contains(hit) Then
+            selection.Clear()
+            selection.Add(hit)
+        End If
+        dragging = e.Button = MouseButtons.Left AndAlso selection.Contains(hit)
+        dragMoved = False
+        dragFrom = pt
+        selectionChanged()
     End Sub
 
-    Public Overrides Sub showPropertyWindow()
-        LabelComponent.PrintingLayout.LabelStockDefinition.ShowDialog(True, LabelComponent.DesignSpace.units, LabelComponent.PrintingLayout.printerName)
-    End Sub
-
-    Public Sub writeXml(ByVal parent As XmlElement)
-        parent.AppendChild(parent.OwnerDocument.CreateElement("Items"))
-    End Sub
-
-    Public Sub readXml(ByVal parent As XmlElement)
-        selectedDDComponents.Clear()
-        containedDDComponents.Clear()
+    Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
+        MyBase.OnMouseMove(e)
+        If Not dragging Then Exit Sub
+        Dim ppi As Single = screenPixelsPerInch
+        Dim pt As New PointF(e.X / ppi, e.Y / ppi)
+        If Not dragMoved Then
+            If Math.Abs(pt.X - dragFrom.X) * ppi < 3 AndAlso Math.Abs(pt.Y - dragFrom.Y) * ppi < 3 Then Exit Sub
+            LabelComponent.DesignSpace.saveUndoState()
+            dragMoved = True
+        End If
+        For Each c As DDComponent In selection
+            c.X += pt.X - dragFrom.X
+            c.Y += pt.Y - dragFrom.Y
+        Next
+        dragFrom = pt
         Invalidate()
     End Sub
 
-    Public Sub addText()
-        Throw New NotImplementedException()
+    Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+        MyBase.OnMouseUp(e)
+        If dragMoved Then LabelComponent.DesignSpace.refreshMainWindow()
+        dragging = False
+        dragMoved = False
+    End Sub
+#End Region
+
+#Region "Changes"
+    ''' <summary>
+    ''' Makes a change of the label: undo snapshot before, redraw and main window refresh after.
+    ''' </summary>
+    Friend Sub change(ByVal action As Action)
+        LabelComponent.DesignSpace.saveUndoState()
+        action()
+        Invalidate()
+        LabelComponent.DesignSpace.refreshMainWindow()
     End Sub
 
+    Private Sub selectionChanged()
+        Invalidate()
+        LabelComponent.DesignSpace.refreshMainWindow()
+    End Sub
+
+    ''' <summary>
+    ''' Puts an item on top of the label, read from node when one is given. A new item (flag) is
+    ''' a change of the label and becomes the selection.
+    ''' </summary>
+    Private Function addItem(ByVal item As DDItem, ByVal node As XmlNode, ByVal flag As Boolean) As DDComponent
+        item.Canvas = Me
+        If node IsNot Nothing Then item.readXml(node)
+        Dim c As New DDComponent With {.DdSubComponent1 = item}
+        If flag Then
+            change(Sub()
+                       items.Add(c)
+                       selection.Clear()
+                       selection.Add(c)
+                   End Sub)
+        Else
+            items.Add(c)
+        End If
+        Return c
+    End Function
+
+    Public Sub addText()
+        addItem(New DDText(), Nothing, True)
+    End Sub
+
+    ''' <summary>
+    ''' Asks for a picture; it is kept in the label, at its own size or made to fit the label.
+    ''' </summary>
     Public Sub addImage()
-        Throw New NotImplementedException()
+        Using dlg As New OpenFileDialog With {.Filter = DDImage.pictureFilter}
+            If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+            Dim item As New DDImage With {.Picture = DDImage.loadPicture(dlg.FileName)}
+            With LabelComponent.PrintingLayout.LabelStockDefinition
+                Dim w As Single = item.Picture.Width / item.Picture.HorizontalResolution
+                Dim h As Single = item.Picture.Height / item.Picture.VerticalResolution
+                Dim k As Single = Math.Min(1, Math.Min((.LabelWidth - item.X) / w, (.LabelHeight - item.Y) / h))
+                item.W = w * k
+                item.H = h * k
+            End With
+            addItem(item, Nothing, True)
+        End Using
     End Sub
 
     Public Sub addBarcode_Linear()
-        Throw New NotImplementedException()
+        addItem(New DDBarcode(), Nothing, True)
     End Sub
 
+    ''' <summary>
+    ''' A diagonal line.
+    ''' </summary>
     Public Sub addLine()
-        Throw New NotImplementedException()
+        addItem(New DDLine With {.Diagonal = True, .W = 1, .H = 1}, Nothing, True)
     End Sub
 
+    ''' <summary>
+    ''' A straight line: angle_0 horizontal, angle_90 vertical.
+    ''' </summary>
     Public Sub addLine(ByVal angle As RotationAngles)
-        Throw New NotImplementedException()
+        addItem(New DDLine With {.Rotation = angle}, Nothing, True)
     End Sub
 
+    ''' <summary>
+    ''' An ellipse or a rectangle; with a node it is rebuilt from that XML. flag: a change of the
+    ''' label by the user (undo, selection); False just places it.
+    ''' </summary>
     Public Sub addShape(ByVal node As XmlNode, ByVal shape As DDShapes, ByVal flag As Boolean)
-        Throw New NotImplementedException()
+        addItem(New DDShape With {.Shape = shape}, node, flag)
     End Sub
 
+    ''' <summary>
+    ''' Turns each selected item about its centre: angle_90 clockwise, angle_270 counter-clockwise,
+    ''' angle_180 upside down.
+    ''' </summary>
     Public Sub rotateSelected(ByVal angle As RotationAngles)
-        Throw New NotImplementedException()
+        change(Sub()
+                   For Each c As DDComponent In selection
+                       Dim centre As New PointF(c.X + c.Width / 2, c.Y + c.Height / 2)
+                       c.Item.Rotation = CType((c.Item.Rotation + angle) Mod 4, RotationAngles)
+                       c.X = centre.X - c.Width / 2
+                       c.Y = centre.Y - c.Height / 2
+                   Next
+               End Sub)
     End Sub
 
     Public Sub bringSelectedToFront()
-        Throw New NotImplementedException()
+        change(Sub() items = items.Except(selection).Concat(items.Intersect(selection)).ToList())
     End Sub
 
     Public Sub sendSelectedToBack()
-        Throw New NotImplementedException()
+        change(Sub() items = items.Intersect(selection).Concat(items.Except(selection)).ToList())
     End Sub
 
     Public Sub bringSelectedForeward()
-        Throw New NotImplementedException()
+        change(Sub() stepOrder(1))
     End Sub
 
     Public Sub sendSelectedBackward()
-        Throw New NotImplementedException()
+        change(Sub() stepOrder(-1))
+    End Sub
+
+    ''' <summary>
+    ''' Moves each selected item one place up (1) or down (-1) past an unselected neighbour.
+    ''' </summary>
+    Private Sub stepOrder(ByVal direction As Integer)
+        Dim order As IEnumerable(Of Integer) = Enumerable.Range(If(direction > 0, 0, 1), Math.Max(0, items.Count - 1))
+        If direction > 0 Then order = order.Reverse()
+        For Each i As Integer In order
+            Dim other As DDComponent = items(i + direction)
+            If selection.Contains(items(i)) AndAlso Not selection.Contains(other) Then
+                items(i + direction) = items(i)
+                items(i) = other
+            End If
+        Next
     End Sub
 
     Public Function getPrimarySelectedComponent() As DDComponent
-        Throw New NotImplementedException()
+        Return selection(0)
     End Function
 
     Public Sub alignHorizontalTopto(ByVal primary As DDComponent)
-        Throw New NotImplementedException()
+        align(primary, -1, 0)
     End Sub
 
     Public Sub alignHorizontalMiddleto(ByVal primary As DDComponent)
-        Throw New NotImplementedException()
+        align(primary, -1, 0.5)
     End Sub
 
     Public Sub alignHorizontalBottomto(ByVal primary As DDComponent)
-        Throw New NotImplementedException()
+        align(primary, -1, 1)
     End Sub
 
     Public Sub alignVerticalLeftto(ByVal primary As DDComponent)
-        Throw New NotImplementedException()
+        align(primary, 0, -1)
     End Sub
 
     Public Sub alignVerticalMiddleto(ByVal primary As DDComponent)
-        Throw New NotImplementedException()
+        align(primary, 0.5, -1)
     End Sub
 
     Public Sub alignVerticalRightto(ByVal primary As DDComponent)
-        Throw New NotImplementedException()
+        align(primary, 1, -1)
     End Sub
 
     Public Sub alignCenterto(ByVal primary As DDComponent)
-        Throw New NotImplementedException()
+        align(primary, 0.5, 0.5)
+    End Sub
+
+    ''' <summary>
+    ''' Moves the selected items to the primary: fx/fy 0 = left/top edges, 0.5 = centres,
+    ''' 1 = right/bottom edges, -1 = that direction unchanged.
+    ''' </summary>
+    Private Sub align(ByVal primary As DDComponent, ByVal fx As Single, ByVal fy As Single)
+        change(Sub()
+                   For Each c As DDComponent In selection
+                       If fx >= 0 Then c.X = primary.X + fx * (primary.Width - c.Width)
+                       If fy >= 0 Then c.Y = primary.Y + fy * (primary.Height - c.Height)
+                   Next
+               End Sub)
     End Sub
 
     Public Sub spaceHorizontal()
-        Throw New NotImplementedException()
+        space(True)
     End Sub
 
     Public Sub spaceVertical()
-        Throw New NotImplementedException()
+        space(False)
+    End Sub
+
+    ''' <summary>
+    ''' The first and the last selected item (by centre) stay; the others are placed between them
+    ''' with equal gaps.
+    ''' </summary>
+    Private Sub space(ByVal horizontal As Boolean)
+        Dim pos As Func(Of DDComponent, Single) = Function(c) If(horizontal, c.X, c.Y)
+        Dim length As Func(Of DDComponent, Single) = Function(c) If(horizontal, c.Width, c.Height)
+        change(Sub()
+                   Dim sorted As List(Of DDComponent) = selection.OrderBy(Function(c) pos(c) + length(c) / 2).ToList()
+                   Dim first As DDComponent = sorted(0), last As DDComponent = sorted(sorted.Count - 1)
+                   Dim gap As Single = (pos(last) + length(last) - pos(first) - sorted.Sum(length)) / (sorted.Count - 1)
+                   Dim at As Single = pos(first)
+                   For Each c As DDComponent In sorted
+                       If horizontal Then c.X = at Else c.Y = at
+                       at += length(c) + gap
+                   Next
+               End Sub)
     End Sub
 
     Public Sub selectAll()
-        Throw New NotImplementedException()
+        selection = New List(Of DDComponent)(items)
+        selectionChanged()
     End Sub
 
+    ''' <summary>
+    ''' The selected items as &lt;Items&gt; XML (as in the label file), in z-order.
+    ''' </summary>
     Public Function copy() As XmlNode
-        Throw New NotImplementedException()
+        Dim doc As New XmlDocument()
+        Dim list As XmlNode = doc.AppendChild(doc.CreateElement("Items"))
+        For Each c As DDComponent In items.Intersect(selection)
+            c.Item.writeXml(list)
+        Next
+        Return list
     End Function
 
+    ''' <summary>
+    ''' Adds the items of copy()'s XML (from any label) a little below and right of where they were,
+    ''' and selects them.
+    ''' </summary>
     Public Sub paste(ByVal node As XmlNode)
-        Throw New NotImplementedException()
+        change(Sub()
+                   selection.Clear()
+                   For Each el As XmlNode In node.SelectNodes("Item")
+                       Dim c As DDComponent = addItem(DDItem.fromXml(el), el, False)
+                       c.X += 0.125F
+                       c.Y += 0.125F
+                       selection.Add(c)
+                   Next
+               End Sub)
     End Sub
 
     Public Sub deleteSelected()
-        Throw New NotImplementedException()
+        change(Sub()
+                   items.RemoveAll(AddressOf selection.Contains)
+                   selection.Clear()
+               End Sub)
+    End Sub
+#End Region
+
+    Public Overrides Sub showPropertyWindow()
+        LabelComponent.PrintingLayout.LabelStockDefinition.ShowDialog(True, units, LabelComponent.PrintingLayout.printerName)
+    End Sub
+
+    Public Sub writeXml(ByVal parent As XmlElement)
+        Dim list As XmlNode = parent.AppendChild(parent.OwnerDocument.CreateElement("Items"))
+        For Each c As DDComponent In items
+            c.Item.writeXml(list)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Replaces the items with those in the &lt;Items&gt; of parent.
+    ''' </summary>
+    Public Sub readXml(ByVal parent As XmlElement)
+        disposeItems()
+        selection.Clear()
+        If parent("Items") IsNot Nothing Then
+            For Each el As XmlNode In parent("Items").SelectNodes("Item")
+                addItem(DDItem.fromXml(el), el, False)
+            Next
+        End If
+        Invalidate()
+    End Sub
+
+    Private Sub disposeItems()
+        For Each c As DDComponent In items
+            c.DdSubComponent1.Dispose()
+        Next
+        items.Clear()
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then disposeItems()
+        MyBase.Dispose(disposing)
     End Sub
 
 End Class

@@ -149,8 +149,26 @@ Public Class DesignSpace
         Throw New NotImplementedException()
     End Sub
 
+    ''' <summary>
+    ''' Asks for a file and writes the label there as a picture (PNG, BMP, JPEG or GIF) at 300 dpi,
+    ''' showing the current record.
+    ''' </summary>
     Public Sub exportImage()
-        Throw New NotImplementedException()
+        Dim formats() As Imaging.ImageFormat = {Imaging.ImageFormat.Png, Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Jpeg, Imaging.ImageFormat.Gif}
+        Using dlg As New SaveFileDialog()
+            dlg.Filter = "PNG (*.png)|*.png|BMP (*.bmp)|*.bmp|JPEG (*.jpg)|*.jpg|GIF (*.gif)|*.gif"
+            If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+            With LabelComponent1.PrintingLayout.LabelStockDefinition
+                Using picture As New Bitmap(CInt(.LabelWidth * 300), CInt(.LabelHeight * 300))
+                    picture.SetResolution(300, 300)
+                    Using g As Graphics = Graphics.FromImage(picture)
+                        g.PageUnit = GraphicsUnit.Pixel
+                        LabelComponent1.DDCanvas1.drawLabel(g, 300, LabelComponent1.currentRecord)
+                    End Using
+                    picture.Save(dlg.FileName, formats(dlg.FilterIndex - 1))
+                End Using
+            End With
+        End Using
     End Sub
 
 End Class
