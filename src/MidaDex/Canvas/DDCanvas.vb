@@ -204,12 +204,18 @@ Public Class DDCanvas
     End Sub
 
     ''' <summary>
-    ''' Puts an item on top of the label, read from node when one is given. A new item (flag) is
-    ''' a change of the label and becomes the selection.
+    ''' Puts an item on top of the label, read from node when one is given, else a little below
+    ''' and right of the last new one. A new item (flag) is a change of the label and becomes the
+    ''' selection.
     ''' </summary>
     Private Function addItem(ByVal item As DDItem, ByVal node As XmlNode, ByVal flag As Boolean) As DDComponent
         item.Canvas = Me
-        If node IsNot Nothing Then item.readXml(node)
+        If node IsNot Nothing Then
+            item.readXml(node)
+        Else
+            item.X += 0.125F * (items.Count Mod 6)
+            item.Y += 0.125F * (items.Count Mod 6)
+        End If
         Dim c As New DDComponent With {.DdSubComponent1 = item}
         If flag Then
             change(Sub()
@@ -407,18 +413,22 @@ Public Class DDCanvas
     End Function
 
     ''' <summary>
-    ''' Adds the items of copy()'s XML (from any label) a little below and right of where they were,
-    ''' and selects them.
+    ''' Adds the items of copy()'s XML (from any label) a little below and right of where they were
+    ''' (further on while an item is already there), and selects them.
     ''' </summary>
     Public Sub paste(ByVal node As XmlNode)
         change(Sub()
+                   Dim others As New List(Of DDComponent)(items)
                    selection.Clear()
                    For Each el As XmlNode In node.SelectNodes("Item")
-                       Dim c As DDComponent = addItem(DDItem.fromXml(el), el, False)
-                       c.X += 0.125F
-                       c.Y += 0.125F
-                       selection.Add(c)
+                       selection.Add(addItem(DDItem.fromXml(el), el, False))
                    Next
+                   Do
+                       For Each c As DDComponent In selection
+                           c.X += 0.125F
+                           c.Y += 0.125F
+                       Next
+                   Loop While others.Any(Function(c) c.X = selection(0).X AndAlso c.Y = selection(0).Y)
                End Sub)
     End Sub
 

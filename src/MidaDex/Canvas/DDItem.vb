@@ -116,7 +116,7 @@ Public MustInherit Class DDItem
 
     Public Overrides Sub showPropertyWindow()
         Using f As New frmItemProperties(Me, Canvas.units)
-            If f.ShowDialog() = DialogResult.OK Then Canvas.change(AddressOf f.apply)
+            If f.ShowDialog(Canvas.FindForm()) = DialogResult.OK Then Canvas.change(AddressOf f.apply)
         End Using
     End Sub
 

@@ -67,11 +67,13 @@ Public Class DDImage
     End Property
 
     ''' <summary>
-    ''' A copy of the picture in a file (the file is not kept open).
+    ''' A copy of the picture in a file (the file is not kept open), 96 dpi when the file tells none.
     ''' </summary>
     Friend Shared Function loadPicture(ByVal path As String) As Image
         Using img As Image = Image.FromFile(path)
-            Return New Bitmap(img)
+            Dim copy As New Bitmap(img)
+            If img.HorizontalResolution > 0 Then copy.SetResolution(img.HorizontalResolution, img.VerticalResolution) Else copy.SetResolution(96, 96)
+            Return copy
         End Using
     End Function
 

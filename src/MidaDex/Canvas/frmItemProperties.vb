@@ -73,7 +73,7 @@ Public Class frmItemProperties
     End Function
 
     Private Sub showValues()
-        If mFont IsNot Nothing Then cmdFont.Text = mFont.Name & ", " & mFont.SizeInPoints & " pt"
+        If mFont IsNot Nothing Then cmdFont.Text = mFont.Name & ", " & mFont.SizeInPoints & " pt" & If(mFont.Style = FontStyle.Regular, "", ", " & mFont.Style.ToString())
         If mPicture IsNot Nothing Then cmdPicture.Text = "Choose... (" & mPicture.Width & " x " & mPicture.Height & ")"
         cmdBackColor.Enabled = Not chkNoFill.Checked
     End Sub
