@@ -184,7 +184,9 @@ Public Class CanvasTests
             main.miEditAddItemText.PerformClick()
             rectangles(main, doc, 2, 1, 1, 0.5)
             main.miEditSelectAll.PerformClick()
+            Assert.False(main.tbPaste.Enabled)
             main.miEditCopy.PerformClick()
+            Assert.True(main.tbPaste.Enabled)
             main.miEditPaste.PerformClick()
             Dim list = items(doc)
             Assert.Equal(4, list.Count)
@@ -302,31 +304,85 @@ Public Class CanvasTests
         IO.File.Delete(file)
     End Sub
 
+    ''' <summary>
+    ''' The dark runs (start, width) on a row through the barcode item, the label drawn at 300 dpi.
+    ''' </summary>
+    Private Shared Function bars(ByVal doc As frmMidaDexDocument, ByVal barcode As DDBarcode, ByVal record As Integer) As List(Of Tuple(Of Integer, Integer))
+        Dim runs As New List(Of Tuple(Of Integer, Integer))
+        Using picture As New Bitmap(1200, 600)
+            picture.SetResolution(300, 300)
+            Using g As Graphics = Graphics.FromImage(picture)
+                g.PageUnit = GraphicsUnit.Pixel
+                canvas(doc).drawLabel(g, 300, record)
+            End Using
+            Dim dark = Function(x As Integer) x >= 0 AndAlso x < 1200 AndAlso picture.GetPixel(x, CInt((barcode.Y + 0.2) * 300)).GetBrightness() < 0.5
+            Dim start As Integer
+            For x As Integer = 0 To 1199
+                If dark(x) AndAlso Not dark(x - 1) Then start = x
+                If dark(x) AndAlso Not dark(x + 1) Then runs.Add(Tuple.Create(start, x - start + 1))
+            Next
+        End Using
+        Return runs
+    End Function
+
     <Fact>
     Public Sub BarcodeItemDrawsCode39Bars()
         Using main = newMainWindow()
             Dim doc = newDocument(main)
             Dim barcode = addBarcode(main, doc)
-            Using picture As New Bitmap(1200, 600)
-                picture.SetResolution(300, 300)
-                Using g As Graphics = Graphics.FromImage(picture)
-                    g.PageUnit = GraphicsUnit.Pixel
-                    canvas(doc).drawLabel(g, 300, 1)
-                End Using
-                ' A row through the bars: "*123456*" is 8 characters of 5 bars, 2 of them wide.
-                Dim row As Integer = CInt((barcode.Y + 0.2) * 300)
-                Dim bars As New List(Of Integer)
-                For x As Integer = 0 To picture.Width - 1
-                    If picture.GetPixel(x, row).GetBrightness() < 0.5 Then
-                        If x = 0 OrElse picture.GetPixel(x - 1, row).GetBrightness() >= 0.5 Then bars.Add(0)
-                        bars(bars.Count - 1) += 1
-                    End If
-                Next
-                Assert.Equal(40, bars.Count)
-                Assert.Equal(16, bars.Where(Function(w) w > bars.Min() * 1.5).Count())
-                Assert.InRange(bars.First(), 1, 1000)
-                Assert.Equal((barcode.X + barcode.Barcode1.LeftMarginCM / 2.54) * 300, Enumerable.Range(0, 1200).First(Function(x) picture.GetPixel(x, row).GetBrightness() < 0.5), 1.0)
-            End Using
+            ' "*123456*" is 8 characters of 5 bars, 2 of them wide; the first bar after the margin.
+            Dim runs = bars(doc, barcode, 1)
+            Assert.Equal(40, runs.Count)
+            Assert.Equal(16, runs.Where(Function(r) r.Item2 > runs.Min(Function(n) n.Item2) * 1.5).Count())
+            Assert.Equal((barcode.X + barcode.Barcode1.LeftMarginCM / 2.54) * 300, runs(0).Item1, 1.0)
+            doc.DesignSpace1.isChanged = False
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ItemsShowTheFieldsOfTheRecordDrawn()
+        Using main = newMainWindow()
+            Dim doc = newDocument(main)
+            Dim barcode = addBarcode(main, doc)
+            main.miEditAddItemText.PerformClick()
+            Dim text = items(doc).Last()
+            text.Y = 1.5
+            Dim table As New DataTable()
+            table.Columns.Add("Lot")
+            table.Rows.Add("12")
+            table.Rows.Add("12345")
+            doc.DesignSpace1.LabelComponent1.ExternalDataSet = New LinkedDataSet()
+            doc.DesignSpace1.LabelComponent1.ExternalDataSet(1).linkedDataTable = table
+            barcode.Barcode1.DataToEncode = "[Lot]"
+            Assert.Equal(4 * 5, bars(doc, barcode, 1).Count)
+            Assert.Equal(7 * 5, bars(doc, barcode, 2).Count)
+            Assert.Equal("[Lot]", barcode.Barcode1.DataToEncode)
+            CType(text.Item, DDText).Text = "[Lot]"
+            Dim width As Single = text.Width
+            doc.updateLabelControls()
+            doc.nudCurrentLabelNumber.Value = 2
+            Assert.True(text.Width > width * 2)
+            doc.DesignSpace1.isChanged = False
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RenderingMethodTurnsSmoothingOnAndOff()
+        Using main = newMainWindow()
+            Dim doc = newDocument(main)
+            main.miEditAddItemLineDiagonal.PerformClick()
+            Dim shades = Function() As Integer
+                             Using picture As New Bitmap(384, 192)
+                                 Using g As Graphics = Graphics.FromImage(picture)
+                                     g.PageUnit = GraphicsUnit.Pixel
+                                     canvas(doc).drawLabel(g, 96, 1)
+                                 End Using
+                                 Return (From x In Enumerable.Range(0, 384) From y In Enumerable.Range(0, 192) Select picture.GetPixel(x, y).ToArgb()).Distinct().Count()
+                             End Using
+                         End Function
+            Assert.True(shades() > 2)
+            canvas(doc).RenderingMethod = RenderingMethods.HighSpeed
+            Assert.Equal(2, shades())
             doc.DesignSpace1.isChanged = False
         End Using
     End Sub

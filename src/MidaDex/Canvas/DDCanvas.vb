@@ -51,10 +51,16 @@ Public Class DDCanvas
         Next
     End Function
 
-    Public ReadOnly Property isClipboardFull() As Boolean
+    Private ReadOnly Property mainWindow() As frmMidaDexMain
         Get
             Dim doc As Form = FindForm()
-            Return doc IsNot Nothing AndAlso TypeOf doc.MdiParent Is frmMidaDexMain AndAlso CType(doc.MdiParent, frmMidaDexMain).globalxmlClipboard IsNot Nothing
+            Return If(doc Is Nothing, Nothing, TryCast(doc.MdiParent, frmMidaDexMain))
+        End Get
+    End Property
+
+    Public ReadOnly Property isClipboardFull() As Boolean
+        Get
+            Return mainWindow IsNot Nothing AndAlso mainWindow.globalxmlClipboard IsNot Nothing
         End Get
     End Property
 
@@ -401,7 +407,8 @@ Public Class DDCanvas
     End Sub
 
     ''' <summary>
-    ''' The selected items as &lt;Items&gt; XML (as in the label file), in z-order.
+    ''' The selected items as &lt;Items&gt; XML (as in the label file), in z-order; it is put in the
+    ''' main window's clipboard at once, so that its paste commands turn on.
     ''' </summary>
     Public Function copy() As XmlNode
         Dim doc As New XmlDocument()
@@ -409,6 +416,8 @@ Public Class DDCanvas
         For Each c As DDComponent In items.Intersect(selection)
             c.Item.writeXml(list)
         Next
+        If mainWindow IsNot Nothing Then mainWindow.globalxmlClipboard = list
+        LabelComponent.DesignSpace.refreshMainWindow()
         Return list
     End Function
 
