@@ -158,9 +158,11 @@ Public Class CanvasTests
             mouse(doc, "OnMouseDown", 3.5, 1.5)
             mouse(doc, "OnMouseUp", 3.5, 1.5)
             Assert.Empty(selected(doc))
+            Dim undos As Integer = doc.DesignSpace1.undoListCount
+            click(main.ribButRotateRight)
+            Assert.Equal(undos, doc.DesignSpace1.undoListCount)
             mouse(doc, "OnMouseDown", 0.4, 0.4)
             Assert.Same(list(0), selected(doc).Single())
-            Dim undos As Integer = doc.DesignSpace1.undoListCount
             mouse(doc, "OnMouseMove", 0.9, 0.65)
             mouse(doc, "OnMouseUp", 0.9, 0.65)
             Assert.Equal(New PointF(0.7, 0.45), New PointF(CSng(Math.Round(list(0).X, 3)), CSng(Math.Round(list(0).Y, 3))))

@@ -204,6 +204,13 @@ Public Class DDCanvas
         LabelComponent.DesignSpace.refreshMainWindow()
     End Sub
 
+    ''' <summary>
+    ''' A change of the selected items; nothing happens while none is selected.
+    ''' </summary>
+    Private Sub changeSelected(ByVal action As Action)
+        If selection.Count > 0 Then change(action)
+    End Sub
+
     Private Sub selectionChanged()
         Invalidate()
         LabelComponent.DesignSpace.refreshMainWindow()
@@ -288,30 +295,30 @@ Public Class DDCanvas
     ''' angle_180 upside down.
     ''' </summary>
     Public Sub rotateSelected(ByVal angle As RotationAngles)
-        change(Sub()
-                   For Each c As DDComponent In selection
-                       Dim centre As New PointF(c.X + c.Width / 2, c.Y + c.Height / 2)
-                       c.Item.Rotation = CType((c.Item.Rotation + angle) Mod 4, RotationAngles)
-                       c.X = centre.X - c.Width / 2
-                       c.Y = centre.Y - c.Height / 2
-                   Next
-               End Sub)
+        changeSelected(Sub()
+                           For Each c As DDComponent In selection
+                               Dim centre As New PointF(c.X + c.Width / 2, c.Y + c.Height / 2)
+                               c.Item.Rotation = CType((c.Item.Rotation + angle) Mod 4, RotationAngles)
+                               c.X = centre.X - c.Width / 2
+                               c.Y = centre.Y - c.Height / 2
+                           Next
+                       End Sub)
     End Sub
 
     Public Sub bringSelectedToFront()
-        change(Sub() items = items.Except(selection).Concat(items.Intersect(selection)).ToList())
+        changeSelected(Sub() items = items.Except(selection).Concat(items.Intersect(selection)).ToList())
     End Sub
 
     Public Sub sendSelectedToBack()
-        change(Sub() items = items.Intersect(selection).Concat(items.Except(selection)).ToList())
+        changeSelected(Sub() items = items.Intersect(selection).Concat(items.Except(selection)).ToList())
     End Sub
 
     Public Sub bringSelectedForeward()
-        change(Sub() stepOrder(1))
+        changeSelected(Sub() stepOrder(1))
     End Sub
 
     Public Sub sendSelectedBackward()
-        change(Sub() stepOrder(-1))
+        changeSelected(Sub() stepOrder(-1))
     End Sub
 
     ''' <summary>
@@ -366,12 +373,12 @@ Public Class DDCanvas
     ''' 1 = right/bottom edges, -1 = that direction unchanged.
     ''' </summary>
     Private Sub align(ByVal primary As DDComponent, ByVal fx As Single, ByVal fy As Single)
-        change(Sub()
-                   For Each c As DDComponent In selection
-                       If fx >= 0 Then c.X = primary.X + fx * (primary.Width - c.Width)
-                       If fy >= 0 Then c.Y = primary.Y + fy * (primary.Height - c.Height)
-                   Next
-               End Sub)
+        changeSelected(Sub()
+                           For Each c As DDComponent In selection
+                               If fx >= 0 Then c.X = primary.X + fx * (primary.Width - c.Width)
+                               If fy >= 0 Then c.Y = primary.Y + fy * (primary.Height - c.Height)
+                           Next
+                       End Sub)
     End Sub
 
     Public Sub spaceHorizontal()
@@ -389,16 +396,16 @@ Public Class DDCanvas
     Private Sub space(ByVal horizontal As Boolean)
         Dim pos As Func(Of DDComponent, Single) = Function(c) If(horizontal, c.X, c.Y)
         Dim length As Func(Of DDComponent, Single) = Function(c) If(horizontal, c.Width, c.Height)
-        change(Sub()
-                   Dim sorted As List(Of DDComponent) = selection.OrderBy(Function(c) pos(c) + length(c) / 2).ToList()
-                   Dim first As DDComponent = sorted(0), last As DDComponent = sorted(sorted.Count - 1)
-                   Dim gap As Single = (pos(last) + length(last) - pos(first) - sorted.Sum(length)) / (sorted.Count - 1)
-                   Dim at As Single = pos(first)
-                   For Each c As DDComponent In sorted
-                       If horizontal Then c.X = at Else c.Y = at
-                       at += length(c) + gap
-                   Next
-               End Sub)
+        changeSelected(Sub()
+                           Dim sorted As List(Of DDComponent) = selection.OrderBy(Function(c) pos(c) + length(c) / 2).ToList()
+                           Dim first As DDComponent = sorted(0), last As DDComponent = sorted(sorted.Count - 1)
+                           Dim gap As Single = (pos(last) + length(last) - pos(first) - sorted.Sum(length)) / (sorted.Count - 1)
+                           Dim at As Single = pos(first)
+                           For Each c As DDComponent In sorted
+                               If horizontal Then c.X = at Else c.Y = at
+                               at += length(c) + gap
+                           Next
+                       End Sub)
     End Sub
 
     Public Sub selectAll()
@@ -442,10 +449,10 @@ Public Class DDCanvas
     End Sub
 
     Public Sub deleteSelected()
-        change(Sub()
-                   items.RemoveAll(AddressOf selection.Contains)
-                   selection.Clear()
-               End Sub)
+        changeSelected(Sub()
+                           items.RemoveAll(AddressOf selection.Contains)
+                           selection.Clear()
+                       End Sub)
     End Sub
 #End Region
 
