@@ -90,7 +90,7 @@ Namespace App.Tests
             Dim bc As Barcode = newBarcode()
             bc.DataToEncode = "HELLO-123"
             Dim xDimension As Single = bc.XDimensionCM
-            handleForms(Of frmBarcodeProperties)(Sub() New frmBarcodeProperties(bc, True).showPropertyDialogBox(supportedUnits.inch),
+            handleForms(Of frmBarcodeProperties)(Sub() Call New frmBarcodeProperties(bc, True).showPropertyDialogBox(supportedUnits.inch),
                                                  Sub(d)
                                                      d.nbBarHeight.dataTextBoxField.Text = "1"
                                                      d.cmdOK.PerformClick()
@@ -99,7 +99,7 @@ Namespace App.Tests
             Assert.Equal(xDimension, bc.XDimensionCM)
             Assert.Equal("HELLO-123", bc.DataToEncode)
 
-            handleForms(Of frmBarcodeProperties)(Sub() New frmBarcodeProperties(bc, True).showPropertyDialogBox(supportedUnits.inch),
+            handleForms(Of frmBarcodeProperties)(Sub() Call New frmBarcodeProperties(bc, True).showPropertyDialogBox(supportedUnits.inch),
                                                  Sub(d)
                                                      d.nbBarHeight.dataTextBoxField.Text = "3"
                                                      d.txtData.Text = "OTHER"

@@ -17,8 +17,6 @@ Public Class frmMidaDexDocument
 
     Public Sub New()
         InitializeComponent()
-        newLabelCount += 1
-        Me.Text = "Label" & newLabelCount
     End Sub
 
     Private ReadOnly Property mainWindow() As frmMidaDexMain
@@ -36,6 +34,10 @@ Public Class frmMidaDexDocument
         Me.Controls.Add(space)
         space.BringToFront()
         sbPnlZoom.Text = "Zoom: 100%"
+        If fileName = "" Then
+            newLabelCount += 1
+            Me.Text = "Label" & newLabelCount
+        End If
     End Sub
 
     ''' <summary>
@@ -53,8 +55,8 @@ Public Class frmMidaDexDocument
         Try
             Dim space As New DesignSpace()
             space.loadFromFile(path)
-            setDesignSpace(space)
             fileName = path
+            setDesignSpace(space)
             Me.Text = IO.Path.GetFileName(path)
             RecentFiles.addRecentFile(path)
             updateLabelControls()
@@ -148,6 +150,24 @@ Public Class frmMidaDexDocument
         updateLabelControls()
     End Sub
 
+    Private Sub frmMidaDexDocument_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        If MdiParent Is Nothing Then Exit Sub
+        AddHandler MdiParent.Layout, AddressOf showMainMenuWhenMaximized
+        showMainMenuWhenMaximized(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Mono shows over a maximized document a copy of the main window's menu, made once, which
+    ''' keeps the texts, checks and enabled states of that moment. The main menu itself is given
+    ''' to Mono instead, so the menu shown is always the one the main window keeps up to date.
+    ''' </summary>
+    Friend Sub showMainMenuWhenMaximized(ByVal sender As Object, ByVal e As EventArgs)
+        Const hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim manager As Object = GetType(Form).GetProperty("WindowManager", hidden)?.GetValue(Me, Nothing)
+        Dim copy As Reflection.FieldInfo = manager?.GetType().GetField("maximized_menu", hidden)
+        If copy IsNot Nothing AndAlso MdiParent IsNot Nothing Then copy.SetValue(manager, MdiParent.Menu)
+    End Sub
+
     Private Sub frmMidaDexDocument_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         If Me.Visible Then updateLabelControls()
     End Sub
@@ -170,7 +190,9 @@ Public Class frmMidaDexDocument
     End Sub
 
     Private Sub frmMidaDexDocument_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        If mainWindow IsNot Nothing Then mainWindow.hideLabelNumberControls()
+        If mainWindow Is Nothing Then Exit Sub
+        RemoveHandler MdiParent.Layout, AddressOf showMainMenuWhenMaximized
+        mainWindow.hideLabelNumberControls()
     End Sub
 
 End Class

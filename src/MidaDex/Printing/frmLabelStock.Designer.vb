@@ -259,7 +259,7 @@ Partial Class frmLabelStock
         Me.MinimizeBox = False
         Me.Name = "frmLabelStock"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Label Stock Properties"
         Me.ResumeLayout(False)
     End Sub

@@ -271,7 +271,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
             '
             Me.lblFont.Location = New System.Drawing.Point(300, 150)
             Me.lblFont.Name = "lblFont"
-            Me.lblFont.Size = New System.Drawing.Size(130, 17)
+            Me.lblFont.Size = New System.Drawing.Size(65, 17)
             Me.lblFont.TabIndex = 23
             Me.lblFont.Text = "Text font"
             '
