@@ -236,7 +236,7 @@ miFilePrint_Click_Error:
     ''' Rebuilds the recent file entries and the print command state each time the File menu or the
     ''' ribbon orb opens.
     ''' </summary>
-    Private Sub miFile_Select(ByVal sender As Object, ByVal e As System.EventArgs) Handles miFile.Select, Ribbon1.OrbClicked, miFile.Popup
+    Private Sub miFile_Select(ByVal sender As Object, ByVal e As System.EventArgs) Handles miFile.Select, Ribbon1.OrbClicked
         ' All ten slots are cleared first, so that entries left from a longer earlier list do not
         ' stay visible after the list gets shorter.
         miFileRecentFiles1.Visible = False
@@ -665,7 +665,7 @@ SkipThisActiveChildCheck:
     ''' Refreshes menu and toolbar state just before the Edit menu opens, so it reflects the current
     ''' selection.
     ''' </summary>
-    Private Sub miEdit_Select(ByVal sender As Object, ByVal e As System.EventArgs) Handles miEdit.Select, miEdit.Popup
+    Private Sub miEdit_Select(ByVal sender As Object, ByVal e As System.EventArgs) Handles miEdit.Select
         On Error GoTo miEditAddItemMICR_Click_Error
 
         UpdateMainMenuItemsAndToolBarButtons()

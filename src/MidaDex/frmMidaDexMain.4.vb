@@ -368,7 +368,7 @@ errHand:
     ''' document. Ribbon1_ActiveTabChanged calls this with Nothing for sender and e, so the body
     ''' must not use either argument.
     ''' </summary>
-    Private Sub miView_Select(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miView.Select, miView.Popup
+    Private Sub miView_Select(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miView.Select
         On Error GoTo errHand
         ' Nothing converts to False for a Boolean, so both panels start hidden. Only the branch
         ' for a document window shows them again.
