@@ -4,7 +4,7 @@ set -euo pipefail
 cd "$(dirname "${BASH_SOURCE[0]}")"
 export MONO_IOMAP=all
 missing=""
-for pkg in mono-complete xvfb libgdiplus cups printer-driver-cups-pdf; do
+for pkg in mono-complete xvfb libgdiplus cups printer-driver-cups-pdf openbox; do
     dpkg -s "$pkg" >/dev/null 2>&1 || missing="$missing $pkg"
 done
 if [ -n "$missing" ]; then

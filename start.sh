@@ -5,6 +5,8 @@ if [ -z "${DISPLAY:-}" ]; then
     display=:$((90 + RANDOM % 100))
     Xvfb "$display" -screen 0 1280x1024x24 >/dev/null 2>&1 &
     export DISPLAY=$display
-    echo "Started Xvfb on DISPLAY=$DISPLAY"
+    sleep 1
+    openbox >/dev/null 2>&1 &
+    echo "Started Xvfb on DISPLAY=$DISPLAY (window manager: openbox)"
 fi
 exec mono src/bin/Debug/net48/MidaDexLabelDesigner.exe "$@"

@@ -337,8 +337,10 @@ Public Class Debugger
                         'Just send a message
                         Dim serverRequest As System.Net.WebRequest = System.Net.WebRequest.Create(sendToServer)
                         serverRequest.Method = "POST"
-                        ' Only the URL carries data here; the request body is empty.
+                        ' Only the URL carries data here; the request body is empty. The request
+                        ' is sent when the response is asked for.
                         serverRequest.GetRequestStream().Close()
+                        serverRequest.GetResponse().Close()
                     Else
                         'Send both a message request and jpeg
                         Dim easyPostRequest As System.Net.WebRequest = System.Net.WebRequest.Create(sendToServer)
@@ -388,6 +390,8 @@ Public Class Debugger
                         Dim dataStreamOnline As Stream = easyPostRequest.GetRequestStream
                         sendStream.WriteTo(dataStreamOnline)
                         sendStream.Close()
+                        dataStreamOnline.Close()
+                        easyPostRequest.GetResponse().Close()
                     End If
 
                 End If

@@ -40,6 +40,19 @@ Public Module Dialogs
     End Function
 
     ''' <summary>
+    ''' File > New on the main window, the label stock dialog answered with OK after change (if
+    ''' given) has set its boxes. Returns the new document.
+    ''' </summary>
+    Public Function newLabel(ByVal main As MidaDex.frmMidaDexMain, Optional ByVal change As Action(Of MidaDex.frmLabelStock) = Nothing) As MidaDex.frmMidaDexDocument
+        answerNext(Sub(f)
+                       If change IsNot Nothing Then change(CType(f, MidaDex.frmLabelStock))
+                       f.DialogResult = DialogResult.OK
+                   End Sub)
+        main.miFileNew.PerformClick()
+        Return CType(main.ActiveMdiChild, MidaDex.frmMidaDexDocument)
+    End Function
+
+    ''' <summary>
     ''' Clicks a ribbon item as a user would.
     ''' </summary>
     Public Sub click(ByVal item As Object)
