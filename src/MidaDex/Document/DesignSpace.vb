@@ -140,6 +140,13 @@ Public Class DesignSpace
         If doc.DocumentElement.Name <> "MidaDexLabel" Then Throw New FormatException("'" & path & "' is not a label file.")
         If doc.DocumentElement.HasAttribute("units") Then units = CType([Enum].Parse(GetType(supportedUnits), doc.DocumentElement.GetAttribute("units")), supportedUnits)
         LabelComponent1.loadXml(doc.DocumentElement)
+        resetHistory()
+    End Sub
+
+    ''' <summary>
+    ''' A label just made or opened: nothing to undo and nothing to save.
+    ''' </summary>
+    Friend Sub resetHistory()
         undoList.Clear()
         redoList.Clear()
         isChanged = False

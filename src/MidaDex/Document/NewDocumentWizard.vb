@@ -8,6 +8,7 @@ Public Class NewDocumentWizard
     Public Sub New(ByVal doc As frmMidaDexDocument)
         Dim space As New DesignSpace()
         If space.LabelComponent1.PrintingLayout.LabelStockDefinition.ShowDialog(True, space.units, "") = DialogResult.OK Then
+            space.resetHistory()
             doc.setDesignSpace(space)
             doc.Show()
         Else

@@ -151,21 +151,47 @@ Public Class frmMidaDexDocument
     End Sub
 
     Private Sub frmMidaDexDocument_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        If MdiParent Is Nothing Then Exit Sub
-        AddHandler MdiParent.Layout, AddressOf showMainMenuWhenMaximized
-        showMainMenuWhenMaximized(Nothing, Nothing)
+        If mainWindow Is Nothing Then Exit Sub
+        AddHandler MdiParent.Layout, AddressOf dropMaximizedMenuCopy
+        For Each item As MenuItem In mainWindow.MainMenu1.MenuItems
+            RemoveHandler item.Popup, AddressOf copyMenuState
+            AddHandler item.Popup, AddressOf copyMenuState
+        Next
     End Sub
 
     ''' <summary>
-    ''' Mono shows over a maximized document a copy of the main window's menu, made once, which
-    ''' keeps the texts, checks and enabled states of that moment. The main menu itself is given
-    ''' to Mono instead, so the menu shown is always the one the main window keeps up to date.
+    ''' Mono shows over a maximized document a copy of the main window's menu that it makes once.
+    ''' The copy is dropped when the main window is laid out anew (as when its menu is set), so
+    ''' the next copy is made from the menu it has then.
     ''' </summary>
-    Friend Sub showMainMenuWhenMaximized(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub dropMaximizedMenuCopy(ByVal sender As Object, ByVal e As EventArgs)
         Const hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim manager As Object = GetType(Form).GetProperty("WindowManager", hidden)?.GetValue(Me, Nothing)
-        Dim copy As Reflection.FieldInfo = manager?.GetType().GetField("maximized_menu", hidden)
-        If copy IsNot Nothing AndAlso MdiParent IsNot Nothing Then copy.SetValue(manager, MdiParent.Menu)
+        manager?.GetType().GetField("maximized_menu", hidden)?.SetValue(manager, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' When a menu of that copy opens, its items take the texts, checks and enabled and visible
+    ''' states that the main window has set on its own menu.
+    ''' </summary>
+    Private Shared Sub copyMenuState(ByVal sender As Object, ByVal e As EventArgs)
+        Dim shown As MenuItem = CType(sender, MenuItem)
+        Dim main As frmMidaDexMain = TryCast(shown.GetMainMenu()?.GetForm(), frmMidaDexMain)
+        If main Is Nothing Then Exit Sub
+        Dim original As MenuItem = main.MainMenu1.MenuItems.Cast(Of MenuItem)().FirstOrDefault(Function(m) m.Text = shown.Text)
+        If original IsNot Nothing AndAlso original IsNot shown Then copyMenuState(original, shown)
+    End Sub
+
+    Private Shared Sub copyMenuState(ByVal original As MenuItem, ByVal shown As MenuItem)
+        For i As Integer = 0 To Math.Min(original.MenuItems.Count, shown.MenuItems.Count) - 1
+            With shown.MenuItems(i)
+                .Text = original.MenuItems(i).Text
+                .Enabled = original.MenuItems(i).Enabled
+                .Checked = original.MenuItems(i).Checked
+                .Visible = original.MenuItems(i).Visible
+            End With
+            copyMenuState(original.MenuItems(i), shown.MenuItems(i))
+        Next
     End Sub
 
     Private Sub frmMidaDexDocument_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
@@ -191,7 +217,7 @@ Public Class frmMidaDexDocument
 
     Private Sub frmMidaDexDocument_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         If mainWindow Is Nothing Then Exit Sub
-        RemoveHandler MdiParent.Layout, AddressOf showMainMenuWhenMaximized
+        RemoveHandler MdiParent.Layout, AddressOf dropMaximizedMenuCopy
         mainWindow.hideLabelNumberControls()
     End Sub
 
