@@ -50,7 +50,7 @@ Public Class CanvasTests
             bmp.Save(picture, Imaging.ImageFormat.Png)
         End Using
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             Dim inserted = Function(command As Action) As DDItem
                                Dim count As Integer = items(doc).Count
                                command()
@@ -79,7 +79,7 @@ Public Class CanvasTests
     <Fact>
     Public Sub AlignMovesTheOthersToThePrimary()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             Dim list = rectangles(main, doc, 0.5, 0.2, 1, 0.5, 2, 1, 0.5, 0.25, 1, 0.6, 0.3, 1)
             main.miEditSelectAll.PerformClick()
             Dim primary As DDComponent = list(0)
@@ -109,7 +109,7 @@ Public Class CanvasTests
     <Fact>
     Public Sub SpacingLeavesTheOutermostAndMakesEqualGaps()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             Dim list = rectangles(main, doc, 3, 1.5, 0.25, 0.1, 0, 0, 0.5, 0.4, 0.7, 0.2, 1, 0.3)
             main.miEditSelectAll.PerformClick()
             main.miEditSpacingHorizontal.PerformClick()
@@ -127,7 +127,7 @@ Public Class CanvasTests
     <Fact>
     Public Sub RotateSwapsWidthAndHeightAboutTheCentre()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             Dim shape = rectangles(main, doc, 1, 0.5, 1.5, 1)(0)
             main.miEditRotateClockwise.PerformClick()
             Assert.Equal(RotationAngles.angle_90, shape.Item.Rotation)
@@ -153,7 +153,7 @@ Public Class CanvasTests
     <Fact>
     Public Sub MouseSelectsDragsAndOrderCommandsChangeZOrder()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             Dim list = rectangles(main, doc, 0.2, 0.2, 0.5, 0.5, 1.2, 0.2, 0.5, 0.5, 2.2, 0.2, 0.5, 0.5)
             mouse(doc, "OnMouseDown", 3.5, 1.5)
             mouse(doc, "OnMouseUp", 3.5, 1.5)
@@ -182,7 +182,7 @@ Public Class CanvasTests
     <Fact>
     Public Sub CopyPasteDoublesTheItemsAlsoInAnotherLabelAndDeleteRemovesThem()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             main.miEditAddItemText.PerformClick()
             rectangles(main, doc, 2, 1, 1, 0.5)
             main.miEditSelectAll.PerformClick()
@@ -197,7 +197,7 @@ Public Class CanvasTests
             Assert.IsType(Of DDShape)(list(3).Item)
             main.miEditPaste.PerformClick()
             Assert.Equal(list(0).X + 0.25F, items(doc)(4).X)
-            Dim other = newDocument(main)
+            Dim other = newLabel(main)
             main.miEditPaste.PerformClick()
             Assert.Equal(2, items(other).Count)
             main.miEditDelete.PerformClick()
@@ -210,7 +210,7 @@ Public Class CanvasTests
     <Fact>
     Public Sub UndoRestoresTheStateBeforeTheLastChangeAndRedoReappliesIt()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             main.miEditAddItemText.PerformClick()
             main.miEditAddItemShapeRectangle.PerformClick()
             main.miEditRotateClockwise.PerformClick()
@@ -230,7 +230,7 @@ Public Class CanvasTests
     <Fact>
     Public Sub PropertyWindowEditsPositionInTheLabelUnitsThroughUndo()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             main.miEditAddItemShapeEllipse.PerformClick()
             main.miViewUnitsInCentimeters.PerformClick()
             answerNext(Sub(f)
@@ -260,7 +260,7 @@ Public Class CanvasTests
             bmp.Save(picture, Imaging.ImageFormat.Png)
         End Using
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             main.miEditAddItemText.PerformClick()
             CType(items(doc)(0).Item, DDText).Text = "Name: [Name]"
             answerFileDialog(picture)
@@ -289,7 +289,7 @@ Public Class CanvasTests
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "canvas-export.png")
         IO.File.Delete(file)
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             main.miEditAddItemShapeRectangle.PerformClick()
             items(doc)(0).Item.BackColor = Color.Black
             answerFileDialog(file)
@@ -330,7 +330,7 @@ Public Class CanvasTests
     <Fact>
     Public Sub BarcodeItemDrawsCode39Bars()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             Dim barcode = addBarcode(main, doc)
             ' "*123456*" is 8 characters of 5 bars, 2 of them wide; the first bar after the margin.
             Dim runs = bars(doc, barcode, 1)
@@ -344,7 +344,7 @@ Public Class CanvasTests
     <Fact>
     Public Sub ItemsShowTheFieldsOfTheRecordDrawn()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             Dim barcode = addBarcode(main, doc)
             main.miEditAddItemText.PerformClick()
             Dim text = items(doc).Last()
@@ -371,7 +371,7 @@ Public Class CanvasTests
     <Fact>
     Public Sub RenderingMethodTurnsSmoothingOnAndOff()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             main.miEditAddItemLineDiagonal.PerformClick()
             Dim shades = Function() As Integer
                              Using picture As New Bitmap(384, 192)

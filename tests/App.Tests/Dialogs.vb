@@ -40,13 +40,16 @@ Public Module Dialogs
     End Function
 
     ''' <summary>
-    ''' A new label document in main, made as File > New makes it (label stock dialog: OK).
+    ''' File > New on the main window, the label stock dialog answered with OK after change (if
+    ''' given) has set its boxes. Returns the new document.
     ''' </summary>
-    Public Function newDocument(ByVal main As MidaDex.frmMidaDexMain) As MidaDex.frmMidaDexDocument
-        Dim doc As New MidaDex.frmMidaDexDocument With {.MdiParent = main}
-        closeNext(DialogResult.OK)
-        Dim wizard As New MidaDex.NewDocumentWizard(doc)
-        Return doc
+    Public Function newLabel(ByVal main As MidaDex.frmMidaDexMain, Optional ByVal change As Action(Of MidaDex.frmLabelStock) = Nothing) As MidaDex.frmMidaDexDocument
+        answerNext(Sub(f)
+                       If change IsNot Nothing Then change(CType(f, MidaDex.frmLabelStock))
+                       f.DialogResult = DialogResult.OK
+                   End Sub)
+        main.miFileNew.PerformClick()
+        Return CType(main.ActiveMdiChild, MidaDex.frmMidaDexDocument)
     End Function
 
     ''' <summary>

@@ -17,8 +17,6 @@ Public Class frmMidaDexDocument
 
     Public Sub New()
         InitializeComponent()
-        newLabelCount += 1
-        Me.Text = "Label" & newLabelCount
     End Sub
 
     Private ReadOnly Property mainWindow() As frmMidaDexMain
@@ -36,6 +34,10 @@ Public Class frmMidaDexDocument
         Me.Controls.Add(space)
         space.BringToFront()
         sbPnlZoom.Text = "Zoom: 100%"
+        If fileName = "" Then
+            newLabelCount += 1
+            Me.Text = "Label" & newLabelCount
+        End If
     End Sub
 
     ''' <summary>
@@ -53,8 +55,8 @@ Public Class frmMidaDexDocument
         Try
             Dim space As New DesignSpace()
             space.loadFromFile(path)
-            setDesignSpace(space)
             fileName = path
+            setDesignSpace(space)
             Me.Text = IO.Path.GetFileName(path)
             RecentFiles.addRecentFile(path)
             updateLabelControls()
@@ -148,6 +150,50 @@ Public Class frmMidaDexDocument
         updateLabelControls()
     End Sub
 
+    Private Sub frmMidaDexDocument_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        If mainWindow Is Nothing Then Exit Sub
+        AddHandler MdiParent.Layout, AddressOf dropMaximizedMenuCopy
+        For Each item As MenuItem In mainWindow.MainMenu1.MenuItems
+            RemoveHandler item.Popup, AddressOf copyMenuState
+            AddHandler item.Popup, AddressOf copyMenuState
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Mono shows over a maximized document a copy of the main window's menu that it makes once.
+    ''' The copy is dropped when the main window is laid out anew (as when its menu is set), so
+    ''' the next copy is made from the menu it has then.
+    ''' </summary>
+    Private Sub dropMaximizedMenuCopy(ByVal sender As Object, ByVal e As EventArgs)
+        Const hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim manager As Object = GetType(Form).GetProperty("WindowManager", hidden)?.GetValue(Me, Nothing)
+        manager?.GetType().GetField("maximized_menu", hidden)?.SetValue(manager, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' When a menu of that copy opens, its items take the texts, checks and enabled and visible
+    ''' states that the main window has set on its own menu.
+    ''' </summary>
+    Private Shared Sub copyMenuState(ByVal sender As Object, ByVal e As EventArgs)
+        Dim shown As MenuItem = CType(sender, MenuItem)
+        Dim main As frmMidaDexMain = TryCast(shown.GetMainMenu()?.GetForm(), frmMidaDexMain)
+        If main Is Nothing Then Exit Sub
+        Dim original As MenuItem = main.MainMenu1.MenuItems.Cast(Of MenuItem)().FirstOrDefault(Function(m) m.Text = shown.Text)
+        If original IsNot Nothing AndAlso original IsNot shown Then copyMenuState(original, shown)
+    End Sub
+
+    Private Shared Sub copyMenuState(ByVal original As MenuItem, ByVal shown As MenuItem)
+        For i As Integer = 0 To Math.Min(original.MenuItems.Count, shown.MenuItems.Count) - 1
+            With shown.MenuItems(i)
+                .Text = original.MenuItems(i).Text
+                .Enabled = original.MenuItems(i).Enabled
+                .Checked = original.MenuItems(i).Checked
+                .Visible = original.MenuItems(i).Visible
+            End With
+            copyMenuState(original.MenuItems(i), shown.MenuItems(i))
+        Next
+    End Sub
+
     Private Sub frmMidaDexDocument_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         If Me.Visible Then updateLabelControls()
     End Sub
@@ -170,7 +216,9 @@ Public Class frmMidaDexDocument
     End Sub
 
     Private Sub frmMidaDexDocument_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        If mainWindow IsNot Nothing Then mainWindow.hideLabelNumberControls()
+        If mainWindow Is Nothing Then Exit Sub
+        RemoveHandler MdiParent.Layout, AddressOf dropMaximizedMenuCopy
+        mainWindow.hideLabelNumberControls()
     End Sub
 
 End Class
