@@ -14,12 +14,12 @@ Public Class DesignSpace
     Private Const canvasMargin As Integer = 20
 
     Public LabelComponent1 As LabelComponent
-    Public units As supportedUnits = supportedUnits.inch
     ''' <summary>
     ''' True when the label has changed since it was last saved or opened.
     ''' </summary>
     Public isChanged As Boolean
     Private mZoom As Single = 1.0F
+    Private mUnits As supportedUnits = supportedUnits.inch
     Private undoList As New Stack(Of String)
     Private redoList As New Stack(Of String)
 
@@ -30,6 +30,19 @@ Public Class DesignSpace
         Me.Controls.Add(LabelComponent1.DDCanvas1)
         layoutCanvas()
     End Sub
+
+    ''' <summary>
+    ''' The units of the property windows and dialogs; the grid follows them.
+    ''' </summary>
+    Public Property units() As supportedUnits
+        Get
+            Return mUnits
+        End Get
+        Set(ByVal value As supportedUnits)
+            mUnits = value
+            LabelComponent1.DDCanvas1.Invalidate()
+        End Set
+    End Property
 
     Public Property Zoom() As Single
         Get
