@@ -146,7 +146,7 @@ ByVal Redraw As Boolean)
 
                 ' On Cancel the document is never shown.
                 If ret = System.Windows.Forms.DialogResult.Cancel Then
-
+                    doc.Close()
                     Exit While
                 End If
 

@@ -1,7 +1,7 @@
 Namespace MidaDex
 ''' <summary>
 ''' Makes a new label in the given document: the label stock dialog is shown, and on OK the
-''' document gets its design space and is shown. On Cancel the document stays hidden.
+''' document gets its design space and is shown. On Cancel the unused document is closed.
 ''' </summary>
 Public Class NewDocumentWizard
 
@@ -13,6 +13,7 @@ Public Class NewDocumentWizard
             doc.Show()
         Else
             space.Dispose()
+            doc.Close()
         End If
     End Sub
 
