@@ -95,6 +95,19 @@ Public Module MidaDexApp
         End Set
     End Property
 
+    ''' <summary>
+    ''' A printer's offsets in inches (saved as "x;y"), set in frmPrinterConfig.
+    ''' </summary>
+    Public Property printerOffset(ByVal printer As String) As PointF
+        Get
+            Dim xy() As String = CStr(readSetting("PrinterOffset " & printer, "0;0")).Split(";"c)
+            Return New PointF(Single.Parse(xy(0), Globalization.CultureInfo.InvariantCulture), Single.Parse(xy(1), Globalization.CultureInfo.InvariantCulture))
+        End Get
+        Set(ByVal value As PointF)
+            writeSetting("PrinterOffset " & printer, FormattableString.Invariant($"{value.X};{value.Y}"))
+        End Set
+    End Property
+
     Public Function isWin8() As Boolean
         Return Environment.OSVersion.Platform = PlatformID.Win32NT AndAlso Environment.OSVersion.Version >= New Version(6, 2)
     End Function

@@ -19,17 +19,65 @@ Public Class PrintingLayout
         LabelComponent = owner
     End Sub
 
+    ''' <summary>
+    ''' Lets the user choose the printer; the choice is kept with the label.
+    ''' </summary>
     Public Sub showPrintOptions(ByVal forPrinting As Boolean, ByVal fromPreview As Boolean)
-        Throw New NotImplementedException()
+        Using dlg As New PrintDialog With {.PrinterSettings = getPrintSettings()}
+            If dlg.ShowDialog() = DialogResult.OK Then printerName = dlg.PrinterSettings.PrinterName : LabelComponent.DesignSpace.isChanged = True
+        End Using
     End Sub
 
+    ''' <summary>
+    ''' Shows the printed pages in a print preview, a maximized child of the main window.
+    ''' </summary>
     Public Sub showPrintPreview()
-        Throw New NotImplementedException()
+        Dim main As frmMidaDexMain = LabelComponent.DesignSpace.ParentForm.MdiParent
+        Dim preview As New PrintPreviewDialog With {.Document = makeDocument(), .MdiParent = main, .WindowState = FormWindowState.Maximized}
+        AddHandler preview.FormClosed, Sub() main.butClosePreview.Visible = False
+        preview.Show()
+        main.UpdateMainMenuItemsAndToolBarButtons()
     End Sub
 
     Public Sub Print(ByVal fromPreview As Boolean)
-        Throw New NotImplementedException()
+        makeDocument().Print()
     End Sub
+
+    ''' <summary>
+    ''' The top-left corner (inches) of the given cell (0-based, row by row) of a page.
+    ''' </summary>
+    Friend Function cellPosition(ByVal cell As Integer) As PointF
+        With LabelStockDefinition
+            Return New PointF(.LeftMargin + (cell Mod .Columns) * (.LabelWidth + .HorizontalGap), .TopMargin + (cell \ .Columns) * (.LabelHeight + .VerticalGap))
+        End With
+    End Function
+
+    ''' <summary>
+    ''' The labels for the chosen printer: one label per record, cell by cell across the stock, a
+    ''' new page when it is full, shifted by the printer's known offsets.
+    ''' </summary>
+    Friend Function makeDocument() As PrintDocument
+        Dim doc As New PrintDocument With {.PrinterSettings = getPrintSettings(), .DocumentName = LabelComponent.DesignSpace.ParentForm.Text}
+        Dim record As Integer
+        With LabelStockDefinition
+            doc.DefaultPageSettings.PaperSize = New PaperSize("Label stock", CInt(.PageWidth * 100), CInt(.PageHeight * 100))
+        End With
+        AddHandler doc.BeginPrint, Sub() record = 1
+        AddHandler doc.PrintPage, Sub(sender As Object, e As PrintPageEventArgs)
+                                      Dim offset As PointF = KnownPrinterSpecs.offset(doc.PrinterSettings.PrinterName)
+                                      For cell As Integer = 0 To LabelStockDefinition.Columns * LabelStockDefinition.Rows - 1
+                                          If record > LabelComponent.labelCount Then Exit For
+                                          Dim place As PointF = cellPosition(cell)
+                                          Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
+                                          e.Graphics.TranslateTransform((place.X + offset.X) * 100, (place.Y + offset.Y) * 100)
+                                          LabelComponent.DDCanvas1.drawLabel(e.Graphics, 100, record)
+                                          e.Graphics.Restore(state)
+                                          record += 1
+                                      Next
+                                      e.HasMorePages = record <= LabelComponent.labelCount
+                                  End Sub
+        Return doc
+    End Function
 
     Public Function getPrintSettings() As PrinterSettings
         Dim settings As New PrinterSettings()
