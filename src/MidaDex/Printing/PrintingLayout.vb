@@ -34,9 +34,10 @@ Public Class PrintingLayout
     Public Sub showPrintPreview()
         Dim main As frmMidaDexMain = LabelComponent.DesignSpace.ParentForm.MdiParent
         Dim preview As New PrintPreviewDialog With {.Document = makeDocument(), .MdiParent = main, .WindowState = FormWindowState.Maximized}
+        AddHandler preview.Activated, Sub() main.UpdateMainMenuItemsAndToolBarButtons()
+        AddHandler preview.Deactivate, Sub() main.butClosePreview.Visible = False
         AddHandler preview.FormClosed, Sub() main.butClosePreview.Visible = False
         preview.Show()
-        main.UpdateMainMenuItemsAndToolBarButtons()
     End Sub
 
     Public Sub Print(ByVal fromPreview As Boolean)
