@@ -12,6 +12,7 @@ Public Class PrintingTests
 
         Public Overrides Function OnStartPage(ByVal document As PrintDocument, ByVal e As PrintPageEventArgs) As Graphics
             pages.Add(New Bitmap(e.PageBounds.Width, e.PageBounds.Height))
+            pages.Last().SetResolution(100, 100)
             Dim g As Graphics = Graphics.FromImage(pages.Last())
             g.Clear(Color.Black)
             Return g
@@ -54,6 +55,10 @@ Public Class PrintingTests
                 For i = 1 To 7 : table.Rows.Add(i) : Next
                 .ExternalDataSet = New LinkedDataSet()
                 .ExternalDataSet(1).linkedDataTable = table
+                .DDCanvas1.addShape(Nothing, DDShapes.Rectangle, False)
+                With CType(.DDCanvas1.containedDDComponents(1).DdSubComponent1, DDShape)
+                    .BackColor = Color.Black : .X = 0.5F : .Y = 0.2F : .W = 0.25F : .H = 0.1F
+                End With
             End With
             Dim pages = printPages(doc)
             Assert.Equal(2, pages.Count)
@@ -64,6 +69,8 @@ Public Class PrintingTests
                     Assert.True(isLabelAt(pages(0), x, y))
                 Next
             Next
+            ' The black rectangle item inside the last cell of the page.
+            Assert.False(isLabelAt(pages(0), 2.35F, 1.75F))
             Assert.False(isLabelAt(pages(0), 0.45F, 0.3F))
             Assert.False(isLabelAt(pages(0), 1.6F, 0.3F))
             Assert.False(isLabelAt(pages(0), 0.55F, 0.8F))

@@ -66,12 +66,15 @@ Public Class PrintingLayout
         AddHandler doc.BeginPrint, Sub() record = 1
         AddHandler doc.PrintPage, Sub(sender As Object, e As PrintPageEventArgs)
                                       Dim offset As PointF = KnownPrinterSpecs.offset(doc.PrinterSettings.PrinterName)
+                                      ' In device pixels: the barcode paints in them.
+                                      e.Graphics.PageUnit = GraphicsUnit.Pixel
+                                      Dim ppi As Single = e.Graphics.DpiX
                                       For cell As Integer = 0 To LabelStockDefinition.Columns * LabelStockDefinition.Rows - 1
                                           If record > LabelComponent.labelCount Then Exit For
                                           Dim place As PointF = cellPosition(cell)
                                           Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
-                                          e.Graphics.TranslateTransform((place.X + offset.X) * 100, (place.Y + offset.Y) * 100)
-                                          LabelComponent.DDCanvas1.drawLabel(e.Graphics, 100, record)
+                                          e.Graphics.TranslateTransform((place.X + offset.X) * ppi, (place.Y + offset.Y) * ppi)
+                                          LabelComponent.DDCanvas1.drawLabel(e.Graphics, ppi, record)
                                           e.Graphics.Restore(state)
                                           record += 1
                                       Next
