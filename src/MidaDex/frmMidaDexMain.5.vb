@@ -311,13 +311,15 @@ errorOut:
             Call Debugger.errorOut("frmMidaDexMain:updateDB_RefreshIcon", False, True, 0, Nothing) : Exit Sub
         End Sub
 
-        Private Sub toolbarDBRefesh()
+        Private Sub toolbarDBRefesh() Handles ribButDataSetsSync.Click
             On Error GoTo errorOut
             If Me.ActiveMdiChild Is Nothing Then Exit Sub
             If TypeOf (Me.ActiveMdiChild) Is frmMidaDexDocument = False Then Exit Sub
             ' The wait cursor covers the refresh of every linked source in the active document.
             Me.Cursor = Cursors.WaitCursor
             CType(Me.ActiveMdiChild, frmMidaDexDocument).DesignSpace1.LabelComponent1.ExternalDataSet.refreshAllLinkedData()
+            CType(Me.ActiveMdiChild, frmMidaDexDocument).updateLabelControls()
+            Me.ActiveMdiChild.Refresh()
             Me.Cursor = Cursors.Default
 
             Exit Sub

@@ -1,27 +1,81 @@
 Namespace MidaDex
 ''' <summary>
-''' The data editor: a grid of one data table.
+''' The data editor: a grid of one data table. Columns are added, renamed (the grid's current
+''' column) and removed with the bar above it; rows are edited in the grid.
 ''' </summary>
 Public Class frmExternalDataEditor
-    Inherits System.Windows.Forms.Form
 
-    Friend WithEvents DataGrid1 As New System.Windows.Forms.DataGrid
+    Private mData As LinkedData
 
     ''' <summary>
     ''' The table being edited.
     ''' </summary>
     Public ReadOnly Property Data() As LinkedData
         Get
-            Throw New NotImplementedException()
+            Return mData
         End Get
     End Property
 
+    ''' <summary>
+    ''' A stand-alone editor of a new table, which can be saved as a CSV file and linked later.
+    ''' </summary>
     Public Sub New()
-        Throw New NotImplementedException()
+        Me.New(Nothing)
     End Sub
 
+    ''' <summary>
+    ''' Edits data in place (Nothing: a new embedded table). A table without columns gets "Field1".
+    ''' </summary>
     Public Sub New(ByVal data As LinkedData)
-        Throw New NotImplementedException()
+        InitializeComponent()
+        If data Is Nothing Then data = New LinkedData()
+        If data.linkedDataTable Is Nothing Then data.linkedDataTable = New DataTable("Data")
+        If data.linkedDataTable.Columns.Count = 0 Then data.linkedDataTable.Columns.Add("Field1")
+        mData = data
+        AddHandler data.linkedDataTable.RowDeleted, Sub() data.linkedDataTable.AcceptChanges()
+        DataGrid1.DataSource = data.linkedDataTable
+    End Sub
+
+    ''' <summary>
+    ''' Linked data is shown read-only: its columns cannot change either.
+    ''' </summary>
+    Private Sub DataGrid1_ReadOnlyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DataGrid1.ReadOnlyChanged
+        txtColumnName.Enabled = Not DataGrid1.ReadOnly
+        btnAddColumn.Enabled = txtColumnName.Enabled
+        btnRenameColumn.Enabled = txtColumnName.Enabled
+        btnRemoveColumn.Enabled = txtColumnName.Enabled
+    End Sub
+
+    Private Sub columnButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAddColumn.Click, btnRenameColumn.Click, btnRemoveColumn.Click
+        Try
+            With mData.linkedDataTable.Columns
+                If sender Is btnAddColumn Then
+                    .Add(txtColumnName.Text)
+                ElseIf sender Is btnRenameColumn Then
+                    .Item(DataGrid1.CurrentCell.ColumnNumber).ColumnName = txtColumnName.Text
+                Else
+                    .RemoveAt(DataGrid1.CurrentCell.ColumnNumber)
+                End If
+            End With
+            DataGrid1.DataSource = Nothing
+            DataGrid1.DataSource = mData.linkedDataTable
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes the table as comma-separated text with a header row, every value quoted.
+    ''' </summary>
+    Private Sub btnSaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSaveAs.Click
+        Using dlg As New SaveFileDialog()
+            dlg.Filter = "Comma-separated text (*.csv)|*.csv|All files (*.*)|*.*"
+            If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+            Dim table As DataTable = mData.linkedDataTable
+            Dim lines As New List(Of IEnumerable(Of Object)) From {table.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName)}
+            lines.AddRange(table.Rows.Cast(Of DataRow)().Select(Function(r) r.ItemArray))
+            IO.File.WriteAllLines(dlg.FileName, lines.Select(Function(l) String.Join(",", l.Select(Function(v) """" & Convert.ToString(v).Replace("""", """""") & """"))))
+        End Using
     End Sub
 
 End Class

@@ -145,8 +145,20 @@ Public Class DesignSpace
         isChanged = False
     End Sub
 
+    ''' <summary>
+    ''' Asks for a comma-separated text file with a header row and links it to the label.
+    ''' </summary>
     Public Sub linkMoreExternalData()
-        Throw New NotImplementedException()
+        Using dlg As New OpenFileDialog()
+            dlg.Filter = "Comma-separated text (*.csv;*.txt)|*.csv;*.txt|All files (*.*)|*.*"
+            If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+            Dim data As New LinkedData(dlg.FileName)
+            saveUndoState()
+            If LabelComponent1.ExternalDataSet Is Nothing Then LabelComponent1.ExternalDataSet = New LinkedDataSet()
+            LabelComponent1.ExternalDataSet.takeIn(data)
+        End Using
+        refreshMainWindow()
+        LabelComponent1.DDCanvas1.Invalidate()
     End Sub
 
     Public Sub exportImage()
