@@ -66,18 +66,24 @@ Public Class PrintingLayout
         AddHandler doc.BeginPrint, Sub() record = 1
         AddHandler doc.PrintPage, Sub(sender As Object, e As PrintPageEventArgs)
                                       Dim offset As PointF = KnownPrinterSpecs.offset(doc.PrinterSettings.PrinterName)
-                                      ' In device pixels: the barcode paints in them.
-                                      e.Graphics.PageUnit = GraphicsUnit.Pixel
                                       Dim ppi As Single = e.Graphics.DpiX
-                                      For cell As Integer = 0 To LabelStockDefinition.Columns * LabelStockDefinition.Rows - 1
-                                          If record > LabelComponent.labelCount Then Exit For
-                                          Dim place As PointF = cellPosition(cell)
-                                          Dim state As Drawing2D.GraphicsState = e.Graphics.Save()
-                                          e.Graphics.TranslateTransform((place.X + offset.X) * ppi, (place.Y + offset.Y) * ppi)
-                                          LabelComponent.DDCanvas1.drawLabel(e.Graphics, ppi, record)
-                                          e.Graphics.Restore(state)
-                                          record += 1
-                                      Next
+                                      e.Graphics.PageUnit = GraphicsUnit.Inch
+                                      With LabelStockDefinition
+                                          For cell As Integer = 0 To .Columns * .Rows - 1
+                                              If record > LabelComponent.labelCount Then Exit For
+                                              Dim place As PointF = cellPosition(cell)
+                                              ' Each label is drawn at the printer's resolution into a picture first,
+                                              ' so that every item lands the same on any printer's Graphics.
+                                              Using label As New Bitmap(CInt(.LabelWidth * ppi), CInt(.LabelHeight * ppi))
+                                                  label.SetResolution(ppi, ppi)
+                                                  Using g As Graphics = Graphics.FromImage(label)
+                                                      LabelComponent.DDCanvas1.drawLabel(g, ppi, record)
+                                                  End Using
+                                                  e.Graphics.DrawImage(label, place.X + offset.X, place.Y + offset.Y, .LabelWidth, .LabelHeight)
+                                              End Using
+                                              record += 1
+                                          Next
+                                      End With
                                       e.HasMorePages = record <= LabelComponent.labelCount
                                   End Sub
         Return doc

@@ -49,8 +49,8 @@ Partial Class frmPrinterConfig
         '
         'lblUnits
         '
-        Me.lblUnits.Location = New System.Drawing.Point(12, 45)
-        Me.lblUnits.Size = New System.Drawing.Size(335, 20)
+        Me.lblUnits.Location = New System.Drawing.Point(12, 40)
+        Me.lblUnits.Size = New System.Drawing.Size(335, 30)
         '
         'lblHorizontal
         '

@@ -11,7 +11,7 @@ Public Class frmPrinterConfig
     Public Sub New(ByVal units As supportedUnits, ByVal printerName As String)
         InitializeComponent()
         Me.units = units
-        lblUnits.Text = "Offsets in " & UnitConverter.UnitsName(units)
+        lblUnits.Text = "Offsets in " & UnitConverter.UnitsName(units) & ". The test label is a 1 inch square 1 inch from the top and left edges."
         For Each name As String In PrinterSettings.InstalledPrinters
             cbPrinter.Items.Add(name)
         Next
@@ -48,9 +48,8 @@ errorOut:
     ''' A one-inch square one inch from the top and left edges, shifted by the offsets.
     ''' </summary>
     Private Sub printTestLabel(ByVal sender As Object, ByVal e As PrintPageEventArgs)
-        e.Graphics.TranslateTransform(offset.X * 100, offset.Y * 100)
-        e.Graphics.DrawRectangle(Pens.Black, 100, 100, 100, 100)
-        e.Graphics.DrawString("Test label: the square is 1 inch from the top and left edges.", Me.Font, Brushes.Black, 100, 210)
+        e.Graphics.PageUnit = GraphicsUnit.Inch
+        e.Graphics.DrawRectangle(New Pen(Color.Black, 0.01F), 1 + offset.X, 1 + offset.Y, 1, 1)
     End Sub
 
     Private Sub butOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles butOK.Click
