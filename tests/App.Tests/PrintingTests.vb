@@ -19,13 +19,6 @@ Public Class PrintingTests
         End Function
     End Class
 
-    Private Shared Function newDocument(ByVal main As frmMidaDexMain) As frmMidaDexDocument
-        Dim doc As New frmMidaDexDocument With {.MdiParent = main}
-        doc.setDesignSpace(New DesignSpace())
-        doc.Show()
-        Return doc
-    End Function
-
     Private Shared Function printPages(ByVal doc As frmMidaDexDocument) As List(Of Bitmap)
         Dim catcher As New PageCatcher()
         Dim document As PrintDocument = doc.DesignSpace1.LabelComponent1.PrintingLayout.makeDocument()
@@ -113,6 +106,20 @@ Public Class PrintingTests
             Assert.False(isLabelAt(page, 0.2F, 0.55F))
             Assert.True(isLabelAt(page, 1.2F, 1.05F))
             printerOffset("PDF") = PointF.Empty
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PreviewIsAMaximizedChildThatTheCloseButtonCloses()
+        Using main = newMainWindow()
+            Dim doc = newDocument(main)
+            main.miFilePrintPreview.PerformClick()
+            Dim preview = Assert.IsType(Of PrintPreviewDialog)(main.ActiveMdiChild)
+            Assert.Equal(FormWindowState.Maximized, preview.WindowState)
+            Assert.True(main.butClosePreview.Visible)
+            main.butClosePreview.PerformClick()
+            Assert.Same(doc, main.ActiveMdiChild)
+            Assert.False(main.butClosePreview.Visible)
         End Using
     End Sub
 
