@@ -32,7 +32,6 @@ Public Class frmExternalDataEditor
         If data.linkedDataTable Is Nothing Then data.linkedDataTable = New DataTable("Data")
         If data.linkedDataTable.Columns.Count = 0 Then data.linkedDataTable.Columns.Add("Field1")
         mData = data
-        AddHandler data.linkedDataTable.RowDeleted, Sub() data.linkedDataTable.AcceptChanges()
         DataGrid1.DataSource = data.linkedDataTable
     End Sub
 
