@@ -1,36 +1,50 @@
 Imports System.Data
+Imports System.Reflection
 
 Public Class DataSetTests
 
     ''' <summary>
-    ''' A shown main window's new label (the label stock dialog answered OK).
-    ''' </summary>
-    Private Shared Function newDocument(ByVal main As frmMidaDexMain) As frmMidaDexDocument
-        main.Show()
-        closeNext(DialogResult.OK)
-        main.miFileNew.PerformClick()
-        Return CType(main.ActiveMdiChild, frmMidaDexDocument)
-    End Function
-
-    ''' <summary>
     ''' Answers the next file dialog (a form on Mono) with path typed into its file name box, once
-    ''' its file list shows path's folder (it opens there): Mono's folder reader thread fails when
-    ''' the dialog closes sooner.
+    ''' its folder reader thread is done (it fails when the dialog closes sooner).
     ''' </summary>
-    Private Shared Sub answerFileDialog(ByVal path As String)
-        Dim folder As String = Environment.CurrentDirectory
-        Environment.CurrentDirectory = IO.Path.GetDirectoryName(path)
+    Private Shared Sub answerFileDialogWhenListed(ByVal path As String)
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
         Dim timer As New Timer With {.Interval = 100}
+        Dim listed As Boolean = False
         AddHandler timer.Tick, Sub()
-                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(d) d.Modal AndAlso d.Controls.OfType(Of ListView)().Any(Function(v) v.Items.Count > 0))
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(d) d.Modal AndAlso d.Controls.OfType(Of ListView)().Any())
                                    If f Is Nothing Then Exit Sub
+                                   Dim view As ListView = f.Controls.OfType(Of ListView)().First()
+                                   Dim vfs As Object = view.GetType().GetField("vfs", flags).GetValue(view)
+                                   Dim reader As Threading.Thread = vfs.GetType().GetField("worker", flags).GetValue(vfs)
+                                   If reader Is Nothing OrElse reader.IsAlive Then Exit Sub
+                                   If Not listed Then listed = True : Exit Sub
                                    timer.Dispose()
-                                   Environment.CurrentDirectory = folder
                                    f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                   f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                                   CType(f.AcceptButton, Button).PerformClick()
                                End Sub
         timer.Start()
     End Sub
+
+    ''' <summary>
+    ''' Tools > Data Sets > Link External Data with path.
+    ''' </summary>
+    Private Shared Sub link(ByVal main As frmMidaDexMain, ByVal path As String)
+        answerFileDialogWhenListed(path)
+        main.miToolsDataSetsLinkExternalData.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' The label as drawn for the document's current label number (PNG bytes).
+    ''' </summary>
+    Private Shared Function shown(ByVal doc As frmMidaDexDocument) As String
+        Dim label As LabelComponent = doc.DesignSpace1.LabelComponent1
+        Using bmp As New Bitmap(400, 200), g As Graphics = Graphics.FromImage(bmp), png As New IO.MemoryStream()
+            label.DDCanvas1.drawLabel(g, 96, label.currentRecord)
+            bmp.Save(png, Imaging.ImageFormat.Png)
+            Return Convert.ToBase64String(png.ToArray())
+        End Using
+    End Function
 
     Private Shared Function csvFile(ByVal text As String) As String
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
@@ -68,8 +82,7 @@ Public Class DataSetTests
         Using main = newMainWindow()
             Dim doc = newDocument(main)
             Dim label = doc.DesignSpace1.LabelComponent1
-            answerFileDialog(path)
-            main.miToolsDataSetsLinkExternalData.PerformClick()
+            link(main, path)
             Assert.Equal(LinkedData.ExternalDataTypes.TextFile, label.ExternalDataSet(1).ExternalDataType)
             Assert.Equal(3, label.labelCount)
             Assert.Equal("Bob, Jr. 2", label.replaceFields("[Name] [Code]", 2))
@@ -94,8 +107,7 @@ Public Class DataSetTests
         Using main = newMainWindow()
             Dim doc = newDocument(main)
             Dim data As LinkedData
-            answerFileDialog(path)
-            main.miToolsDataSetsLinkExternalData.PerformClick()
+            link(main, path)
             closeNext(DialogResult.No)
             main.miToolsDataSetsCreateExternalData.PerformClick()
             Dim editor = main.MdiChildren.OfType(Of frmExternalDataEditor)().Single()
@@ -147,6 +159,73 @@ Public Class DataSetTests
         Assert.Null(opened.LabelComponent1.ExternalDataSet)
         IO.File.Delete(file)
         IO.File.Delete(csv)
+    End Sub
+
+    ''' <summary>
+    ''' Text and barcode items draw the current label number's values: [Name] on label 2 draws as
+    ''' the text Bob, [Code] as the barcode B2.
+    ''' </summary>
+    <Fact>
+    Public Sub ItemsShowTheValuesOfTheCurrentLabelNumber()
+        Dim path As String = csvFile("Name,Code" & vbLf & "Ann,A1" & vbLf & "Bob,B2" & vbLf)
+        Using main = newMainWindow()
+            Dim doc = newDocument(main)
+            link(main, path)
+            main.miEditAddItemText.PerformClick()
+            closeWhile(Of FreeForm.frmFreeStartup)(Sub() main.miEditAddItemBarcode.PerformClick())
+            Dim items = doc.DesignSpace1.LabelComponent1.DDCanvas1.containedDDComponents.Cast(Of DDComponent)().Select(Function(c) c.Item).ToList()
+            Dim text = CType(items(0), DDText), barcode = CType(items(1), DDBarcode)
+            text.Text = "[Name]"
+            barcode.Barcode1.DataToEncode = "[Code]"
+            doc.nudCurrentLabelNumber.Value = 2
+            Dim label2 As String = shown(doc)
+            doc.nudCurrentLabelNumber.Value = 1
+            Assert.NotEqual(label2, shown(doc))
+            text.Text = "Bob"
+            barcode.Barcode1.DataToEncode = "B2"
+            Assert.Equal(label2, shown(doc))
+            doc.DesignSpace1.isChanged = False
+        End Using
+        IO.File.Delete(path)
+    End Sub
+
+    ''' <summary>
+    ''' The stand-alone editor (no label open) edits columns (a name in use is refused with a
+    ''' message) and saves a CSV file that links back.
+    ''' </summary>
+    <Fact>
+    Public Sub StandAloneEditorSavesCsvThatLinksBack()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
+        Using main = newMainWindow()
+            main.miToolsDataSetsCreateExternalData.PerformClick()
+            Dim editor = main.MdiChildren.OfType(Of frmExternalDataEditor)().Single()
+            Dim table As DataTable = editor.Data.linkedDataTable
+            For Each name As String In {"Name", "Note", "Gone"}
+                editor.txtColumnName.Text = name
+                editor.btnAddColumn.PerformClick()
+            Next
+            table.Rows.Add("x", "Ann, Jr.", "say ""hi""", "y")
+            editor.DataGrid1.CurrentCell = New DataGridCell(0, 3)
+            editor.btnRemoveColumn.PerformClick()
+            editor.DataGrid1.CurrentCell = New DataGridCell(0, 0)
+            editor.btnRemoveColumn.PerformClick()
+            Dim warned As String = ""
+            answerNext(Sub(f)
+                           warned = f.Text
+                           f.Close()
+                       End Sub)
+            editor.DataGrid1.CurrentCell = New DataGridCell(0, 1)
+            editor.txtColumnName.Text = "Name"
+            editor.btnRenameColumn.PerformClick()
+            Assert.Equal(editor.Text, warned)
+            answerFileDialogWhenListed(path)
+            editor.btnSaveAs.PerformClick()
+            editor.Close()
+        End Using
+        Dim linked As New LinkedData(path)
+        Assert.Equal({"Name", "Note"}, linked.linkedDataTable.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
+        Assert.Equal(New Object() {"Ann, Jr.", "say ""hi"""}, linked.linkedDataTable.Rows(0).ItemArray)
+        IO.File.Delete(path)
     End Sub
 
 End Class

@@ -46,21 +46,22 @@ Public Class frmExternalDataEditor
     End Sub
 
     Private Sub columnButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAddColumn.Click, btnRenameColumn.Click, btnRemoveColumn.Click
+        Dim column As Integer = DataGrid1.CurrentCell.ColumnNumber
+        DataGrid1.DataSource = Nothing
         Try
             With mData.linkedDataTable.Columns
                 If sender Is btnAddColumn Then
                     .Add(txtColumnName.Text)
                 ElseIf sender Is btnRenameColumn Then
-                    .Item(DataGrid1.CurrentCell.ColumnNumber).ColumnName = txtColumnName.Text
+                    .Item(column).ColumnName = txtColumnName.Text
                 Else
-                    .RemoveAt(DataGrid1.CurrentCell.ColumnNumber)
+                    .RemoveAt(column)
                 End If
             End With
-            DataGrid1.DataSource = Nothing
-            DataGrid1.DataSource = mData.linkedDataTable
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
+        DataGrid1.DataSource = mData.linkedDataTable
     End Sub
 
     ''' <summary>
