@@ -320,7 +320,7 @@ errorOut:
             Me.Cursor = Cursors.WaitCursor
             CType(Me.ActiveMdiChild, frmMidaDexDocument).DesignSpace1.LabelComponent1.ExternalDataSet.refreshAllLinkedData()
             CType(Me.ActiveMdiChild, frmMidaDexDocument).updateLabelControls()
-            Me.ActiveMdiChild.Refresh()
+            CType(Me.ActiveMdiChild, frmMidaDexDocument).DesignSpace1.LabelComponent1.DDCanvas1.Invalidate()
             Me.Cursor = Cursors.Default
 
             Exit Sub
