@@ -1,36 +1,12 @@
 Imports System.Data
-Imports System.Reflection
 
 Public Class DataSetTests
-
-    ''' <summary>
-    ''' Answers the next file dialog (a form on Mono) with path typed into its file name box, once
-    ''' its folder reader thread is done (it fails when the dialog closes sooner).
-    ''' </summary>
-    Private Shared Sub answerFileDialogWhenListed(ByVal path As String)
-        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
-        Dim timer As New Timer With {.Interval = 100}
-        Dim listed As Boolean = False
-        AddHandler timer.Tick, Sub()
-                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(d) d.Modal AndAlso d.Controls.OfType(Of ListView)().Any())
-                                   If f Is Nothing Then Exit Sub
-                                   Dim view As ListView = f.Controls.OfType(Of ListView)().First()
-                                   Dim vfs As Object = view.GetType().GetField("vfs", flags).GetValue(view)
-                                   Dim reader As Threading.Thread = vfs.GetType().GetField("worker", flags).GetValue(vfs)
-                                   If reader Is Nothing OrElse reader.IsAlive Then Exit Sub
-                                   If Not listed Then listed = True : Exit Sub
-                                   timer.Dispose()
-                                   f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                   CType(f.AcceptButton, Button).PerformClick()
-                               End Sub
-        timer.Start()
-    End Sub
 
     ''' <summary>
     ''' Tools > Data Sets > Link External Data with path.
     ''' </summary>
     Private Shared Sub link(ByVal main As frmMidaDexMain, ByVal path As String)
-        answerFileDialogWhenListed(path)
+        answerFileDialog(path)
         main.miToolsDataSetsLinkExternalData.PerformClick()
     End Sub
 
@@ -55,7 +31,7 @@ Public Class DataSetTests
     <Fact>
     Public Sub CreateDataSetOpensEditorOnFirstEntryAndRowsSetLabelCount()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             Dim label = doc.DesignSpace1.LabelComponent1
             main.miToolsDataSetsCreateExternalData.PerformClick()
             Dim editor = main.MdiChildren.OfType(Of frmExternalDataEditor)().Single()
@@ -80,7 +56,7 @@ Public Class DataSetTests
     Public Sub LinkedCsvShowsRefreshAndSyncRereadsIt()
         Dim path As String = csvFile("Name,Code" & vbLf & "Ann,1" & vbLf & """Bob, Jr."",2" & vbLf & "Cid,3" & vbLf)
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             Dim label = doc.DesignSpace1.LabelComponent1
             link(main, path)
             Assert.Equal(LinkedData.ExternalDataTypes.TextFile, label.ExternalDataSet(1).ExternalDataType)
@@ -105,7 +81,7 @@ Public Class DataSetTests
     Public Sub CreateOnLinkedSetOpensReadOnlyOrEmbedsIt()
         Dim path As String = csvFile("Name" & vbLf & "Ann" & vbLf & "Bob" & vbLf)
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             Dim data As LinkedData
             link(main, path)
             closeNext(DialogResult.No)
@@ -169,7 +145,7 @@ Public Class DataSetTests
     Public Sub ItemsShowTheValuesOfTheCurrentLabelNumber()
         Dim path As String = csvFile("Name,Code" & vbLf & "Ann,A1" & vbLf & "Bob,B2" & vbLf)
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             link(main, path)
             main.miEditAddItemText.PerformClick()
             closeWhile(Of FreeForm.frmFreeStartup)(Sub() main.miEditAddItemBarcode.PerformClick())
@@ -218,7 +194,7 @@ Public Class DataSetTests
             editor.txtColumnName.Text = "Name"
             editor.btnRenameColumn.PerformClick()
             Assert.Equal(editor.Text, warned)
-            answerFileDialogWhenListed(path)
+            answerFileDialog(path)
             editor.btnSaveAs.PerformClick()
             editor.Close()
         End Using

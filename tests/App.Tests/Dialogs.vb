@@ -68,13 +68,27 @@ Public Module Dialogs
     End Sub
 
     ''' <summary>
-    ''' Answers the next file dialog as a person does: types path as the file name, presses OK.
+    ''' Answers the next file dialog (a form on Mono) as a person does: once its folder reader
+    ''' thread is done (the dialog fails when closed sooner), types path as the file name and
+    ''' presses OK.
     ''' </summary>
     Public Sub answerFileDialog(ByVal path As String)
-        answerNext(Sub(f)
-                       f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                       CType(f.AcceptButton, Button).PerformClick()
-                   End Sub)
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim timer As New Timer With {.Interval = 100}
+        Dim listed As Boolean = False
+        AddHandler timer.Tick, Sub()
+                                   Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(d) d.Modal AndAlso d.Controls.OfType(Of ListView)().Any())
+                                   If f Is Nothing Then Exit Sub
+                                   Dim view As ListView = f.Controls.OfType(Of ListView)().First()
+                                   Dim vfs As Object = view.GetType().GetField("vfs", flags).GetValue(view)
+                                   Dim reader As Threading.Thread = vfs.GetType().GetField("worker", flags).GetValue(vfs)
+                                   If reader Is Nothing OrElse reader.IsAlive Then Exit Sub
+                                   If Not listed Then listed = True : Exit Sub
+                                   timer.Dispose()
+                                   f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                   CType(f.AcceptButton, Button).PerformClick()
+                               End Sub
+        timer.Start()
     End Sub
 
     ''' <summary>

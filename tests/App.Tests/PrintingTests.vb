@@ -37,7 +37,7 @@ Public Class PrintingTests
     <Fact>
     Public Sub LabelsFillTheStockCellByCellThenANewPage()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             With doc.DesignSpace1.LabelComponent1
                 With .PrintingLayout.LabelStockDefinition
                     .PageWidth = 4 : .PageHeight = 3 : .LabelWidth = 1 : .LabelHeight = 0.5F : .Columns = 2 : .Rows = 3
@@ -76,7 +76,7 @@ Public Class PrintingTests
     <Fact>
     Public Sub WithoutDataOneLabelIsPrinted()
         Using main = newMainWindow()
-            Dim pages = printPages(newDocument(main))
+            Dim pages = printPages(newLabel(main))
             Assert.Equal(1, pages.Count)
             Assert.True(isLabelAt(pages(0), 0.2F, 0.55F))
             Assert.False(isLabelAt(pages(0), 4.4F, 0.55F))
@@ -86,10 +86,7 @@ Public Class PrintingTests
     <Fact>
     Public Sub ConfiguredOffsetsShiftTheNextPrint()
         Using main = newMainWindow()
-            ' The start-up document, left hidden without a label when the wizard is cancelled,
-            ' would stop the reload of the offsets (main window: DesignSpace1 is Nothing).
-            main.MdiChildren(0).Dispose()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             doc.DesignSpace1.units = PropertyPage.supportedUnits.centimeter
             Assert.True(isLabelAt(printPages(doc)(0), 0.2F, 0.55F))
             Dim chosen As String = ""
@@ -112,7 +109,7 @@ Public Class PrintingTests
     <Fact>
     Public Sub PreviewIsAMaximizedChildThatTheCloseButtonCloses()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             main.miFilePrintPreview.PerformClick()
             Dim preview = Assert.IsType(Of PrintPreviewDialog)(main.ActiveMdiChild)
             Assert.Equal(FormWindowState.Maximized, preview.WindowState)
@@ -126,7 +123,7 @@ Public Class PrintingTests
     <Fact>
     Public Sub PrintCommandsNeedARunningScheduler()
         Using main = newMainWindow()
-            Dim doc = newDocument(main)
+            Dim doc = newLabel(main)
             Assert.True(PrinterSettings.InstalledPrinters.Count > 0)
             ' A server address where no scheduler answers.
             Environment.SetEnvironmentVariable("CUPS_SERVER", "localhost:1")
