@@ -315,7 +315,6 @@ errorOut:
             On Error GoTo errorOut
             If Me.ActiveMdiChild Is Nothing Then Exit Sub
             If TypeOf (Me.ActiveMdiChild) Is frmMidaDexDocument = False Then Exit Sub
-            If CType(Me.ActiveMdiChild, frmMidaDexDocument).DesignSpace1.LabelComponent1.ExternalDataSet Is Nothing Then Exit Sub
             ' The wait cursor covers the refresh of every linked source in the active document.
             Me.Cursor = Cursors.WaitCursor
             CType(Me.ActiveMdiChild, frmMidaDexDocument).DesignSpace1.LabelComponent1.ExternalDataSet.refreshAllLinkedData()

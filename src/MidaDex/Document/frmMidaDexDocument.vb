@@ -133,6 +133,7 @@ Public Class frmMidaDexDocument
 
     Private Sub spawnedForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
         spawnedForms.Remove(CType(sender, Form))
+        Me.Activate()
         If DesignSpace1 Is Nothing OrElse Not TypeOf sender Is frmExternalDataEditor Then Exit Sub
         With DesignSpace1.LabelComponent1
             If .ExternalDataSet Is Nothing Then .ExternalDataSet = New LinkedDataSet()
@@ -153,9 +154,15 @@ Public Class frmMidaDexDocument
     Private Sub frmMidaDexDocument_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If mainWindow Is Nothing Then Exit Sub
         AddHandler MdiParent.Layout, AddressOf dropMaximizedMenuCopy
-        For Each item As MenuItem In mainWindow.MainMenu1.MenuItems
+        watchMenus(mainWindow.MainMenu1)
+    End Sub
+
+    Private Shared Sub watchMenus(ByVal menu As Menu)
+        For Each item As MenuItem In menu.MenuItems
+            If item.MenuItems.Count = 0 Then Continue For
             RemoveHandler item.Popup, AddressOf copyMenuState
             AddHandler item.Popup, AddressOf copyMenuState
+            watchMenus(item)
         Next
     End Sub
 
@@ -171,14 +178,23 @@ Public Class frmMidaDexDocument
     End Sub
 
     ''' <summary>
-    ''' When a menu of that copy opens, its items take the texts, checks and enabled and visible
-    ''' states that the main window has set on its own menu.
+    ''' When a menu or submenu of that copy opens, its items take the texts, checks and enabled
+    ''' and visible states that the main window has set on its own menu.
     ''' </summary>
     Private Shared Sub copyMenuState(ByVal sender As Object, ByVal e As EventArgs)
         Dim shown As MenuItem = CType(sender, MenuItem)
         Dim main As frmMidaDexMain = TryCast(shown.GetMainMenu()?.GetForm(), frmMidaDexMain)
         If main Is Nothing Then Exit Sub
-        Dim original As MenuItem = main.MainMenu1.MenuItems.Cast(Of MenuItem)().FirstOrDefault(Function(m) m.Text = shown.Text)
+        Dim path As New Stack(Of Integer)
+        Dim top As MenuItem = shown
+        Do While TypeOf top.Parent Is MenuItem
+            path.Push(top.Index)
+            top = CType(top.Parent, MenuItem)
+        Loop
+        Dim original As MenuItem = main.MainMenu1.MenuItems.Cast(Of MenuItem)().FirstOrDefault(Function(m) m.Text = top.Text)
+        For Each index As Integer In path
+            original = original?.MenuItems(index)
+        Next
         If original IsNot Nothing AndAlso original IsNot shown Then copyMenuState(original, shown)
     End Sub
 

@@ -36,7 +36,10 @@ Public Class PrintingLayout
         Dim preview As New PrintPreviewDialog With {.Document = makeDocument(), .MdiParent = main, .WindowState = FormWindowState.Maximized}
         AddHandler preview.Activated, Sub() main.UpdateMainMenuItemsAndToolBarButtons()
         AddHandler preview.Deactivate, Sub() main.butClosePreview.Visible = False
-        AddHandler preview.FormClosed, Sub() main.butClosePreview.Visible = False
+        AddHandler preview.FormClosed, Sub()
+                                           main.butClosePreview.Visible = False
+                                           LabelComponent.DesignSpace.ParentForm.Activate()
+                                       End Sub
         preview.Show()
     End Sub
 
