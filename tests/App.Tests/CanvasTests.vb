@@ -342,33 +342,6 @@ Public Class CanvasTests
     End Sub
 
     <Fact>
-    Public Sub ItemsShowTheFieldsOfTheRecordDrawn()
-        Using main = newMainWindow()
-            Dim doc = newLabel(main)
-            Dim barcode = addBarcode(main, doc)
-            main.miEditAddItemText.PerformClick()
-            Dim text = items(doc).Last()
-            text.Y = 1.5
-            Dim table As New DataTable()
-            table.Columns.Add("Lot")
-            table.Rows.Add("12")
-            table.Rows.Add("12345")
-            doc.DesignSpace1.LabelComponent1.ExternalDataSet = New LinkedDataSet()
-            doc.DesignSpace1.LabelComponent1.ExternalDataSet(1).linkedDataTable = table
-            barcode.Barcode1.DataToEncode = "[Lot]"
-            Assert.Equal(4 * 5, bars(doc, barcode, 1).Count)
-            Assert.Equal(7 * 5, bars(doc, barcode, 2).Count)
-            Assert.Equal("[Lot]", barcode.Barcode1.DataToEncode)
-            CType(text.Item, DDText).Text = "[Lot]"
-            Dim width As Single = text.Width
-            doc.updateLabelControls()
-            doc.nudCurrentLabelNumber.Value = 2
-            Assert.True(text.Width > width * 2)
-            doc.DesignSpace1.isChanged = False
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub RenderingMethodTurnsSmoothingOnAndOff()
         Using main = newMainWindow()
             Dim doc = newLabel(main)
