@@ -85,4 +85,21 @@ Public Class DocumentTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub WindowCommandsLayOutTheDocumentsAndTheNextActiveOneShowsTheRibbonControls()
+        Using main = newMainWindow()
+            Dim docs = {newLabel(main), newLabel(main), newLabel(main)}
+            main.miWindowCascade.PerformClick()
+            Assert.True(docs.All(Function(d) d.WindowState = FormWindowState.Normal))
+            main.miWindowTileVertically.PerformClick()
+            Assert.Equal(1, docs.Select(Function(d) d.Top).Distinct().Count())
+            Assert.Equal(3, docs.Select(Function(d) d.Left).Distinct().Count())
+            main.ActiveMdiChild.WindowState = FormWindowState.Maximized
+            Dim closing = main.ActiveMdiChild
+            main.activeDocument_Close.PerformClick()
+            Assert.NotSame(closing, main.ActiveMdiChild)
+            Assert.True(main.Ribbon1.Controls.Contains(main.activeDocumentLabelNumber_NumericUpDown))
+        End Using
+    End Sub
+
 End Class

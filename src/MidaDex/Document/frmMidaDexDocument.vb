@@ -99,8 +99,15 @@ Public Class frmMidaDexDocument
         If mainWindow.Ribbon1.Visible AndAlso Me.WindowState = FormWindowState.Maximized AndAlso mainWindow.ActiveMdiChild Is Me Then
             mainWindow.addLabelNumberControls(Me)
         Else
-            mainWindow.hideLabelNumberControls()
+            hideRibbonLabelControls()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The ribbon's label number controls belong to the active document: no other takes them away.
+    ''' </summary>
+    Private Sub hideRibbonLabelControls()
+        If mainWindow.ActiveMdiChild Is Me OrElse Not TypeOf mainWindow.ActiveMdiChild Is frmMidaDexDocument Then mainWindow.hideLabelNumberControls()
     End Sub
 
     ''' <summary>
@@ -199,6 +206,12 @@ Public Class frmMidaDexDocument
     End Sub
 
     Private Shared Sub copyMenuState(ByVal original As MenuItem, ByVal shown As MenuItem)
+        If original.MdiList Then
+            ' Both window lists are made anew from the open documents, so that the two match.
+            Dim populate As Reflection.MethodInfo = GetType(MenuItem).GetMethod("PopulateWindowMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            populate.Invoke(original, Nothing)
+            populate.Invoke(shown, Nothing)
+        End If
         For i As Integer = 0 To Math.Min(original.MenuItems.Count, shown.MenuItems.Count) - 1
             With shown.MenuItems(i)
                 .Text = original.MenuItems(i).Text
@@ -234,7 +247,7 @@ Public Class frmMidaDexDocument
     Private Sub frmMidaDexDocument_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         If mainWindow Is Nothing Then Exit Sub
         RemoveHandler MdiParent.Layout, AddressOf dropMaximizedMenuCopy
-        mainWindow.hideLabelNumberControls()
+        hideRibbonLabelControls()
     End Sub
 
 End Class
