@@ -9,4 +9,5 @@ if [ -z "${DISPLAY:-}" ]; then
     openbox >/dev/null 2>&1 &
     echo "Started Xvfb on DISPLAY=$DISPLAY (window manager: openbox)"
 fi
+mkdir -p "$HOME/Desktop"  # the debug log goes to the desktop folder, which Windows always has
 exec mono src/bin/Debug/net48/MidaDexLabelDesigner.exe "$@"

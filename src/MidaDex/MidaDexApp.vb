@@ -122,7 +122,9 @@ Public Module MidaDexApp
                     Return spooler.Status = System.ServiceProcess.ServiceControllerStatus.Running
                 End Using
             End If
-            Dim info As New ProcessStartInfo("lpstat", "-r") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+            Dim info As New ProcessStartInfo("lpstat", "-r")
+            info.UseShellExecute = False
+            info.RedirectStandardOutput = True
             Using lpstat As Process = Process.Start(info)
                 Dim answer As String = lpstat.StandardOutput.ReadToEnd()
                 lpstat.WaitForExit()

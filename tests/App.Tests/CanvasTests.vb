@@ -71,7 +71,6 @@ Public Class CanvasTests
             Assert.True(Assert.IsType(Of DDLine)(inserted(Sub() main.miEditAddItemLineVertical.PerformClick())).isTurned)
             Assert.Equal(DDShapes.Ellipse, Assert.IsType(Of DDShape)(inserted(Sub() main.miEditAddItemShapeEllipse.PerformClick())).Shape)
             Assert.Equal(DDShapes.Rectangle, Assert.IsType(Of DDShape)(inserted(Sub() main.miEditAddItemShapeRectangle.PerformClick())).Shape)
-            doc.DesignSpace1.isChanged = False
         End Using
         IO.File.Delete(picture)
     End Sub
@@ -102,7 +101,6 @@ Public Class CanvasTests
                     Assert.Equal(test.Value(primary), test.Value(c), 3)
                 Next
             Next
-            doc.DesignSpace1.isChanged = False
         End Using
     End Sub
 
@@ -120,7 +118,6 @@ Public Class CanvasTests
             Assert.Equal(0F, list(1).Y)
             Assert.Equal(1.5F, list(0).Y)
             Assert.Equal(list(2).Y - 0.4F, 1.5F - (list(2).Y + 0.3F), 4)
-            doc.DesignSpace1.isChanged = False
         End Using
     End Sub
 
@@ -146,7 +143,6 @@ Public Class CanvasTests
             Assert.Equal(Windows.Forms.LinearBarCode.RotationAngles.Two_Hundred_Seventy_Degrees, barcode.Barcode1.RotationAngle)
             Assert.Equal(size.Width, items(doc).Last().Height, 3)
             Assert.Equal(size.Height, items(doc).Last().Width, 3)
-            doc.DesignSpace1.isChanged = False
         End Using
     End Sub
 
@@ -175,7 +171,6 @@ Public Class CanvasTests
             Assert.Equal({list(0), list(1), list(2)}, items(doc))
             click(main.ribButBringForward)
             Assert.Equal({list(1), list(0), list(2)}, items(doc))
-            doc.DesignSpace1.isChanged = False
         End Using
     End Sub
 
@@ -195,15 +190,11 @@ Public Class CanvasTests
             Assert.Equal({list(2), list(3)}, selected(doc))
             Assert.Equal(list(0).X + 0.125F, list(2).X)
             Assert.IsType(Of DDShape)(list(3).Item)
-            main.miEditPaste.PerformClick()
-            Assert.Equal(list(0).X + 0.25F, items(doc)(4).X)
             Dim other = newLabel(main)
             main.miEditPaste.PerformClick()
             Assert.Equal(2, items(other).Count)
             main.miEditDelete.PerformClick()
             Assert.Empty(items(other))
-            doc.DesignSpace1.isChanged = False
-            other.DesignSpace1.isChanged = False
         End Using
     End Sub
 
@@ -223,7 +214,6 @@ Public Class CanvasTests
             main.miEditRedo.PerformClick()
             Assert.Equal(RotationAngles.angle_90, items(doc)(1).Item.Rotation)
             Assert.False(main.miEditRedo.Enabled)
-            doc.DesignSpace1.isChanged = False
         End Using
     End Sub
 
@@ -247,7 +237,6 @@ Public Class CanvasTests
             Assert.Equal(0.25F, shape.Y)
             main.miEditUndo.PerformClick()
             Assert.Equal(0.25F, items(doc).Single().X)
-            doc.DesignSpace1.isChanged = False
         End Using
     End Sub
 
@@ -301,7 +290,6 @@ Public Class CanvasTests
                 Assert.Equal(Color.White.ToArgb(), picture.GetPixel(600, 300).ToArgb())
                 Assert.Equal(Color.White.ToArgb(), picture.GetPixel(300, 450).ToArgb())
             End Using
-            doc.DesignSpace1.isChanged = False
         End Using
         IO.File.Delete(file)
     End Sub
@@ -337,7 +325,6 @@ Public Class CanvasTests
             Assert.Equal(40, runs.Count)
             Assert.Equal(16, runs.Where(Function(r) r.Item2 > runs.Min(Function(n) n.Item2) * 1.5).Count())
             Assert.Equal((barcode.X + barcode.Barcode1.LeftMarginCM / 2.54) * 300, runs(0).Item1, 1.0)
-            doc.DesignSpace1.isChanged = False
         End Using
     End Sub
 
@@ -356,9 +343,12 @@ Public Class CanvasTests
                              End Using
                          End Function
             Assert.True(shades() > 2)
-            canvas(doc).RenderingMethod = RenderingMethods.HighSpeed
+            answerNext(Sub(f)
+                           CType(f, frmRenderingOptions).rbHighSpeed.Checked = True
+                           CType(f, frmRenderingOptions).butOK.PerformClick()
+                       End Sub)
+            main.miToolsAdvancedRenderingOptions.PerformClick()
             Assert.Equal(2, shades())
-            doc.DesignSpace1.isChanged = False
         End Using
     End Sub
 

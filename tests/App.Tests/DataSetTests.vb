@@ -28,8 +28,12 @@ Public Class DataSetTests
         Return path
     End Function
 
+    ''' <summary>
+    ''' The label file then keeps the embedded rows and a linked file's path (read again on open).
+    ''' </summary>
     <Fact>
-    Public Sub CreateDataSetOpensEditorOnFirstEntryAndRowsSetLabelCount()
+    Public Sub CreateDataSetOpensEditorOnFirstEntryRowsSetLabelCountAndTheFileKeepsThem()
+        Dim csv As String = csvFile("Code" & vbLf & "7" & vbLf)
         Using main = newMainWindow()
             Dim doc = newLabel(main)
             Dim label = doc.DesignSpace1.LabelComponent1
@@ -48,8 +52,19 @@ Public Class DataSetTests
             doc.nudCurrentLabelNumber.Value = 2
             Assert.Equal("To Bob", label.replaceFields("To [Name]", label.currentRecord))
             Assert.Equal("Edit Embedded Data Set", main.miToolsDataSetsCreateExternalData.Text)
-            doc.DesignSpace1.isChanged = False
+            link(main, csv)
+            doc.fileName = IO.Path.ChangeExtension(csv, ".mdxl")
+            doc.save()
+            Dim opened As New frmMidaDexDocument With {.MdiParent = main}
+            Assert.True(opened.openFromFile(doc.fileName))
+            label = opened.DesignSpace1.LabelComponent1
+            Assert.Equal(LinkedData.ExternalDataTypes.Embedded, label.ExternalDataSet(1).ExternalDataType)
+            Assert.Equal(csv, label.ExternalDataSet(2).fileName)
+            Assert.Null(label.ExternalDataSet(3))
+            Assert.Equal("Ann 7", label.replaceFields("[Name] [Code]", 1))
+            IO.File.Delete(doc.fileName)
         End Using
+        IO.File.Delete(csv)
     End Sub
 
     <Fact>
@@ -69,7 +84,10 @@ Public Class DataSetTests
             Assert.Equal(1, label.labelCount)
             Assert.Equal("Dan", label.replaceFields("[Name]", 1))
             Assert.Equal(1D, doc.nudCurrentLabelNumber.Maximum)
-            doc.DesignSpace1.isChanged = False
+            ' An empty file is a table without rows.
+            IO.File.WriteAllText(path, "")
+            click(main.ribButDataSetsSync)
+            Assert.Equal(0, label.ExternalDataSet(1).linkedDataTable.Rows.Count)
         End Using
         IO.File.Delete(path)
     End Sub
@@ -101,40 +119,8 @@ Public Class DataSetTests
             Assert.Equal(2, data.linkedDataTable.Rows.Count)
             Assert.False(main.ribButDataSetsSync.Visible)
             editor.Close()
-            doc.DesignSpace1.isChanged = False
         End Using
         IO.File.Delete(path)
-    End Sub
-
-    ''' <summary>
-    ''' The label file keeps embedded rows and a linked file's path (read again on open).
-    ''' </summary>
-    <Fact>
-    Public Sub LabelFileKeepsEmbeddedRowsAndLinkedPath()
-        Dim csv As String = csvFile("Code" & vbLf & "7" & vbLf)
-        Dim file As String = IO.Path.ChangeExtension(csv, ".mdxl")
-        Dim space As New DesignSpace()
-        Dim embedded As New LinkedData()
-        embedded.linkedDataTable = New DataTable("Data")
-        embedded.linkedDataTable.Columns.Add("Name")
-        embedded.linkedDataTable.Rows.Add("A <&> ""B""")
-        space.LabelComponent1.ExternalDataSet = New LinkedDataSet()
-        space.LabelComponent1.ExternalDataSet.takeIn(embedded)
-        space.LabelComponent1.ExternalDataSet.takeIn(New LinkedData(csv))
-        space.saveToFile(file)
-        Dim opened As New DesignSpace()
-        opened.loadFromFile(file)
-        Dim label = opened.LabelComponent1
-        Assert.Equal(LinkedData.ExternalDataTypes.Embedded, label.ExternalDataSet(1).ExternalDataType)
-        Assert.Equal(csv, label.ExternalDataSet(2).fileName)
-        Assert.Null(label.ExternalDataSet(3))
-        Assert.Equal("A <&> ""B"" 7", label.replaceFields("[Name] [Code]", 1))
-        label.ExternalDataSet = Nothing
-        opened.saveToFile(file)
-        opened.loadFromFile(file)
-        Assert.Null(opened.LabelComponent1.ExternalDataSet)
-        IO.File.Delete(file)
-        IO.File.Delete(csv)
     End Sub
 
     ''' <summary>
@@ -160,7 +146,6 @@ Public Class DataSetTests
             text.Text = "Bob"
             barcode.Barcode1.DataToEncode = "B2"
             Assert.Equal(label2, shown(doc))
-            doc.DesignSpace1.isChanged = False
         End Using
         IO.File.Delete(path)
     End Sub

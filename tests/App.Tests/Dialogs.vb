@@ -53,19 +53,23 @@ Public Module Dialogs
     End Function
 
     ''' <summary>
-    ''' Runs action and closes each form of type T that shows meanwhile (none may show).
+    ''' Runs action and closes each form of type T that shows meanwhile (none may show); returns
+    ''' how many there were.
     ''' </summary>
-    Public Sub closeWhile(Of T As Form)(ByVal action As Action)
+    Public Function closeWhile(Of T As Form)(ByVal action As Action) As Integer
+        Dim closed As New List(Of T)
         Using timer As New Timer With {.Interval = 100}
             AddHandler timer.Tick, Sub()
-                                       For Each f As T In Application.OpenForms.OfType(Of T)().ToList()
+                                       For Each f As T In Application.OpenForms.OfType(Of T)().Except(closed).ToList()
+                                           closed.Add(f)
                                            f.Close()
                                        Next
                                    End Sub
             timer.Start()
             action()
         End Using
-    End Sub
+        Return closed.Count
+    End Function
 
     ''' <summary>
     ''' Answers the next file dialog (a form on Mono) as a person does: once its folder reader

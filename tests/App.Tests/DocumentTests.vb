@@ -16,7 +16,6 @@ Public Class DocumentTests
             Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "roundtrip.mdxl")
             doc.fileName = path
             doc.save()
-            Assert.False(doc.DesignSpace1.isChanged)
             Dim opened As New frmMidaDexDocument With {.MdiParent = main}
             Assert.True(opened.openFromFile(path))
             Assert.Equal("roundtrip.mdxl", opened.Text)

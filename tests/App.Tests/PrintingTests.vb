@@ -73,13 +73,25 @@ Public Class PrintingTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The number of jobs the PDF queue has had.
+    ''' </summary>
+    Private Shared Function queueJobs() As Integer
+        Dim info As New Diagnostics.ProcessStartInfo("lpstat", "-W all -o PDF") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using lpstat As Diagnostics.Process = Diagnostics.Process.Start(info)
+            Return lpstat.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length
+        End Using
+    End Function
+
     <Fact>
-    Public Sub WithoutDataOneLabelIsPrinted()
+    Public Sub FilePrintSendsTheLabelToThePrinter()
         Using main = newMainWindow()
-            Dim pages = printPages(newLabel(main))
-            Assert.Equal(1, pages.Count)
-            Assert.True(isLabelAt(pages(0), 0.2F, 0.55F))
-            Assert.False(isLabelAt(pages(0), 4.4F, 0.55F))
+            newLabel(main)
+            main.miEditAddItemText.PerformClick()
+            main.miEditAddItemShapeRectangle.PerformClick()
+            Dim jobs As Integer = queueJobs()
+            main.miFilePrint.PerformClick()
+            Assert.Equal(jobs + 1, queueJobs())
         End Using
     End Sub
 

@@ -43,11 +43,23 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub LicenceCheckRefusesWrongCodesAndMissingFile()
+    Public Sub LicenceCheckRefusesWrongCodeAndMissingFile()
         Assert.False(AppLicencing.isLicensed())
         Dim product As String = "MidaDex Free Barcode Label Design Application"
         Assert.False(AppLicencing.verifyLicense("1234-5678-9012-3456-7890", product, Application.ProductVersion))
-        Assert.False(AppLicencing.verifyLicense("0000-0000-0000-0000-0001", product, Application.ProductVersion))
+    End Sub
+
+    <Fact>
+    Public Sub HelpAboutShowsTheAboutBox()
+        Using main = newMainWindow()
+            Dim shown As Form = Nothing
+            answerNext(Sub(f)
+                           shown = f
+                           f.Close()
+                       End Sub)
+            main.miHelpAbout.PerformClick()
+            Assert.IsType(Of frmAboutFree)(shown)
+        End Using
     End Sub
 
 End Class

@@ -53,14 +53,13 @@ Public Class DDCanvas
 
     Private ReadOnly Property mainWindow() As frmMidaDexMain
         Get
-            Dim doc As Form = FindForm()
-            Return If(doc Is Nothing, Nothing, TryCast(doc.MdiParent, frmMidaDexMain))
+            Return CType(FindForm().MdiParent, frmMidaDexMain)
         End Get
     End Property
 
     Public ReadOnly Property isClipboardFull() As Boolean
         Get
-            Return mainWindow IsNot Nothing AndAlso mainWindow.globalxmlClipboard IsNot Nothing
+            Return mainWindow.globalxmlClipboard IsNot Nothing
         End Get
     End Property
 
@@ -125,7 +124,8 @@ Public Class DDCanvas
         Dim ppi As Single = screenPixelsPerInch
         drawLabel(e.Graphics, ppi, LabelComponent.currentRecord)
         If mShowGridLines Then
-            Dim gridStep As Single = If(units = supportedUnits.inch, 0.25F, 0.5F / 2.54F) * ppi
+            Dim gridStep As Single = 0.5F / 2.54F * ppi
+            If units = supportedUnits.inch Then gridStep = 0.25F * ppi
             Using pen As New Pen(Color.LightSteelBlue)
                 For x As Single = gridStep To Width Step gridStep
                     e.Graphics.DrawLine(pen, x, 0, x, Height)
@@ -136,7 +136,9 @@ Public Class DDCanvas
             End Using
         End If
         For Each c As DDComponent In selection
-            Using pen As New Pen(If(c Is selection(0), Color.Red, Color.Blue)) With {.DashStyle = DashStyle.Dash}
+            Using pen As New Pen(Color.Blue)
+                If c Is selection(0) Then pen.Color = Color.Red
+                pen.DashStyle = DashStyle.Dash
                 e.Graphics.DrawRectangle(pen, c.X * ppi - 1, c.Y * ppi - 1, c.Width * ppi + 2, c.Height * ppi + 2)
             End Using
         Next
@@ -152,7 +154,10 @@ Public Class DDCanvas
         MyBase.OnMouseDown(e)
         Dim ppi As Single = screenPixelsPerInch
         Dim pt As New PointF(e.X / ppi, e.Y / ppi)
-        Dim hit As DDComponent = items.LastOrDefault(Function(c) RectangleF.Inflate(c.Bounds, 3 / ppi, 3 / ppi).Contains(pt))
+        Dim hit As DDComponent = Nothing
+        For Each c As DDComponent In items
+            If RectangleF.Inflate(c.Bounds, 3 / ppi, 3 / ppi).Contains(pt) Then hit = c
+        Next
         If (ModifierKeys And Keys.Control) = Keys.Control Then
             If hit IsNot Nothing AndAlso Not selection.Remove(hit) Then selection.Add(hit)
         ElseIf hit Is Nothing Then
@@ -195,21 +200,29 @@ Public Class DDCanvas
 
 #Region "Changes"
     ''' <summary>
-    ''' Makes a change of the label: undo snapshot before, redraw and main window refresh after.
+    ''' Called before a change of the label: the undo snapshot. changed() follows the change.
     ''' </summary>
-    Friend Sub change(ByVal action As Action)
+    Friend Sub changing()
         LabelComponent.DesignSpace.saveUndoState()
-        action()
+    End Sub
+
+    ''' <summary>
+    ''' Called after a change of the label: redraw and main window refresh.
+    ''' </summary>
+    Friend Sub changed()
         Invalidate()
         LabelComponent.DesignSpace.refreshMainWindow()
     End Sub
 
     ''' <summary>
-    ''' A change of the selected items; nothing happens while none is selected.
+    ''' changing() before a change of the selected items; False (and no change) while none is
+    ''' selected.
     ''' </summary>
-    Private Sub changeSelected(ByVal action As Action)
-        If selection.Count > 0 Then change(action)
-    End Sub
+    Private Function changingSelected() As Boolean
+        If selection.Count = 0 Then Return False
+        changing()
+        Return True
+    End Function
 
     Private Sub selectionChanged()
         Invalidate()
@@ -217,27 +230,20 @@ Public Class DDCanvas
     End Sub
 
     ''' <summary>
-    ''' Puts an item on top of the label, read from node when one is given, else a little below
-    ''' and right of the last new one. A new item (flag) is a change of the label and becomes the
-    ''' selection.
+    ''' Puts an item on top of the label, read from node when one is given. A new item (flag) is a
+    ''' change of the label and becomes the selection.
     ''' </summary>
     Private Function addItem(ByVal item As DDItem, ByVal node As XmlNode, ByVal flag As Boolean) As DDComponent
         item.Canvas = Me
-        If node IsNot Nothing Then
-            item.readXml(node)
-        Else
-            item.X += 0.125F * (items.Count Mod 6)
-            item.Y += 0.125F * (items.Count Mod 6)
-        End If
-        Dim c As New DDComponent With {.DdSubComponent1 = item}
+        If node IsNot Nothing Then item.readXml(node)
+        Dim c As New DDComponent()
+        c.DdSubComponent1 = item
+        If flag Then changing()
+        items.Add(c)
         If flag Then
-            change(Sub()
-                       items.Add(c)
-                       selection.Clear()
-                       selection.Add(c)
-                   End Sub)
-        Else
-            items.Add(c)
+            selection.Clear()
+            selection.Add(c)
+            changed()
         End If
         Return c
     End Function
@@ -247,19 +253,16 @@ Public Class DDCanvas
     End Sub
 
     ''' <summary>
-    ''' Asks for a picture; it is kept in the label, at its own size or made to fit the label.
+    ''' Asks for a picture; it is kept in the label, at its own size.
     ''' </summary>
     Public Sub addImage()
-        Using dlg As New OpenFileDialog With {.Filter = DDImage.pictureFilter}
+        Using dlg As New OpenFileDialog()
+            dlg.Filter = DDImage.pictureFilter
             If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
-            Dim item As New DDImage With {.Picture = DDImage.loadPicture(dlg.FileName)}
-            With LabelComponent.PrintingLayout.LabelStockDefinition
-                Dim w As Single = item.Picture.Width / item.Picture.HorizontalResolution
-                Dim h As Single = item.Picture.Height / item.Picture.VerticalResolution
-                Dim k As Single = Math.Min(1, Math.Min((.LabelWidth - item.X) / w, (.LabelHeight - item.Y) / h))
-                item.W = w * k
-                item.H = h * k
-            End With
+            Dim item As New DDImage()
+            item.Picture = DDImage.loadPicture(dlg.FileName)
+            item.W = item.Picture.Width / item.Picture.HorizontalResolution
+            item.H = item.Picture.Height / item.Picture.VerticalResolution
             addItem(item, Nothing, True)
         End Using
     End Sub
@@ -272,14 +275,20 @@ Public Class DDCanvas
     ''' A diagonal line.
     ''' </summary>
     Public Sub addLine()
-        addItem(New DDLine With {.Diagonal = True, .W = 1, .H = 1}, Nothing, True)
+        Dim line As New DDLine()
+        line.Diagonal = True
+        line.W = 1
+        line.H = 1
+        addItem(line, Nothing, True)
     End Sub
 
     ''' <summary>
     ''' A straight line: angle_0 horizontal, angle_90 vertical.
     ''' </summary>
     Public Sub addLine(ByVal angle As RotationAngles)
-        addItem(New DDLine With {.Rotation = angle}, Nothing, True)
+        Dim line As New DDLine()
+        line.Rotation = angle
+        addItem(line, Nothing, True)
     End Sub
 
     ''' <summary>
@@ -287,7 +296,9 @@ Public Class DDCanvas
     ''' label by the user (undo, selection); False just places it.
     ''' </summary>
     Public Sub addShape(ByVal node As XmlNode, ByVal shape As DDShapes, ByVal flag As Boolean)
-        addItem(New DDShape With {.Shape = shape}, node, flag)
+        Dim item As New DDShape()
+        item.Shape = shape
+        addItem(item, node, flag)
     End Sub
 
     ''' <summary>
@@ -295,39 +306,50 @@ Public Class DDCanvas
     ''' angle_180 upside down.
     ''' </summary>
     Public Sub rotateSelected(ByVal angle As RotationAngles)
-        changeSelected(Sub()
-                           For Each c As DDComponent In selection
-                               Dim centre As New PointF(c.X + c.Width / 2, c.Y + c.Height / 2)
-                               c.Item.Rotation = CType((c.Item.Rotation + angle) Mod 4, RotationAngles)
-                               c.X = centre.X - c.Width / 2
-                               c.Y = centre.Y - c.Height / 2
-                           Next
-                       End Sub)
+        If Not changingSelected() Then Exit Sub
+        For Each c As DDComponent In selection
+            Dim centre As New PointF(c.X + c.Width / 2, c.Y + c.Height / 2)
+            c.Item.Rotation = CType((c.Item.Rotation + angle) Mod 4, RotationAngles)
+            c.X = centre.X - c.Width / 2
+            c.Y = centre.Y - c.Height / 2
+        Next
+        changed()
     End Sub
 
     Public Sub bringSelectedToFront()
-        changeSelected(Sub() items = items.Except(selection).Concat(items.Intersect(selection)).ToList())
+        If changingSelected() Then orderSelected(True) : changed()
     End Sub
 
     Public Sub sendSelectedToBack()
-        changeSelected(Sub() items = items.Intersect(selection).Concat(items.Except(selection)).ToList())
+        If changingSelected() Then orderSelected(False) : changed()
     End Sub
 
     Public Sub bringSelectedForeward()
-        changeSelected(Sub() stepOrder(1))
+        If changingSelected() Then stepOrder(1) : changed()
     End Sub
 
     Public Sub sendSelectedBackward()
-        changeSelected(Sub() stepOrder(-1))
+        If changingSelected() Then stepOrder(-1) : changed()
+    End Sub
+
+    ''' <summary>
+    ''' Puts the selected items, in their order, on top (front) or at the bottom.
+    ''' </summary>
+    Private Sub orderSelected(ByVal front As Boolean)
+        Dim moved As New List(Of DDComponent)
+        For Each c As DDComponent In items.ToArray()
+            If selection.Contains(c) Then items.Remove(c) : moved.Add(c)
+        Next
+        If front Then items.AddRange(moved) Else items.InsertRange(0, moved)
     End Sub
 
     ''' <summary>
     ''' Moves each selected item one place up (1) or down (-1) past an unselected neighbour.
     ''' </summary>
     Private Sub stepOrder(ByVal direction As Integer)
-        Dim order As IEnumerable(Of Integer) = Enumerable.Range(If(direction > 0, 0, 1), Math.Max(0, items.Count - 1))
-        If direction > 0 Then order = order.Reverse()
-        For Each i As Integer In order
+        Dim first As Integer = 1, last As Integer = items.Count - 1
+        If direction > 0 Then first = items.Count - 2 : last = 0
+        For i As Integer = first To last Step -direction
             Dim other As DDComponent = items(i + direction)
             If selection.Contains(items(i)) AndAlso Not selection.Contains(other) Then
                 items(i + direction) = items(i)
@@ -373,12 +395,12 @@ Public Class DDCanvas
     ''' 1 = right/bottom edges, -1 = that direction unchanged.
     ''' </summary>
     Private Sub align(ByVal primary As DDComponent, ByVal fx As Single, ByVal fy As Single)
-        changeSelected(Sub()
-                           For Each c As DDComponent In selection
-                               If fx >= 0 Then c.X = primary.X + fx * (primary.Width - c.Width)
-                               If fy >= 0 Then c.Y = primary.Y + fy * (primary.Height - c.Height)
-                           Next
-                       End Sub)
+        If Not changingSelected() Then Exit Sub
+        For Each c As DDComponent In selection
+            If fx >= 0 Then c.X = primary.X + fx * (primary.Width - c.Width)
+            If fy >= 0 Then c.Y = primary.Y + fy * (primary.Height - c.Height)
+        Next
+        changed()
     End Sub
 
     Public Sub spaceHorizontal()
@@ -394,18 +416,24 @@ Public Class DDCanvas
     ''' with equal gaps.
     ''' </summary>
     Private Sub space(ByVal horizontal As Boolean)
-        Dim pos As Func(Of DDComponent, Single) = Function(c) If(horizontal, c.X, c.Y)
-        Dim length As Func(Of DDComponent, Single) = Function(c) If(horizontal, c.Width, c.Height)
-        changeSelected(Sub()
-                           Dim sorted As List(Of DDComponent) = selection.OrderBy(Function(c) pos(c) + length(c) / 2).ToList()
-                           Dim first As DDComponent = sorted(0), last As DDComponent = sorted(sorted.Count - 1)
-                           Dim gap As Single = (pos(last) + length(last) - pos(first) - sorted.Sum(length)) / (sorted.Count - 1)
-                           Dim at As Single = pos(first)
-                           For Each c As DDComponent In sorted
-                               If horizontal Then c.X = at Else c.Y = at
-                               at += length(c) + gap
-                           Next
-                       End Sub)
+        If Not changingSelected() Then Exit Sub
+        Dim n As Integer = selection.Count
+        Dim starts(n - 1), lengths(n - 1), centres(n - 1), total As Single, order(n - 1) As Integer
+        For i As Integer = 0 To n - 1
+            Dim r As RectangleF = selection(i).Bounds
+            If horizontal Then starts(i) = r.X : lengths(i) = r.Width Else starts(i) = r.Y : lengths(i) = r.Height
+            centres(i) = starts(i) + lengths(i) / 2
+            total += lengths(i)
+            order(i) = i
+        Next
+        Array.Sort(centres, order)
+        Dim at As Single = starts(order(0))
+        Dim gap As Single = (starts(order(n - 1)) + lengths(order(n - 1)) - at - total) / (n - 1)
+        For Each i As Integer In order
+            If horizontal Then selection(i).X = at Else selection(i).Y = at
+            at += lengths(i) + gap
+        Next
+        changed()
     End Sub
 
     Public Sub selectAll()
@@ -420,39 +448,37 @@ Public Class DDCanvas
     Public Function copy() As XmlNode
         Dim doc As New XmlDocument()
         Dim list As XmlNode = doc.AppendChild(doc.CreateElement("Items"))
-        For Each c As DDComponent In items.Intersect(selection)
-            c.Item.writeXml(list)
+        For Each c As DDComponent In items
+            If selection.Contains(c) Then c.Item.writeXml(list)
         Next
-        If mainWindow IsNot Nothing Then mainWindow.globalxmlClipboard = list
+        mainWindow.globalxmlClipboard = list
         LabelComponent.DesignSpace.refreshMainWindow()
         Return list
     End Function
 
     ''' <summary>
-    ''' Adds the items of copy()'s XML (from any label) a little below and right of where they were
-    ''' (further on while an item is already there), and selects them.
+    ''' Adds the items of copy()'s XML (from any label) a little below and right of where they were,
+    ''' and selects them.
     ''' </summary>
     Public Sub paste(ByVal node As XmlNode)
-        change(Sub()
-                   Dim others As New List(Of DDComponent)(items)
-                   selection.Clear()
-                   For Each el As XmlNode In node.SelectNodes("Item")
-                       selection.Add(addItem(DDItem.fromXml(el), el, False))
-                   Next
-                   Do
-                       For Each c As DDComponent In selection
-                           c.X += 0.125F
-                           c.Y += 0.125F
-                       Next
-                   Loop While others.Any(Function(c) c.X = selection(0).X AndAlso c.Y = selection(0).Y)
-               End Sub)
+        changing()
+        selection.Clear()
+        For Each el As XmlNode In node.SelectNodes("Item")
+            Dim c As DDComponent = addItem(DDItem.fromXml(el), el, False)
+            c.X += 0.125F
+            c.Y += 0.125F
+            selection.Add(c)
+        Next
+        changed()
     End Sub
 
     Public Sub deleteSelected()
-        changeSelected(Sub()
-                           items.RemoveAll(AddressOf selection.Contains)
-                           selection.Clear()
-                       End Sub)
+        If Not changingSelected() Then Exit Sub
+        For Each c As DDComponent In selection
+            items.Remove(c)
+        Next
+        selection.Clear()
+        changed()
     End Sub
 #End Region
 
@@ -473,11 +499,9 @@ Public Class DDCanvas
     Public Sub readXml(ByVal parent As XmlElement)
         disposeItems()
         selection.Clear()
-        If parent("Items") IsNot Nothing Then
-            For Each el As XmlNode In parent("Items").SelectNodes("Item")
-                addItem(DDItem.fromXml(el), el, False)
-            Next
-        End If
+        For Each el As XmlNode In parent("Items").SelectNodes("Item")
+            addItem(DDItem.fromXml(el), el, False)
+        Next
         Invalidate()
     End Sub
 

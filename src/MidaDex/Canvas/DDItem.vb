@@ -28,14 +28,13 @@ Public MustInherit Class DDItem
     End Sub
 
     ''' <summary>
-    ''' Runs measure on a 96 dpi surface in pixels (text and barcodes measure themselves there).
+    ''' A 96 dpi surface in pixels on which text and barcodes measure themselves.
     ''' </summary>
-    Friend Shared Function measured(Of T)(ByVal measure As Func(Of Graphics, T)) As T
-        Using picture As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(picture)
-            g.PageUnit = GraphicsUnit.Pixel
-            Return measure(g)
-        End Using
-    End Function
+    Friend Shared ReadOnly measuring As Graphics = Graphics.FromImage(New Bitmap(1, 1))
+
+    Shared Sub New()
+        measuring.PageUnit = GraphicsUnit.Pixel
+    End Sub
 
     ''' <summary>
     ''' The properties kept in the file and edited in the property window.
@@ -78,7 +77,8 @@ Public MustInherit Class DDItem
     ''' </summary>
     Friend Function shownSize() As SizeF
         Dim s As SizeF = size(Canvas.LabelComponent.currentRecord, Canvas.screenPixelsPerInch)
-        Return If(isTurned, New SizeF(s.Height, s.Width), s)
+        If isTurned Then Return New SizeF(s.Height, s.Width)
+        Return s
     End Function
 
     ''' <summary>
@@ -102,7 +102,8 @@ Public MustInherit Class DDItem
     Friend Overridable Sub draw(ByVal g As Graphics, ByVal pixelsPerInch As Single, ByVal record As Integer)
         Dim s As SizeF = size(record, pixelsPerInch)
         Dim state As GraphicsState = g.Save()
-        Dim shown As SizeF = If(isTurned, New SizeF(s.Height, s.Width), s)
+        Dim shown As SizeF = s
+        If isTurned Then shown = New SizeF(s.Height, s.Width)
         g.TranslateTransform((X + shown.Width / 2) * pixelsPerInch, (Y + shown.Height / 2) * pixelsPerInch)
         g.RotateTransform(CInt(Rotation) * 90)
         drawContent(g, New RectangleF(-s.Width * pixelsPerInch / 2, -s.Height * pixelsPerInch / 2, s.Width * pixelsPerInch, s.Height * pixelsPerInch), pixelsPerInch, record)
@@ -116,7 +117,7 @@ Public MustInherit Class DDItem
 
     Public Overrides Sub showPropertyWindow()
         Using f As New frmItemProperties(Me, Canvas.units)
-            If f.ShowDialog(Canvas.FindForm()) = DialogResult.OK Then Canvas.change(AddressOf f.apply)
+            If f.ShowDialog(Canvas.FindForm()) = DialogResult.OK Then Canvas.changing() : f.apply() : Canvas.changed()
         End Using
     End Sub
 
@@ -125,7 +126,7 @@ Public MustInherit Class DDItem
     ''' Appends &lt;Item type="class"&gt; with one element per property.
     ''' </summary>
     Friend Sub writeXml(ByVal parent As XmlNode)
-        Dim el As XmlElement = If(parent.OwnerDocument, CType(parent, XmlDocument)).CreateElement("Item")
+        Dim el As XmlElement = parent.OwnerDocument.CreateElement("Item")
         el.SetAttribute("type", Me.GetType().Name)
         writeProperties(Me, geometryNames, el)
         writeProperties(propertyOwner, names, el)
@@ -142,8 +143,8 @@ Public MustInherit Class DDItem
     ''' </summary>
     Friend Function toXml() As XmlElement
         Dim doc As New XmlDocument()
-        writeXml(doc)
-        Return doc.DocumentElement
+        writeXml(doc.AppendChild(doc.CreateElement("Items")))
+        Return CType(doc.DocumentElement.FirstChild, XmlElement)
     End Function
 
     ''' <summary>

@@ -33,12 +33,13 @@ Public Class DDText
 
     Private Function shownText(ByVal record As Integer) As String
         Dim s As String = fields(Text, record)
-        Return If(s = "", " ", s)
+        If s = "" Then Return " "
+        Return s
     End Function
 
     Friend Overrides Function size(ByVal record As Integer, ByVal pixelsPerInch As Single) As SizeF
         Using f As Font = scaledFont(pixelsPerInch)
-            Dim s As SizeF = measured(Function(g) g.MeasureString(shownText(record), f))
+            Dim s As SizeF = measuring.MeasureString(shownText(record), f)
             Return New SizeF(s.Width / pixelsPerInch, s.Height / pixelsPerInch)
         End Using
     End Function
@@ -208,10 +209,8 @@ Public Class DDBarcode
     ''' Measured at 96 dpi, as on the screen.
     ''' </summary>
     Friend Overrides Function size(ByVal record As Integer, ByVal pixelsPerInch As Single) As SizeF
-        Return measured(Function(g)
-                            paint(g, record)
-                            Return New SizeF(Barcode1.CanvasSize.Width / g.DpiX, Barcode1.CanvasSize.Height / g.DpiX)
-                        End Function)
+        paint(measuring, record)
+        Return New SizeF(Barcode1.CanvasSize.Width / measuring.DpiX, Barcode1.CanvasSize.Height / measuring.DpiX)
     End Function
 
     Friend Overrides Sub draw(ByVal g As Graphics, ByVal pixelsPerInch As Single, ByVal record As Integer)
@@ -234,7 +233,9 @@ Public Class DDBarcode
         Dim after As Xml.XmlElement = toXml()
         If after.OuterXml = before.OuterXml Then Exit Sub
         readXml(before)
-        Canvas.change(Sub() readXml(after))
+        Canvas.changing()
+        readXml(after)
+        Canvas.changed()
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -13,7 +13,8 @@ Public Class frmItemProperties
     Public Sub New(ByVal item As DDItem, ByVal units As supportedUnits)
         InitializeComponent()
         mItem = item
-        factor = If(units = supportedUnits.inch, 1, 2.54F)
+        factor = 2.54F
+        If units = supportedUnits.inch Then factor = 1
         Dim size As SizeF = item.shownSize()
         For Each box As NumericUpDown In {nudX, nudY, nudWidth, nudHeight}
             Controls("lbl" & box.Name.Substring(3)).Text &= " (" & UnitConverter.UnitsName(units) & ")"
@@ -31,7 +32,8 @@ Public Class frmItemProperties
         If has("ForeColor") Then cmdForeColor.BackColor = item.ForeColor
         If has("BackColor") Then
             chkNoFill.Checked = item.BackColor.A = 0
-            cmdBackColor.BackColor = If(chkNoFill.Checked, Color.White, item.BackColor)
+            cmdBackColor.BackColor = item.BackColor
+            If chkNoFill.Checked Then cmdBackColor.BackColor = Color.White
         End If
         If has("Thickness") Then nudThickness.Value = CDec(item.Thickness)
         If has("Shape") Then cboShape.SelectedIndex = CInt(o.Shape)
@@ -44,12 +46,15 @@ Public Class frmItemProperties
         For i As Integer = 0 To rows.Length - 1
             Dim name As String = rows(i)
             Dim visible As Boolean = i < 4 OrElse has(name)
-            Dim row As List(Of Control) = Controls.Cast(Of Control)().Where(Function(c) CStr(c.Tag) = name).ToList()
-            For Each c As Control In row
+            Dim rowHeight As Integer = 0
+            For Each c As Control In Controls
+                If CStr(c.Tag) <> name Then Continue For
                 c.Visible = visible
-                c.Top = y + If(TypeOf c Is Label, 3, 0)
+                c.Top = y
+                If TypeOf c Is Label Then c.Top += 3
+                rowHeight = Math.Max(rowHeight, c.Height)
             Next
-            If visible Then y += row.Max(Function(c) c.Height) + 6
+            If visible Then y += rowHeight + 6
         Next
         cmdOK.Top = y + 8
         cmdCancel.Top = y + 8
@@ -73,7 +78,10 @@ Public Class frmItemProperties
     End Function
 
     Private Sub showValues()
-        If mFont IsNot Nothing Then cmdFont.Text = mFont.Name & ", " & mFont.SizeInPoints & " pt" & If(mFont.Style = FontStyle.Regular, "", ", " & mFont.Style.ToString())
+        If mFont IsNot Nothing Then
+            cmdFont.Text = mFont.Name & ", " & mFont.SizeInPoints & " pt"
+            If mFont.Style <> FontStyle.Regular Then cmdFont.Text &= ", " & mFont.Style.ToString()
+        End If
         If mPicture IsNot Nothing Then cmdPicture.Text = "Choose... (" & mPicture.Width & " x " & mPicture.Height & ")"
         cmdBackColor.Enabled = Not chkNoFill.Checked
     End Sub
@@ -90,7 +98,8 @@ Public Class frmItemProperties
         If has("Text") Then mItem.Text = txtText.Text
         If has("Font") Then mItem.Font = mFont
         If has("ForeColor") Then mItem.ForeColor = cmdForeColor.BackColor
-        If has("BackColor") Then mItem.BackColor = If(chkNoFill.Checked, Color.Transparent, cmdBackColor.BackColor)
+        If has("BackColor") Then mItem.BackColor = cmdBackColor.BackColor
+        If has("BackColor") AndAlso chkNoFill.Checked Then mItem.BackColor = Color.Transparent
         If has("Thickness") Then mItem.Thickness = CSng(nudThickness.Value)
         If has("Shape") Then o.Shape = CType(cboShape.SelectedIndex, DDShapes)
         If has("Diagonal") Then o.Diagonal = chkDiagonal.Checked
@@ -98,14 +107,16 @@ Public Class frmItemProperties
     End Sub
 
     Private Sub cmdFont_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdFont.Click
-        Using dlg As New FontDialog With {.Font = mFont}
+        Using dlg As New FontDialog()
+            dlg.Font = mFont
             If dlg.ShowDialog(Me) = DialogResult.OK Then mFont = dlg.Font
         End Using
         showValues()
     End Sub
 
     Private Sub cmdColor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdForeColor.Click, cmdBackColor.Click
-        Using dlg As New ColorDialog With {.Color = CType(sender, Button).BackColor}
+        Using dlg As New ColorDialog()
+            dlg.Color = CType(sender, Button).BackColor
             If dlg.ShowDialog(Me) = DialogResult.OK Then CType(sender, Button).BackColor = dlg.Color
         End Using
     End Sub
@@ -115,7 +126,8 @@ Public Class frmItemProperties
     End Sub
 
     Private Sub cmdPicture_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPicture.Click
-        Using dlg As New OpenFileDialog With {.Filter = DDImage.pictureFilter}
+        Using dlg As New OpenFileDialog()
+            dlg.Filter = DDImage.pictureFilter
             If dlg.ShowDialog(Me) = DialogResult.OK Then mPicture = DDImage.loadPicture(dlg.FileName)
         End Using
         showValues()

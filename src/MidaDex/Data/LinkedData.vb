@@ -29,15 +29,17 @@ Public Class LinkedData
     End Sub
 
     ''' <summary>
-    ''' Reads the linked file again.
+    ''' Reads the linked file again; an empty file is a table without columns and rows.
     ''' </summary>
     Public Sub refresh()
         Dim table As New DataTable(IO.Path.GetFileNameWithoutExtension(fileName))
         Using parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(fileName)
             parser.SetDelimiters(",")
-            For Each name As String In parser.ReadFields()
-                table.Columns.Add(name)
-            Next
+            If Not parser.EndOfData Then
+                For Each name As String In parser.ReadFields()
+                    table.Columns.Add(name)
+                Next
+            End If
             Do Until parser.EndOfData
                 table.Rows.Add(parser.ReadFields())
             Loop

@@ -28,8 +28,10 @@ Public Class LinkedDataSet
     ''' </summary>
     Public Sub takeIn(ByVal data As LinkedData)
         If tables.Contains(data) Then Exit Sub
-        Dim empty As Integer = tables.FindIndex(Function(d) d.linkedDataTable Is Nothing)
-        If empty < 0 Then tables.Add(data) Else tables(empty) = data
+        For i As Integer = 0 To tables.Count - 1
+            If tables(i).linkedDataTable Is Nothing Then tables(i) = data : Exit Sub
+        Next
+        tables.Add(data)
     End Sub
 
     ''' <summary>
@@ -37,7 +39,10 @@ Public Class LinkedDataSet
     ''' </summary>
     Public ReadOnly Property AnyNonExternalDataSets() As Boolean
         Get
-            Return tables.Exists(Function(d) d.ExternalDataType <> LinkedData.ExternalDataTypes.Embedded)
+            For Each d As LinkedData In tables
+                If d.ExternalDataType <> LinkedData.ExternalDataTypes.Embedded Then Return True
+            Next
+            Return False
         End Get
     End Property
 

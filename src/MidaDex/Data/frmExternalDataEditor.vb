@@ -72,9 +72,18 @@ Public Class frmExternalDataEditor
             dlg.Filter = "Comma-separated text (*.csv)|*.csv|All files (*.*)|*.*"
             If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
             Dim table As DataTable = mData.linkedDataTable
-            Dim lines As New List(Of IEnumerable(Of Object)) From {table.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName)}
-            lines.AddRange(table.Rows.Cast(Of DataRow)().Select(Function(r) r.ItemArray))
-            IO.File.WriteAllLines(dlg.FileName, lines.Select(Function(l) String.Join(",", l.Select(Function(v) """" & Convert.ToString(v).Replace("""", """""") & """"))))
+            Dim text As New System.Text.StringBuilder()
+            ' Row -1 is the header row.
+            For row As Integer = -1 To table.Rows.Count - 1
+                For column As Integer = 0 To table.Columns.Count - 1
+                    Dim value As String = table.Columns(column).ColumnName
+                    If row >= 0 Then value = Convert.ToString(table.Rows(row)(column))
+                    If column > 0 Then text.Append(",")
+                    text.Append("""" & value.Replace("""", """""") & """")
+                Next
+                text.AppendLine()
+            Next
+            IO.File.WriteAllText(dlg.FileName, text.ToString())
         End Using
     End Sub
 

@@ -14,10 +14,6 @@ Public Class DesignSpace
     Private Const canvasMargin As Integer = 20
 
     Public LabelComponent1 As LabelComponent
-    ''' <summary>
-    ''' True when the label has changed since it was last saved or opened.
-    ''' </summary>
-    Public isChanged As Boolean
     Private mZoom As Single = 1.0F
     Private mUnits As supportedUnits = supportedUnits.inch
     Private undoList As New Stack(Of String)
@@ -106,7 +102,6 @@ Public Class DesignSpace
     Public Sub saveUndoState()
         undoList.Push(LabelComponent1.toXml().OuterXml)
         redoList.Clear()
-        isChanged = True
     End Sub
 
     Public Sub undo()
@@ -125,7 +120,6 @@ Public Class DesignSpace
         Dim doc As New XmlDocument()
         doc.LoadXml(xml)
         LabelComponent1.loadXml(doc.DocumentElement)
-        isChanged = True
         refreshMainWindow()
     End Sub
 #End Region
@@ -134,8 +128,7 @@ Public Class DesignSpace
     ''' Brings the main window's menus and toolbars in line with this label.
     ''' </summary>
     Public Sub refreshMainWindow()
-        Dim doc As frmMidaDexDocument = TryCast(FindForm(), frmMidaDexDocument)
-        If doc Is Nothing OrElse doc.MdiParent Is Nothing Then Exit Sub
+        Dim doc As frmMidaDexDocument = CType(FindForm(), frmMidaDexDocument)
         CType(doc.MdiParent, frmMidaDexMain).UpdateMainMenuItemsAndToolBarButtons(True, doc)
         doc.updateLabelControls()
     End Sub
@@ -144,25 +137,22 @@ Public Class DesignSpace
         Dim doc As XmlDocument = LabelComponent1.toXml()
         doc.DocumentElement.SetAttribute("units", units.ToString())
         doc.Save(path)
-        isChanged = False
     End Sub
 
     Public Sub loadFromFile(ByVal path As String)
         Dim doc As New XmlDocument()
         doc.Load(path)
-        If doc.DocumentElement.Name <> "MidaDexLabel" Then Throw New FormatException("'" & path & "' is not a label file.")
         If doc.DocumentElement.HasAttribute("units") Then units = CType([Enum].Parse(GetType(supportedUnits), doc.DocumentElement.GetAttribute("units")), supportedUnits)
         LabelComponent1.loadXml(doc.DocumentElement)
         resetHistory()
     End Sub
 
     ''' <summary>
-    ''' A label just made or opened: nothing to undo and nothing to save.
+    ''' A label just made or opened: nothing to undo.
     ''' </summary>
     Friend Sub resetHistory()
         undoList.Clear()
         redoList.Clear()
-        isChanged = False
     End Sub
 
     ''' <summary>

@@ -1,3 +1,4 @@
+Imports System.Text.RegularExpressions
 Imports System.Xml
 
 Namespace MidaDex
@@ -52,9 +53,11 @@ Public Class LabelComponent
     ''' from the first table that has the column. Unknown names stay as they are.
     ''' </summary>
     Public Function replaceFields(ByVal text As String, ByVal record As Integer) As String
-        If ExternalDataSet Is Nothing OrElse text Is Nothing Then Return text
-        Return System.Text.RegularExpressions.Regex.Replace(text, "\[([^\[\]]+)\]", _
-            Function(m) fieldValue(m.Groups(1).Value, record, m.Value))
+        If ExternalDataSet Is Nothing Then Return text
+        For Each m As Match In Regex.Matches(text, "\[([^\[\]]+)\]")
+            text = text.Replace(m.Value, fieldValue(m.Groups(1).Value, record, m.Value))
+        Next
+        Return text
     End Function
 
     Private Function fieldValue(ByVal column As String, ByVal record As Integer, ByVal notFound As String) As String

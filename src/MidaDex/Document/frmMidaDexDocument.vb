@@ -21,7 +21,7 @@ Public Class frmMidaDexDocument
 
     Private ReadOnly Property mainWindow() As frmMidaDexMain
         Get
-            Return TryCast(Me.MdiParent, frmMidaDexMain)
+            Return CType(Me.MdiParent, frmMidaDexMain)
         End Get
     End Property
 
@@ -68,25 +68,24 @@ Public Class frmMidaDexDocument
     End Function
 
     ''' <summary>
-    ''' Saves to the label's file, or asks for one when it has none yet. False when cancelled.
+    ''' Saves to the label's file, or asks for one when it has none yet.
     ''' </summary>
-    Public Function save() As Boolean
-        If fileName = "" Then Return saveAs()
+    Public Sub save()
+        If fileName = "" Then saveAs() : Exit Sub
         DesignSpace1.saveToFile(fileName)
         RecentFiles.addRecentFile(fileName)
-        Return True
-    End Function
+    End Sub
 
-    Public Function saveAs() As Boolean
+    Public Sub saveAs()
         Using dlg As New SaveFileDialog()
             dlg.Filter = fileFilter
             dlg.FileName = IO.Path.GetFileNameWithoutExtension(Me.Text)
-            If dlg.ShowDialog() <> DialogResult.OK Then Return False
+            If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
             fileName = dlg.FileName
         End Using
         Me.Text = IO.Path.GetFileName(fileName)
-        Return save()
-    End Function
+        save()
+    End Sub
 
     ''' <summary>
     ''' Sets the label number range from the data, and shows the number box (and the document's
@@ -95,7 +94,6 @@ Public Class frmMidaDexDocument
     Public Sub updateLabelControls()
         If DesignSpace1 Is Nothing Then Exit Sub
         nudCurrentLabelNumber.Maximum = DesignSpace1.LabelComponent1.labelCount
-        If mainWindow Is Nothing Then Exit Sub
         If mainWindow.Ribbon1.Visible AndAlso Me.WindowState = FormWindowState.Maximized AndAlso mainWindow.ActiveMdiChild Is Me Then
             mainWindow.addLabelNumberControls(Me)
         Else
@@ -115,15 +113,15 @@ Public Class frmMidaDexDocument
     ''' number; both boxes are kept in step and the label shows that record.
     ''' </summary>
     Public Sub nudCurrentLabelNumber_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudCurrentLabelNumber.ValueChanged
+        If DesignSpace1 Is Nothing Then Exit Sub
         Dim value As Decimal = CType(sender, NumericUpDown).Value
         If nudCurrentLabelNumber.Value <> value Then nudCurrentLabelNumber.Value = value
-        If mainWindow IsNot Nothing AndAlso mainWindow.activeDocumentLabelNumber_NumericUpDown IsNot Nothing AndAlso mainWindow.ActiveMdiChild Is Me Then
+        If mainWindow.activeDocumentLabelNumber_NumericUpDown IsNot Nothing AndAlso mainWindow.ActiveMdiChild Is Me Then
             With mainWindow.activeDocumentLabelNumber_NumericUpDown
                 If .Maximum < nudCurrentLabelNumber.Maximum Then .Maximum = nudCurrentLabelNumber.Maximum
                 If .Value <> value Then .Value = value
             End With
         End If
-        If DesignSpace1 Is Nothing Then Exit Sub
         DesignSpace1.LabelComponent1.currentRecord = CInt(value)
         DesignSpace1.LabelComponent1.DDCanvas1.Invalidate()
     End Sub
@@ -147,19 +145,17 @@ Public Class frmMidaDexDocument
             .ExternalDataSet.takeIn(CType(sender, frmExternalDataEditor).Data)
             .DDCanvas1.Invalidate()
         End With
-        DesignSpace1.isChanged = True
         updateLabelControls()
-        If mainWindow IsNot Nothing Then mainWindow.updateContextDependentDataSetOptions()
+        mainWindow.updateContextDependentDataSetOptions()
     End Sub
 
     Private Sub frmMidaDexDocument_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        If DesignSpace1 Is Nothing OrElse mainWindow Is Nothing Then Exit Sub
+        If DesignSpace1 Is Nothing Then Exit Sub
         mainWindow.UpdateMainMenuItemsAndToolBarButtons(True, Me)
         updateLabelControls()
     End Sub
 
     Private Sub frmMidaDexDocument_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        If mainWindow Is Nothing Then Exit Sub
         AddHandler MdiParent.Layout, AddressOf dropMaximizedMenuCopy
         watchMenus(mainWindow.MainMenu1)
     End Sub
@@ -180,8 +176,8 @@ Public Class frmMidaDexDocument
     ''' </summary>
     Private Sub dropMaximizedMenuCopy(ByVal sender As Object, ByVal e As EventArgs)
         Const hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim manager As Object = GetType(Form).GetProperty("WindowManager", hidden)?.GetValue(Me, Nothing)
-        manager?.GetType().GetField("maximized_menu", hidden)?.SetValue(manager, Nothing)
+        Dim manager As Object = GetType(Form).GetProperty("WindowManager", hidden).GetValue(Me, Nothing)
+        manager.GetType().GetField("maximized_menu", hidden).SetValue(manager, Nothing)
     End Sub
 
     ''' <summary>
@@ -190,19 +186,21 @@ Public Class frmMidaDexDocument
     ''' </summary>
     Private Shared Sub copyMenuState(ByVal sender As Object, ByVal e As EventArgs)
         Dim shown As MenuItem = CType(sender, MenuItem)
-        Dim main As frmMidaDexMain = TryCast(shown.GetMainMenu()?.GetForm(), frmMidaDexMain)
-        If main Is Nothing Then Exit Sub
+        Dim main As frmMidaDexMain = CType(shown.GetMainMenu().GetForm(), frmMidaDexMain)
         Dim path As New Stack(Of Integer)
         Dim top As MenuItem = shown
         Do While TypeOf top.Parent Is MenuItem
             path.Push(top.Index)
             top = CType(top.Parent, MenuItem)
         Loop
-        Dim original As MenuItem = main.MainMenu1.MenuItems.Cast(Of MenuItem)().FirstOrDefault(Function(m) m.Text = top.Text)
-        For Each index As Integer In path
-            original = original?.MenuItems(index)
+        Dim original As MenuItem = Nothing
+        For Each item As MenuItem In main.MainMenu1.MenuItems
+            If item.Text = top.Text Then original = item
         Next
-        If original IsNot Nothing AndAlso original IsNot shown Then copyMenuState(original, shown)
+        For Each index As Integer In path
+            original = original.MenuItems(index)
+        Next
+        If original IsNot shown Then copyMenuState(original, shown)
     End Sub
 
     Private Shared Sub copyMenuState(ByVal original As MenuItem, ByVal shown As MenuItem)
@@ -227,25 +225,13 @@ Public Class frmMidaDexDocument
         If Me.Visible Then updateLabelControls()
     End Sub
 
-    ''' <summary>
-    ''' A changed label asks to be saved; Cancel keeps the document open.
-    ''' </summary>
     Private Sub frmMidaDexDocument_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
-        If DesignSpace1 IsNot Nothing AndAlso DesignSpace1.isChanged Then
-            Select Case MsgBox("Save the changes to " & Me.Text & "?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Close")
-                Case MsgBoxResult.Yes
-                    If Not save() Then e.Cancel = True : Exit Sub
-                Case MsgBoxResult.Cancel
-                    e.Cancel = True : Exit Sub
-            End Select
-        End If
         For Each aForm As Form In spawnedForms.ToArray()
             aForm.Close()
         Next
     End Sub
 
     Private Sub frmMidaDexDocument_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        If mainWindow Is Nothing Then Exit Sub
         RemoveHandler MdiParent.Layout, AddressOf dropMaximizedMenuCopy
         hideRibbonLabelControls()
     End Sub

@@ -32,7 +32,8 @@ Public Class LabelStockDefinition
     ''' </summary>
     Public Function ShowDialog(ByVal allowEdit As Boolean, ByVal units As supportedUnits, ByVal printerName As String) As DialogResult
         Using dlg As New frmLabelStock()
-            dlg.lblPrinter.Text = "Printer: " & If(printerName = "", "(default printer)", printerName)
+            If printerName = "" Then printerName = "(default printer)"
+            dlg.lblPrinter.Text = "Printer: " & printerName
             dlg.lblUnits.Text = "Lengths in " & UnitConverter.UnitsName(units)
             For Each name As String In fieldNames
                 Dim box As NumericUpDown = dlg.box(name)
@@ -75,9 +76,8 @@ Public Class LabelStockDefinition
 
     Public Sub readXml(ByVal parent As XmlElement)
         Dim node As XmlElement = parent.Item("LabelStock")
-        If node Is Nothing Then Exit Sub
         For Each name As String In fieldNames
-            If node.HasAttribute(name) Then setValue(name, Single.Parse(node.GetAttribute(name), Globalization.CultureInfo.InvariantCulture))
+            setValue(name, Single.Parse(node.GetAttribute(name), Globalization.CultureInfo.InvariantCulture))
         Next
     End Sub
 

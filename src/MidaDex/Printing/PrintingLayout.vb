@@ -14,6 +14,10 @@ Public Class PrintingLayout
     ''' </summary>
     Public printerName As String = ""
     Friend LabelComponent As LabelComponent
+    ''' <summary>
+    ''' The next record to print.
+    ''' </summary>
+    Private printRecord As Integer
 
     Public Sub New(ByVal owner As LabelComponent)
         LabelComponent = owner
@@ -23,24 +27,43 @@ Public Class PrintingLayout
     ''' Lets the user choose the printer; the choice is kept with the label.
     ''' </summary>
     Public Sub showPrintOptions(ByVal forPrinting As Boolean, ByVal fromPreview As Boolean)
-        Using dlg As New PrintDialog With {.PrinterSettings = getPrintSettings()}
-            If dlg.ShowDialog() = DialogResult.OK Then printerName = dlg.PrinterSettings.PrinterName : LabelComponent.DesignSpace.isChanged = True
+        Using dlg As New PrintDialog()
+            dlg.PrinterSettings = getPrintSettings()
+            If dlg.ShowDialog() = DialogResult.OK Then printerName = dlg.PrinterSettings.PrinterName
         End Using
     End Sub
+
+    Private ReadOnly Property mainWindow() As frmMidaDexMain
+        Get
+            Return LabelComponent.DesignSpace.ParentForm.MdiParent
+        End Get
+    End Property
 
     ''' <summary>
     ''' Shows the printed pages in a print preview, a maximized child of the main window.
     ''' </summary>
     Public Sub showPrintPreview()
-        Dim main As frmMidaDexMain = LabelComponent.DesignSpace.ParentForm.MdiParent
-        Dim preview As New PrintPreviewDialog With {.Document = makeDocument(), .MdiParent = main, .WindowState = FormWindowState.Maximized}
-        AddHandler preview.Activated, Sub() main.UpdateMainMenuItemsAndToolBarButtons()
-        AddHandler preview.Deactivate, Sub() main.butClosePreview.Visible = False
-        AddHandler preview.FormClosed, Sub()
-                                           main.butClosePreview.Visible = False
-                                           LabelComponent.DesignSpace.ParentForm.Activate()
-                                       End Sub
+        Dim preview As New PrintPreviewDialog()
+        preview.Document = makeDocument()
+        preview.MdiParent = mainWindow
+        preview.WindowState = FormWindowState.Maximized
+        AddHandler preview.Activated, AddressOf preview_Activated
+        AddHandler preview.Deactivate, AddressOf preview_Deactivate
+        AddHandler preview.FormClosed, AddressOf preview_FormClosed
         preview.Show()
+    End Sub
+
+    Private Sub preview_Activated(ByVal sender As Object, ByVal e As EventArgs)
+        mainWindow.UpdateMainMenuItemsAndToolBarButtons()
+    End Sub
+
+    Private Sub preview_Deactivate(ByVal sender As Object, ByVal e As EventArgs)
+        mainWindow.butClosePreview.Visible = False
+    End Sub
+
+    Private Sub preview_FormClosed(ByVal sender As Object, ByVal e As EventArgs)
+        mainWindow.butClosePreview.Visible = False
+        LabelComponent.DesignSpace.ParentForm.Activate()
     End Sub
 
     Public Sub Print(ByVal fromPreview As Boolean)
@@ -61,36 +84,43 @@ Public Class PrintingLayout
     ''' new page when it is full, shifted by the printer's known offsets.
     ''' </summary>
     Friend Function makeDocument() As PrintDocument
-        Dim doc As New PrintDocument With {.PrinterSettings = getPrintSettings(), .DocumentName = LabelComponent.DesignSpace.ParentForm.Text}
-        Dim record As Integer
+        Dim doc As New PrintDocument()
+        doc.PrinterSettings = getPrintSettings()
+        doc.DocumentName = LabelComponent.DesignSpace.ParentForm.Text
         With LabelStockDefinition
             doc.DefaultPageSettings.PaperSize = New PaperSize("Label stock", CInt(.PageWidth * 100), CInt(.PageHeight * 100))
         End With
-        AddHandler doc.BeginPrint, Sub() record = 1
-        AddHandler doc.PrintPage, Sub(sender As Object, e As PrintPageEventArgs)
-                                      Dim offset As PointF = KnownPrinterSpecs.offset(doc.PrinterSettings.PrinterName)
-                                      Dim ppi As Single = e.Graphics.DpiX
-                                      e.Graphics.PageUnit = GraphicsUnit.Inch
-                                      With LabelStockDefinition
-                                          For cell As Integer = 0 To .Columns * .Rows - 1
-                                              If record > LabelComponent.labelCount Then Exit For
-                                              Dim place As PointF = cellPosition(cell)
-                                              ' Each label is drawn at the printer's resolution into a picture first,
-                                              ' so that every item lands the same on any printer's Graphics.
-                                              Using label As New Bitmap(CInt(.LabelWidth * ppi), CInt(.LabelHeight * ppi))
-                                                  label.SetResolution(ppi, ppi)
-                                                  Using g As Graphics = Graphics.FromImage(label)
-                                                      LabelComponent.DDCanvas1.drawLabel(g, ppi, record)
-                                                  End Using
-                                                  e.Graphics.DrawImage(label, place.X + offset.X, place.Y + offset.Y, .LabelWidth, .LabelHeight)
-                                              End Using
-                                              record += 1
-                                          Next
-                                      End With
-                                      e.HasMorePages = record <= LabelComponent.labelCount
-                                  End Sub
+        AddHandler doc.BeginPrint, AddressOf document_BeginPrint
+        AddHandler doc.PrintPage, AddressOf document_PrintPage
         Return doc
     End Function
+
+    Private Sub document_BeginPrint(ByVal sender As Object, ByVal e As PrintEventArgs)
+        printRecord = 1
+    End Sub
+
+    Private Sub document_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
+        Dim offset As PointF = KnownPrinterSpecs.offset(CType(sender, PrintDocument).PrinterSettings.PrinterName)
+        Dim ppi As Single = e.Graphics.DpiX
+        e.Graphics.PageUnit = GraphicsUnit.Inch
+        With LabelStockDefinition
+            For cell As Integer = 0 To .Columns * .Rows - 1
+                If printRecord > LabelComponent.labelCount Then Exit For
+                Dim place As PointF = cellPosition(cell)
+                ' Each label is drawn at the printer's resolution into a picture first,
+                ' so that every item lands the same on any printer's Graphics.
+                Using label As New Bitmap(CInt(.LabelWidth * ppi), CInt(.LabelHeight * ppi))
+                    label.SetResolution(ppi, ppi)
+                    Using g As Graphics = Graphics.FromImage(label)
+                        LabelComponent.DDCanvas1.drawLabel(g, ppi, printRecord)
+                    End Using
+                    e.Graphics.DrawImage(label, place.X + offset.X, place.Y + offset.Y, .LabelWidth, .LabelHeight)
+                End Using
+                printRecord += 1
+            Next
+        End With
+        e.HasMorePages = printRecord <= LabelComponent.labelCount
+    End Sub
 
     Public Function getPrintSettings() As PrinterSettings
         Dim settings As New PrinterSettings()
@@ -107,7 +137,7 @@ Public Class PrintingLayout
 
     Public Sub readXml(ByVal parent As XmlElement)
         LabelStockDefinition.readXml(parent)
-        If parent.Item("Printer") IsNot Nothing Then printerName = parent.Item("Printer").GetAttribute("name")
+        printerName = parent.Item("Printer").GetAttribute("name")
     End Sub
 
 End Class

@@ -116,7 +116,7 @@ Partial Class frmLabelStock
         Me.nudLabelWidth.Increment = 0.125D
         Me.nudLabelWidth.Location = New System.Drawing.Point(127, 72)
         Me.nudLabelWidth.Maximum = 1000
-        Me.nudLabelWidth.Minimum = 0
+        Me.nudLabelWidth.Minimum = 0.125D
         Me.nudLabelWidth.Name = "nudLabelWidth"
         Me.nudLabelWidth.Size = New System.Drawing.Size(90, 20)
         '
@@ -132,7 +132,7 @@ Partial Class frmLabelStock
         Me.nudLabelHeight.Increment = 0.125D
         Me.nudLabelHeight.Location = New System.Drawing.Point(357, 72)
         Me.nudLabelHeight.Maximum = 1000
-        Me.nudLabelHeight.Minimum = 0
+        Me.nudLabelHeight.Minimum = 0.125D
         Me.nudLabelHeight.Name = "nudLabelHeight"
         Me.nudLabelHeight.Size = New System.Drawing.Size(90, 20)
         '

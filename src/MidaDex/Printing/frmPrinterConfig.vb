@@ -15,7 +15,8 @@ Public Class frmPrinterConfig
         For Each name As String In PrinterSettings.InstalledPrinters
             cbPrinter.Items.Add(name)
         Next
-        cbPrinter.SelectedItem = If(printerName = "", New PrinterSettings().PrinterName, printerName)
+        If printerName = "" Then printerName = New PrinterSettings().PrinterName
+        cbPrinter.SelectedItem = printerName
     End Sub
 
     ''' <summary>
@@ -35,7 +36,8 @@ Public Class frmPrinterConfig
 
     Private Sub butTest_Click(ByVal sender As Object, ByVal e As EventArgs) Handles butTest.Click
         On Error GoTo errorOut
-        Dim doc As New PrintDocument With {.DocumentName = "Test label"}
+        Dim doc As New PrintDocument()
+        doc.DocumentName = "Test label"
         doc.PrinterSettings.PrinterName = cbPrinter.Text
         AddHandler doc.PrintPage, AddressOf printTestLabel
         doc.Print()
