@@ -169,7 +169,7 @@ Public Class DDCanvas
         dragging = e.Button = MouseButtons.Left AndAlso selection.Contains(hit)
         dragMoved = False
         dragFrom = pt
-        selectionChanged()
+        changed()
     End Sub
 
     Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
@@ -207,7 +207,7 @@ Public Class DDCanvas
     End Sub
 
     ''' <summary>
-    ''' Called after a change of the label: redraw and main window refresh.
+    ''' Called after a change of the label or of the selection: redraw and main window refresh.
     ''' </summary>
     Friend Sub changed()
         Invalidate()
@@ -223,11 +223,6 @@ Public Class DDCanvas
         changing()
         Return True
     End Function
-
-    Private Sub selectionChanged()
-        Invalidate()
-        LabelComponent.DesignSpace.refreshMainWindow()
-    End Sub
 
     ''' <summary>
     ''' Puts an item on top of the label, read from node when one is given. A new item (flag) is a
@@ -438,7 +433,7 @@ Public Class DDCanvas
 
     Public Sub selectAll()
         selection = New List(Of DDComponent)(items)
-        selectionChanged()
+        changed()
     End Sub
 
     ''' <summary>
