@@ -129,7 +129,7 @@ Public Class DataSetTests
     ''' </summary>
     <Fact>
     Public Sub ItemsShowTheValuesOfTheCurrentLabelNumber()
-        Dim path As String = csvFile("Name,Code" & vbLf & "Ann,A1" & vbLf & "Bob,B2" & vbLf)
+        Dim path As String = csvFile("Name,Code" & vbLf & "see [Code],A1" & vbLf & "Bob,B2" & vbLf)
         Using main = newMainWindow()
             Dim doc = newLabel(main)
             link(main, path)
@@ -143,6 +143,7 @@ Public Class DataSetTests
             Dim label2 As String = shown(doc)
             doc.nudCurrentLabelNumber.Value = 1
             Assert.NotEqual(label2, shown(doc))
+            Assert.Equal("see [Code] / A1", doc.DesignSpace1.LabelComponent1.replaceFields("[Name] / [Code]", 1))
             text.Text = "Bob"
             barcode.Barcode1.DataToEncode = "B2"
             Assert.Equal(label2, shown(doc))

@@ -119,7 +119,7 @@ Public Class PrintingTests
     End Sub
 
     <Fact>
-    Public Sub PreviewIsAMaximizedChildThatTheCloseButtonCloses()
+    Public Sub PreviewIsAMaximizedChildThatTheCloseButtonOrItsLabelCloses()
         Using main = newMainWindow()
             Dim doc = newLabel(main)
             main.miFilePrintPreview.PerformClick()
@@ -129,6 +129,11 @@ Public Class PrintingTests
             main.butClosePreview.PerformClick()
             Assert.Same(doc, main.ActiveMdiChild)
             Assert.False(main.butClosePreview.Visible)
+            main.miFilePrintPreview.PerformClick()
+            preview = main.ActiveMdiChild
+            doc.Activate()
+            Assert.Equal(0, closeWhile(Of frmErrorDisplay)(Sub() main.miFileClose.PerformClick()))
+            Assert.True(preview.IsDisposed)
         End Using
     End Sub
 

@@ -50,12 +50,13 @@ Public Class LabelComponent
 
     ''' <summary>
     ''' Replaces each [Column] in text with that column's value in the record (1-based), taken
-    ''' from the first table that has the column. Unknown names stay as they are.
+    ''' from the first table that has the column. Unknown names and values put in stay as they
+    ''' are.
     ''' </summary>
     Public Function replaceFields(ByVal text As String, ByVal record As Integer) As String
         If ExternalDataSet Is Nothing Then Return text
-        For Each m As Match In Regex.Matches(text, "\[([^\[\]]+)\]")
-            text = text.Replace(m.Value, fieldValue(m.Groups(1).Value, record, m.Value))
+        For Each m As Match In Regex.Matches(text, "\[([^\[\]]+)\]", RegexOptions.RightToLeft)
+            text = text.Remove(m.Index, m.Length).Insert(m.Index, fieldValue(m.Groups(1).Value, record, m.Value))
         Next
         Return text
     End Function

@@ -14,9 +14,6 @@ Public Class PrintingLayout
     ''' </summary>
     Public printerName As String = ""
     Friend LabelComponent As LabelComponent
-    ''' <summary>
-    ''' The next record to print.
-    ''' </summary>
     Private printRecord As Integer
 
     Public Sub New(ByVal owner As LabelComponent)
@@ -48,8 +45,9 @@ Public Class PrintingLayout
         preview.MdiParent = mainWindow
         preview.WindowState = FormWindowState.Maximized
         AddHandler preview.Activated, AddressOf preview_Activated
-        AddHandler preview.Deactivate, AddressOf preview_Deactivate
-        AddHandler preview.FormClosed, AddressOf preview_FormClosed
+        AddHandler preview.Deactivate, AddressOf hideClosePreview
+        AddHandler preview.FormClosed, AddressOf hideClosePreview
+        CType(LabelComponent.DesignSpace.ParentForm, frmMidaDexDocument).AttachASpawedForm(preview)
         preview.Show()
     End Sub
 
@@ -57,27 +55,13 @@ Public Class PrintingLayout
         mainWindow.UpdateMainMenuItemsAndToolBarButtons()
     End Sub
 
-    Private Sub preview_Deactivate(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub hideClosePreview(ByVal sender As Object, ByVal e As EventArgs)
         mainWindow.butClosePreview.Visible = False
-    End Sub
-
-    Private Sub preview_FormClosed(ByVal sender As Object, ByVal e As EventArgs)
-        mainWindow.butClosePreview.Visible = False
-        LabelComponent.DesignSpace.ParentForm.Activate()
     End Sub
 
     Public Sub Print(ByVal fromPreview As Boolean)
         makeDocument().Print()
     End Sub
-
-    ''' <summary>
-    ''' The top-left corner (inches) of the given cell (0-based, row by row) of a page.
-    ''' </summary>
-    Friend Function cellPosition(ByVal cell As Integer) As PointF
-        With LabelStockDefinition
-            Return New PointF(.LeftMargin + (cell Mod .Columns) * (.LabelWidth + .HorizontalGap), .TopMargin + (cell \ .Columns) * (.LabelHeight + .VerticalGap))
-        End With
-    End Function
 
     ''' <summary>
     ''' The labels for the chosen printer: one label per record, cell by cell across the stock, a
@@ -106,7 +90,7 @@ Public Class PrintingLayout
         With LabelStockDefinition
             For cell As Integer = 0 To .Columns * .Rows - 1
                 If printRecord > LabelComponent.labelCount Then Exit For
-                Dim place As PointF = cellPosition(cell)
+                Dim place As New PointF(.LeftMargin + (cell Mod .Columns) * (.LabelWidth + .HorizontalGap), .TopMargin + (cell \ .Columns) * (.LabelHeight + .VerticalGap))
                 ' Each label is drawn at the printer's resolution into a picture first,
                 ' so that every item lands the same on any printer's Graphics.
                 Using label As New Bitmap(CInt(.LabelWidth * ppi), CInt(.LabelHeight * ppi))
