@@ -131,6 +131,8 @@ Public Class DataSetTests
     Public Sub ItemsShowTheValuesOfTheCurrentLabelNumber()
         Dim path As String = csvFile("Name,Code" & vbLf & "see [Code],A1" & vbLf & "Bob,B2" & vbLf)
         Using main = newMainWindow()
+            Dim first = newLabel(main)
+            main.setClassicView()
             Dim doc = newLabel(main)
             link(main, path)
             main.miEditAddItemText.PerformClick()
@@ -140,6 +142,7 @@ Public Class DataSetTests
             text.Text = "[Name]"
             barcode.Barcode1.DataToEncode = "[Code]"
             doc.nudCurrentLabelNumber.Value = 2
+            Assert.Equal(1D, first.nudCurrentLabelNumber.Value)
             Dim label2 As String = shown(doc)
             doc.nudCurrentLabelNumber.Value = 1
             Assert.NotEqual(label2, shown(doc))

@@ -10,9 +10,6 @@ Public Class frmMidaDexDocument
     ''' The label file; "" until the label is first saved or opened.
     ''' </summary>
     Public fileName As String = ""
-    ''' <summary>
-    ''' Forms opened for this document (data editors): they close with it.
-    ''' </summary>
     Private spawnedForms As New List(Of Form)
 
     Public Sub New()
@@ -109,14 +106,13 @@ Public Class frmMidaDexDocument
     End Sub
 
     ''' <summary>
-    ''' Shared by the document's number box and its ribbon copy: the sender holds the new label
-    ''' number; both boxes are kept in step and the label shows that record.
+    ''' The label, its number box and (while on the ribbon) its ribbon copy show the sender's number.
     ''' </summary>
     Public Sub nudCurrentLabelNumber_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudCurrentLabelNumber.ValueChanged
         If DesignSpace1 Is Nothing Then Exit Sub
         Dim value As Decimal = CType(sender, NumericUpDown).Value
         If nudCurrentLabelNumber.Value <> value Then nudCurrentLabelNumber.Value = value
-        If mainWindow.activeDocumentLabelNumber_NumericUpDown IsNot Nothing AndAlso mainWindow.ActiveMdiChild Is Me Then
+        If mainWindow.Ribbon1.Controls.Contains(mainWindow.activeDocumentLabelNumber_NumericUpDown) AndAlso mainWindow.ActiveMdiChild Is Me Then
             With mainWindow.activeDocumentLabelNumber_NumericUpDown
                 If .Maximum < nudCurrentLabelNumber.Maximum Then .Maximum = nudCurrentLabelNumber.Maximum
                 If .Value <> value Then .Value = value
