@@ -100,8 +100,10 @@ Public Class Debugger
         If (level = (level And debugThreshHold)) Then
             If debugFile Is Nothing Then
                 ' File.CreateText replaces any existing file, so each run starts a fresh debug log
-                ' on the desktop. The writer then stays open for the rest of the process.
+                ' on the desktop. The writer then stays open for the rest of the process, and
+                ' flushes each line so that an exit or a crash loses none.
                 debugFile = File.CreateText(System.Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\MidaDex Free Barcode Label Design Application debug.log")
+                debugFile.AutoFlush = True
             End If
             ' Lines are prefixed with the numeric level, for example "8192-message".
             debugFile.WriteLine(level & "-" & mesg)
@@ -193,10 +195,11 @@ Public Class Debugger
     End Function
 
     ''' <summary>
-    ''' Reentrancy guard. It is cleared on every exit: the silent return, the no-send return and the
-    ''' Finally block.
+    ''' Reentrancy guard, held by reportingThread. It is cleared on every exit of the report that
+    ''' set it: the silent return, the no-send return and the Finally block.
     ''' </summary>
     Public Shared Erroring As Boolean = False
+    Private Shared reportingThread As System.Threading.Thread
     ''' <summary>
     ''' Logs the error to the hard drive first, then displays it to the screen. If the user asks for it, a report is sent to MidaDex. Any other error that happens attempts to get logged, but otherwise gracefully fails into nothing.
     ''' </summary>
@@ -211,16 +214,19 @@ Public Class Debugger
             overrideException = Err.GetException
             overrideErrNumber = Err.Number
         End If
-        ' While another report is in progress, this call pumps messages and waits for it to
-        ' finish. When isWin8 is true, it returns at once, and this error is neither logged nor
-        ' shown.
-        While Erroring   'block for error 50
+        ' While another thread's report is in progress, this call pumps messages and waits for it
+        ' to finish. When isWin8 is true, it returns at once, and this error is neither logged nor
+        ' shown. A call on the reporting thread itself (from inside its dialog) cannot wait for
+        ' that report: it is reported at once, nested in it, and leaves the guard set.
+        Dim nested As Boolean = Erroring AndAlso reportingThread Is System.Threading.Thread.CurrentThread
+        While Erroring AndAlso Not nested   'block for error 50
             Application.DoEvents()
             If MidaDexApp.isWin8() Then
                 Return
             End If
         End While
         Erroring = True
+        reportingThread = System.Threading.Thread.CurrentThread
         Try
             Dim longMesg As String = ""
             Dim quickMesg As String = ""
@@ -255,7 +261,7 @@ Public Class Debugger
             ' report is sent.
             If silent Then
                 'log and end
-                Erroring = False
+                Erroring = nested
                 Return
             End If
             Dim sendingReport As Boolean = False
@@ -276,7 +282,7 @@ Public Class Debugger
             End Try
             ' When no send option was offered, nothing more is done, and no screenshot is taken.
             If Not DisplaySendOption Then
-                Erroring = False
+                Erroring = nested
                 Return
             End If
             Dim dataStream As New System.IO.MemoryStream
@@ -288,7 +294,9 @@ Public Class Debugger
             Try
                 ' The capture runs after the dialog is closed and DoEvents has run, so the dialog
                 ' has been repainted away and does not cover the screenshot.
-                ScreenCapture.CaptureScreen().Save(dataStream, ImageFormat.Jpeg)
+                Using screenshot As System.Drawing.Image = ScreenCapture.CaptureScreen()
+                    screenshot.Save(dataStream, ImageFormat.Jpeg)
+                End Using
             Catch ex As Exception
                 saveScreenshot = False
                 success = False
@@ -301,7 +309,7 @@ Public Class Debugger
                     ' FileMode.CreateNew throws if the file exists, so only the first screenshot
                     ' of a session is saved. Later attempts fall into the Catch and are logged.
                     Dim objfile As New System.IO.FileStream(picName, IO.FileMode.CreateNew)
-                    objfile.Write(dataStream.GetBuffer(), 0, dataStream.GetBuffer().Length)
+                    objfile.Write(dataStream.GetBuffer(), 0, dataStream.Length)
                     objfile.Close()
                 End If
             Catch ex As Exception
@@ -317,21 +325,21 @@ Public Class Debugger
                     Dim EmailAddr As String = InputBox("Please provide an email address so that the MidaDex staff can contact you when a resolution is determined.", "Reply Email Address")
 
                     Dim fvInfo As System.Reflection.AssemblyFileVersionAttribute = System.Attribute.GetCustomAttribute(System.Reflection.Assembly.GetExecutingAssembly(), GetType(System.Reflection.AssemblyFileVersionAttribute))
-                    ' All report fields travel in the query string. Parameter names are sent
-                    ' exactly as spelled here.
+                    ' All report fields travel in the query string, each value URL-encoded.
+                    ' Parameter names are sent exactly as spelled here.
                     Dim sendToServer As String = _
                     bugTrackerLocation & _
-                    "?ApplicationName=MidaDex Free Barcode Label Design Application" & _
-                    "&ApplicationVersion=" & System.Windows.Forms.Application.ProductVersion & " (" & fvInfo.Version & ")" & _
-                    "&OperatingSystem=" & System.Environment.OSVersion.ToString & _
-                    "&dotNetFramework=" & System.Environment.Version.ToString & _
-                    "&Source=" & sourceMesg & _
-                    "&ErrorNumber=" & numberMesg & _
-                    "&ErrorDescription=" & shortMesg & _
-                    "&Method=" & headerMesg & _
-                    "&StaceTrace=" & Replace(longMesg, vbLf, vbCr) & _
-                    "&ErrorsDuringReporing=" & quickMesg & _
-                    "&EmailAddress=" & EmailAddr
+                    "?ApplicationName=" & Uri.EscapeDataString("MidaDex Free Barcode Label Design Application") & _
+                    "&ApplicationVersion=" & Uri.EscapeDataString(System.Windows.Forms.Application.ProductVersion & " (" & fvInfo.Version & ")") & _
+                    "&OperatingSystem=" & Uri.EscapeDataString(System.Environment.OSVersion.ToString) & _
+                    "&dotNetFramework=" & Uri.EscapeDataString(System.Environment.Version.ToString) & _
+                    "&Source=" & Uri.EscapeDataString(sourceMesg) & _
+                    "&ErrorNumber=" & Uri.EscapeDataString(numberMesg) & _
+                    "&ErrorDescription=" & Uri.EscapeDataString(shortMesg) & _
+                    "&Method=" & Uri.EscapeDataString(headerMesg) & _
+                    "&StaceTrace=" & Uri.EscapeDataString(Replace(longMesg, vbLf, vbCr)) & _
+                    "&ErrorsDuringReporing=" & Uri.EscapeDataString(quickMesg) & _
+                    "&EmailAddress=" & Uri.EscapeDataString(EmailAddr)
 
                     If Not success Then
                         'Just send a message
@@ -374,7 +382,7 @@ Public Class Debugger
 
                         ' Write the binary representation of the image
                         ' out to the request stream
-                        sendStream.Write(dataStream.GetBuffer(), 0, dataStream.GetBuffer().Length)
+                        sendStream.Write(dataStream.GetBuffer(), 0, dataStream.Length)
 
                         ' terminate the disposition section we opened up above
                         writer.Write(vbCrLf)
@@ -411,7 +419,7 @@ Public Class Debugger
                 MsgBox("An error occurred while handling the error." & vbCrLf & ex.Message & vbCr & ex.StackTrace.ToString, MsgBoxStyle.Critical, "Error: Debugger:errorOut")
             End If
         Finally
-            Erroring = False
+            Erroring = nested
         End Try
     End Sub
     ''' <summary>
@@ -452,12 +460,13 @@ Public Class Debugger
             ' Selecting the old bitmap back frees the captured bitmap from the memory DC before
             ' that DC is deleted. SelectObject returns the captured bitmap's handle.
             lngBitmap = SelectObject(lngMemDC, lngOldBitmap)
-            ' Only the two DCs are released here; the bitmap handle is still needed for the image.
+            ' The two DCs are released here; the bitmap handle once the image holds its copy.
             lngResult = DeleteDC(lngDesktopDC)
             lngResult = DeleteDC(lngMemDC)
 
             Dim bmpHandle As IntPtr = New IntPtr(lngBitmap)
-            Return System.Drawing.Image.FromHbitmap(bmpHandle)
+            CaptureScreen = System.Drawing.Image.FromHbitmap(bmpHandle)
+            lngResult = DeleteObject(lngBitmap)
 
 
         End Function

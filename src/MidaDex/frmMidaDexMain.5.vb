@@ -87,7 +87,7 @@ Namespace MidaDex
                 ActiveChild.AttachASpawedForm(ExternalDataForm)
                 If CType(ActiveChild.MdiParent, frmMidaDexMain).Ribbon1.Visible = True Then
                     ActiveChild.WindowState = FormWindowState.Maximized
-                    ExternalDataForm.WindowState = FormWindowState.Maximized
+                    If ExternalDataForm IsNot Nothing Then ExternalDataForm.WindowState = FormWindowState.Maximized
                 End If
 
                 ' Data-set menu options and the Refresh controls depend on the data just edited,
@@ -324,6 +324,7 @@ errorOut:
 
             Exit Sub
 errorOut:
+            Me.Cursor = Cursors.Default
             Call Debugger.errorOut("frmMidaDexMain:miEditProperties_Click", False, True, 0, Nothing) : Exit Sub
         End Sub
 
@@ -522,6 +523,8 @@ errorOut:
             tbTopToolBar.Dock = DockStyle.Top
             Helper.Ribbon = Nothing
             tbLeftToolBar.Visible = True
+            ' The status bar that ribbon mode took off the form comes back.
+            If Not Me.Controls.Contains(StatusBar1) Then Me.Controls.Add(StatusBar1)
             Helper.SetMargins(New Padding(0))
             Helper.MarginsChecked = True
             ' This undoes the raised ribbon-mode bounds set in setRibbonTheme.
@@ -665,6 +668,8 @@ errorOut:
                 If Not activeDocumentLabelNumber_Label Is Nothing And Ribbon1.Controls.Contains(activeDocumentLabelNumber_Label) Then
                     Ribbon1.Controls.Remove(activeDocumentLabelNumber_Label)
                     Ribbon1.Controls.Remove(activeDocumentLabelNumber_NumericUpDown)
+                    activeDocumentLabelNumber_Label.Dispose()
+                    activeDocumentLabelNumber_NumericUpDown.Dispose()
                     activeDocumentLabelNumber_Label = Nothing
                     activeDocumentLabelNumber_NumericUpDown = Nothing
                 End If

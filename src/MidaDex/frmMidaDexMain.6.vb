@@ -249,6 +249,9 @@ Partial Public Class frmMidaDexMain
         Ribbon1.Controls.Remove(activeDocument_MinimizeView)
         Ribbon1.Controls.Remove(activeDocument_NormalView)
         Ribbon1.Controls.Remove(activeDocument_Close)
+        For Each oldControl As Control In {activeDocumentLabelNumber_Label, activeDocumentLabelNumber_NumericUpDown, activeDocument_MinimizeView, activeDocument_NormalView, activeDocument_Close}
+            If oldControl IsNot Nothing Then oldControl.Dispose()
+        Next
 
         ' The buttons are laid out from the ribbon's right edge, 20 pixels each. With a ribbon
         ' 1000 wide, Close sits at 978, Normal at 958 and Minimize at 938.
@@ -342,11 +345,18 @@ Partial Public Class frmMidaDexMain
 
     Public Sub showLabelNumberControls()
         If activeDocumentLabelNumber_Label IsNot Nothing Then
-            activeDocumentLabelNumber_Label.Visible = False
-            activeDocumentLabelNumber_NumericUpDown.Visible = False
-            activeDocument_MinimizeView.Visible = False
-            activeDocument_NormalView.Visible = False
-            activeDocument_Close.Visible = False
+            activeDocumentLabelNumber_Label.Visible = True
+            activeDocumentLabelNumber_NumericUpDown.Visible = True
+            activeDocument_MinimizeView.Visible = True
+            activeDocument_NormalView.Visible = True
+            activeDocument_Close.Visible = True
+
+            ' hideLabelNumberControls took them off the ribbon, so they are put back.
+            Ribbon1.Controls.Add(activeDocumentLabelNumber_Label)
+            Ribbon1.Controls.Add(activeDocumentLabelNumber_NumericUpDown)
+            Ribbon1.Controls.Add(activeDocument_MinimizeView)
+            Ribbon1.Controls.Add(activeDocument_NormalView)
+            Ribbon1.Controls.Add(activeDocument_Close)
         End If
     End Sub
 

@@ -140,79 +140,80 @@ ByVal Redraw As Boolean)
             ' one pass.
             While True
 
-                Dim wizard As New frmLabelCreationWizardNew()
-                wizard.loaded = True
-                Dim ret As DialogResult = wizard.ShowDialog()
+                Using wizard As New frmLabelCreationWizardNew()
+                    wizard.loaded = True
+                    Dim ret As DialogResult = wizard.ShowDialog()
 
-                ' On Cancel the document is never shown.
-                If ret = System.Windows.Forms.DialogResult.Cancel Then
-                    doc.Close()
-                    Exit While
-                End If
-
-                ''open existing label
-                If wizard.rbOpenExistingLabel.Checked Then
-
-                    ' When opening fails, the unused document is closed.
-                    If Not doc.open() Then
+                    ' On Cancel the document is never shown.
+                    If ret = System.Windows.Forms.DialogResult.Cancel Then
                         doc.Close()
-                        Exit While
-                    Else
-                        ' The document is maximized before Show so it opens filling the MDI area.
-                        doc.WindowState = FormWindowState.Maximized
-                        Application.DoEvents()
-                        doc.Show()
                         Exit While
                     End If
 
-                Else
+                    ''open existing label
+                    If wizard.rbOpenExistingLabel.Checked Then
 
-
-                    'open recent file
-                    If wizard.nameOfRecentDocumentToOpen <> "" Then
-
-                        Dim fileToOpen As String = wizard.nameOfRecentDocumentToOpen
-
-                        ' A recent entry whose file is gone shows a message and brings the wizard
-                        ' back.
-                        If Not IO.File.Exists(fileToOpen) Then
-                            MsgBox("The file previously located at '" & fileToOpen & "' has been moved or deleted, and therefore cannot be openned.", MsgBoxStyle.Information)
-                            Continue While
-
-                        End If
-
-                        If Not doc.openFromFile(fileToOpen) Then
+                        ' When opening fails, the unused document is closed.
+                        If Not doc.open() Then
                             doc.Close()
                             Exit While
                         Else
+                            ' The document is maximized before Show so it opens filling the MDI area.
                             doc.WindowState = FormWindowState.Maximized
                             Application.DoEvents()
-
                             doc.Show()
                             Exit While
                         End If
 
                     Else
 
-                        ''create new label
 
-                        Dim wizx As New NewDocumentWizard(doc)
-                        ' The new-label path maximizes the document but does not call Show here.
-                        doc.WindowState = FormWindowState.Maximized
-                        Application.DoEvents()
+                        'open recent file
+                        If wizard.nameOfRecentDocumentToOpen <> "" Then
 
-                        Exit While
+                            Dim fileToOpen As String = wizard.nameOfRecentDocumentToOpen
+
+                            ' A recent entry whose file is gone shows a message and brings the wizard
+                            ' back.
+                            If Not IO.File.Exists(fileToOpen) Then
+                                MsgBox("The file previously located at '" & fileToOpen & "' has been moved or deleted, and therefore cannot be openned.", MsgBoxStyle.Information)
+                                Continue While
+
+                            End If
+
+                            If Not doc.openFromFile(fileToOpen) Then
+                                doc.Close()
+                                Exit While
+                            Else
+                                doc.WindowState = FormWindowState.Maximized
+                                Application.DoEvents()
+
+                                doc.Show()
+                                Exit While
+                            End If
+
+                        Else
+
+                            ''create new label
+
+                            Dim wizx As New NewDocumentWizard(doc)
+                            ' The new-label path maximizes the document but does not call Show here.
+                            doc.WindowState = FormWindowState.Maximized
+                            Application.DoEvents()
+
+                            Exit While
+
+                        End If
 
                     End If
 
-                End If
-
+                End Using
             End While
 
         Else
 
             ' The file is loaded while the splash screen may still be up.
-            doc.openFromFile(fileName)
+            Dim opened As Boolean = doc.openFromFile(fileName)
 
             Do While MidaDexSplashScreen.Visible
                 Application.DoEvents()
@@ -224,6 +225,8 @@ ByVal Redraw As Boolean)
             ' Brings the main window to the front once the splash screen is gone.
             Me.Activate()
 
+            ' When opening fails, the unused document is closed.
+            If Not opened Then doc.Close() : Exit Sub
             doc.WindowState = FormWindowState.Maximized
             Application.DoEvents()
             doc.Show()

@@ -93,7 +93,8 @@ Public Class DataSetTests
     End Sub
 
     ''' <summary>
-    ''' Create on a linked set asks: No opens it read-only, Yes embeds it (rows kept) and opens it editable.
+    ''' Create on a linked set asks: Cancel opens nothing, No opens it read-only, Yes embeds it
+    ''' (rows kept) and opens it editable.
     ''' </summary>
     <Fact>
     Public Sub CreateOnLinkedSetOpensReadOnlyOrEmbedsIt()
@@ -102,6 +103,9 @@ Public Class DataSetTests
             Dim doc = newLabel(main)
             Dim data As LinkedData
             link(main, path)
+            closeNext(DialogResult.Cancel)
+            Assert.Equal(0, closeWhile(Of frmErrorDisplay)(Sub() main.miToolsDataSetsCreateExternalData.PerformClick()))
+            Assert.Empty(main.MdiChildren.OfType(Of frmExternalDataEditor)())
             closeNext(DialogResult.No)
             main.miToolsDataSetsCreateExternalData.PerformClick()
             Dim editor = main.MdiChildren.OfType(Of frmExternalDataEditor)().Single()

@@ -98,6 +98,10 @@ Public Class DocumentTests
             main.activeDocument_Close.PerformClick()
             Assert.NotSame(closing, main.ActiveMdiChild)
             Assert.True(main.Ribbon1.Controls.Contains(main.activeDocumentLabelNumber_NumericUpDown))
+            main.hideLabelNumberControls()
+            main.showLabelNumberControls()
+            Assert.True(main.Ribbon1.Controls.Contains(main.activeDocumentLabelNumber_NumericUpDown))
+            Assert.True(main.activeDocumentLabelNumber_NumericUpDown.Visible)
         End Using
     End Sub
 

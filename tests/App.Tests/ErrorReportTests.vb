@@ -23,20 +23,43 @@ Public Class ErrorReportTests
         listener.Prefixes.Add("http://localhost:18765/")
         listener.Start()
         MidaDex.Debugger.bugTrackerLocation = "http://localhost:18765/bugTracker.aspx"
-        Dim query As String = ""
+        Dim fields As System.Collections.Specialized.NameValueCollection = Nothing
         Dim received = listener.GetContextAsync().ContinueWith(Sub(t)
-                                                                   query = Uri.UnescapeDataString(t.Result.Request.Url.Query)
+                                                                   fields = t.Result.Request.QueryString
                                                                    t.Result.Response.Close()
                                                                End Sub)
         answerNext(Sub(f)
                        CType(f, frmErrorDisplay).butSend.PerformClick()
                        answerNext(Sub(mail) mail.Close())
                    End Sub)
-        MidaDex.Debugger.errorOut("ErrorReportTests:send", False, True, 0, thrown("sent to the tracker"))
+        MidaDex.Debugger.errorOut("ErrorReportTests:send", False, True, 0, thrown("sent & tracked? yes"))
         Assert.True(received.Wait(10000))
         listener.Stop()
-        Assert.Contains("Method=ErrorReportTests:send", query)
-        Assert.Contains("ErrorDescription=sent to the tracker", query)
+        Assert.Equal("ErrorReportTests:send", fields("Method"))
+        Assert.Equal("sent & tracked? yes", fields("ErrorDescription"))
+    End Sub
+
+    ''' <summary>
+    ''' An error reported while the dialog of another report is open is reported at once: it does
+    ''' not wait for the report it is inside of (the watchdog ends such a wait).
+    ''' </summary>
+    <Fact>
+    Public Sub ErrorDuringAReportDoesNotWaitForIt()
+        Dim hung As Boolean = False
+        Using watchdog As New Timer With {.Interval = 5000}
+            AddHandler watchdog.Tick, Sub()
+                                          watchdog.Stop()
+                                          hung = True
+                                          MidaDex.Debugger.Erroring = False
+                                      End Sub
+            answerNext(Sub(f)
+                           watchdog.Start()
+                           MidaDex.Debugger.errorOut("ErrorReportTests:inner", True, False, 0, thrown("inside a report"))
+                           f.Close()
+                       End Sub)
+            MidaDex.Debugger.errorOut("ErrorReportTests:outer", False, False, 0, thrown("outer report"))
+        End Using
+        Assert.False(hung)
     End Sub
 
 End Class

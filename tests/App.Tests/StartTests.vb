@@ -6,6 +6,12 @@ Public Class StartTests
     Public Sub DebugArgumentSetsThresholdAndBadOneShowsUsage()
         Assert.Equal("label.mdxl", MidaDexApp.parseArguments({"/D=8193", "label.mdxl"}))
         Assert.Equal(8193, Debugger.debugThreshHold)
+        Dim desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
+        IO.Directory.CreateDirectory(desktop)
+        Debugger.traceOut("traced")
+        Using log As New IO.FileStream(IO.Path.Combine(desktop, "MidaDex Free Barcode Label Design Application debug.log"), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite), reader As New IO.StreamReader(log)
+            Assert.Contains("8192-traced", reader.ReadToEnd())
+        End Using
         Dim shown As String = ""
         answerNext(Sub(f)
                        shown = f.Text
