@@ -11,9 +11,10 @@ Public Class BarcodeTests
         Return bc
     End Function
 
-    Private Shared Function encode(ByVal symbology As Symbologies, ByVal data As String) As LinearEncoder
+    Private Shared Function encode(ByVal symbology As Symbologies, ByVal data As String, Optional ByVal characterSet As Code128CharacterSets = Code128CharacterSets.Auto) As LinearEncoder
         Dim enc As New LinearEncoder()
         enc.symbology = symbology
+        enc.Code128CharacterSet = characterSet
         enc.UserData = data
         enc.checkCharacter = False
         enc.EncodeDataForBarcoding()
@@ -33,6 +34,68 @@ Public Class BarcodeTests
         Assert.Equal("*+A*", enc.EncodedData.ToString())
         Assert.Equal("a", enc.HRText.ToString())
         Assert.Equal("*A*", encode(Symbologies.Code39Ext, "A" & ChrW(128)).EncodedData.ToString())
+    End Sub
+
+    <Fact>
+    Public Sub UPCEEncodesOnlyZeroSuppressibleNumbers()
+        Assert.Equal("0123450" & "5", encode(Symbologies.UPCe, "01200000345").EncodedData.ToString())
+        Assert.Equal("The UPCE data is incorrect", encode(Symbologies.UPCe, "01234567890").DataErrors.ErrorDescription)
+    End Sub
+
+    ''' <summary>
+    ''' A lone control character in fixed set B or C goes through set A and the next character
+    ''' is encoded as itself.
+    ''' </summary>
+    <Fact>
+    Public Sub FixedCode128SetsEncodeALoneControlCharacterAndKeepTheNext()
+        Dim shift As String = ChrW(201)
+        Assert.Contains("A" & shift & "m" & ChrW(200) & "B", encode(Symbologies.Code128, "A" & vbCr & "B", Code128CharacterSets.B).EncodedData.ToString())
+        Assert.Contains("12" & shift & "M9934", encode(Symbologies.Code128, "12" & vbCr & "34", Code128CharacterSets.C).EncodedData.ToString())
+    End Sub
+
+    <Fact>
+    Public Sub XDimensionInMilsMatchesCentimetresAndIgnoresLessThanOneMil()
+        Dim bc As Barcode = newBarcode()
+        Assert.Equal(bc.XDimensionCM / 0.00254, bc.XDimensionMILS, 2)
+        bc.XDimensionMILS = 0.5
+        Assert.Equal(0.03, bc.XDimensionCM, 4)
+    End Sub
+
+    ''' <summary>The picture that SaveImageAs writes.</summary>
+    Private Shared Function saved(ByVal bc As Barcode) As Bitmap
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "BarcodeTests.png")
+        Assert.True(bc.SaveImageAs(path, Imaging.ImageFormat.Png))
+        Return New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
+    End Function
+
+    Private Shared Function pixels(ByVal bmp As Bitmap, ByVal rows As Integer) As IEnumerable(Of Integer)
+        Return Enumerable.Range(0, rows * bmp.Width).Select(Function(i) bmp.GetPixel(i Mod bmp.Width, i \ bmp.Width).ToArgb())
+    End Function
+
+    ''' <summary>
+    ''' Text on top goes below the caption (whose band stays as without text) and above the bars,
+    ''' which keep their blank bottom margin; the control paints the same picture and leaves the
+    ''' paint Graphics usable.
+    ''' </summary>
+    <Fact>
+    Public Sub TextOnTopSitsBetweenCaptionAndBarsInPictureAndControl()
+        Dim bc As Barcode = newBarcode()
+        bc.DataToEncode = "HELLO-123"
+        bc.CaptionAbove = "CAPTION"
+        bc.ShowText = False
+        Dim captionOnly As Bitmap = saved(bc)
+        Dim band As Integer = CInt(Fix(bc.topMarginPixels + bc.CaptionTextFontHeightAbove + bc.captionTopSpacePixels))
+        bc.ShowText = True
+        bc.ShowTextLocation = HRTextPositions.Top
+        Dim picture As Bitmap = saved(bc)
+        Assert.Equal(pixels(captionOnly, band), pixels(picture, band))
+        Assert.All(Enumerable.Range(0, picture.Width), Sub(x) Assert.Equal(Color.White.ToArgb(), picture.GetPixel(x, picture.Height - 1).ToArgb()))
+        Using painted As New Bitmap(picture.Width, picture.Height), g As Graphics = Graphics.FromImage(painted)
+            GetType(Barcode).GetMethod("OnPaint", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(bc, {New PaintEventArgs(g, New Rectangle(Point.Empty, painted.Size))})
+            Assert.Equal(pixels(picture, picture.Height), pixels(painted, picture.Height))
+            g.Clear(Color.Black)
+            Assert.Equal(Color.Black.ToArgb(), painted.GetPixel(0, 0).ToArgb())
+        End Using
     End Sub
 
     <Fact>

@@ -219,6 +219,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
         grfx.PageUnit = GraphicsUnit.Pixel
         grfx.PageScale = 1
         PaintEntryPoint(grfx, grfx.DpiX, autoSize, True)
+        grfx.Dispose()
     End Sub
 
     ''' <summary>
@@ -270,6 +271,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
     ''' </summary>
     Public Function SaveMetafile(ByVal FileNameAndPath As String) As Boolean
         Try
+            If mPicture IsNot Nothing Then mPicture.Dispose()
             mPicture = Nothing
             CreateImageObject()
             mPicture.Save(FileNameAndPath)
@@ -286,6 +288,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
     ''' </summary>
     Public Function SaveIndependentEMF(ByVal FileNameAndPath As String) As Boolean
         Try
+            If mIndependentEMF IsNot Nothing Then mIndependentEMF.Dispose()
             mIndependentEMF = Nothing
             CreateIndependentEMF()
             mIndependentEMF.Save(FileNameAndPath)
@@ -365,7 +368,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
                     If mPrinterGraphics Is Nothing Then
                         mPrinterGraphics = settings.PrinterSettings.CreateMeasurementGraphics()
                     End If
-                    currentResolution = DefaultPrinterResolution
+                    currentResolution = If(DefaultPrinterResolution > 0, DefaultPrinterResolution, 600)
                 End If
             Else
                 ' For a named printer the settings are switched to that name. An invalid name
@@ -450,31 +453,29 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
             ' 270 degrees the width and height are swapped and the offsets are mapped to match
             ' PaintOnGraphics.
             If IsImageObject AndAlso backgroundColor <> Color.Transparent Then
-                If MyBase.rotationAngle = RotationAngles.Zero_Degrees Then
-                    grfx.FillRectangle(New SolidBrush(backgroundColor), mXOffset, mYOffset, CanvasSize.Width, CanvasSize.Height)
-                ElseIf MyBase.rotationAngle = RotationAngles.One_Hundred_Eighty_Degrees Then
-                    grfx.FillRectangle(New SolidBrush(backgroundColor), -mXOffset, -mYOffset, CanvasSize.Width, CanvasSize.Height)
-                ElseIf MyBase.rotationAngle = RotationAngles.Ninety_Degrees Then
-                    grfx.FillRectangle(New SolidBrush(backgroundColor), -mYOffset, mXOffset, CanvasSize.Height, CanvasSize.Width)
-                ElseIf MyBase.rotationAngle = RotationAngles.Two_Hundred_Seventy_Degrees Then
-                    grfx.FillRectangle(New SolidBrush(backgroundColor), mYOffset, -mXOffset, CanvasSize.Height, CanvasSize.Width)
-                End If
+                Using background As New SolidBrush(backgroundColor)
+                    If MyBase.rotationAngle = RotationAngles.Zero_Degrees Then
+                        grfx.FillRectangle(background, mXOffset, mYOffset, CanvasSize.Width, CanvasSize.Height)
+                    ElseIf MyBase.rotationAngle = RotationAngles.One_Hundred_Eighty_Degrees Then
+                        grfx.FillRectangle(background, -mXOffset, -mYOffset, CanvasSize.Width, CanvasSize.Height)
+                    ElseIf MyBase.rotationAngle = RotationAngles.Ninety_Degrees Then
+                        grfx.FillRectangle(background, -mYOffset, mXOffset, CanvasSize.Height, CanvasSize.Width)
+                    ElseIf MyBase.rotationAngle = RotationAngles.Two_Hundred_Seventy_Degrees Then
+                        grfx.FillRectangle(background, mYOffset, -mXOffset, CanvasSize.Height, CanvasSize.Width)
+                    End If
+                End Using
             End If
             RotateTheImage(grfx)
             If MyBase.captionAbove <> "" Then
                 DrawTopCaption(grfx)
             End If
             CalculateUPCEANTextPositions(grfx, textFont, EncodedData.ToString())
-            ' When the text is on top, topMarginPixels is pushed down by the caption, the text
-            ' height and the text margin so the bars start below them. savedTopMargin restores it
-            ' before the bottom caption is drawn.
+            ' When the text is on top, topMarginPixels is pushed down by the text height and the
+            ' text margin so the bars start below them (the bars add the top caption themselves).
+            ' savedTopMargin restores it before the bottom caption is drawn.
             If MyBase.showText AndAlso MyBase.showTextLocation = HRTextPositions.Top Then
                 DrawHRText(grfx, HRText.ToString(), dpi)
                 topMarginPixels = savedTopMargin
-                If MyBase.captionAbove <> "" Then
-                    topMarginPixels += captionTopSpacePixels
-                    topMarginPixels += CaptionTextFontHeightAbove
-                End If
                 topMarginPixels += HRTextFontHeight
                 topMarginPixels += hrMarginPixels
             End If
@@ -1374,6 +1375,9 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
     ''' <param name="InvisibleInstance">Marks the instance as not shown on a form.</param>
     Public Sub New(ByVal InvisibleInstance As Boolean)
 
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
         'Add any initialization after the InitializeComponent() call
         Me.SetStyle(ControlStyles.SupportsTransparentBackColor, True)
         ForeColor = Color.Black
@@ -1477,7 +1481,6 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
         ' calculated canvas.
         PaintEntryPoint(grfx, grfx.DpiX, autoSize, False)
         SizeControlArea(grfx)
-        grfx.Dispose()
         grfx = Nothing
     End Sub
     ''' <summary>

@@ -75,7 +75,7 @@ Public Class CalculateSizePaint
     ''' One mil is 0.00254 cm. The setters below keep X_Dimension and X_Dimension_Mils in step
     ''' through that factor.
     ''' </summary>
-    Private X_Dimension_Mils As Single = 0.07619999
+    Private X_Dimension_Mils As Single = 0.03F / 0.00254F
     Private postnetHeightTallBar As Single = 0.3226
     Private narrow2WideRatio As Single = 2
     Private postnetHeightShortBar As Single = 0.127
@@ -298,7 +298,7 @@ Public Class CalculateSizePaint
             If ReturnValue < 3 Or ReturnValue > 5 Then
                 ReturnValue = 0
             End If
-            spacingNumber = Value
+            spacingNumber = ReturnValue
         End Set
     End Property
     Friend Property inSuppSeparationCM() As Single
@@ -824,7 +824,6 @@ Public Class CalculateSizePaint
         Me.SetHRTextFont(grfx, resolution)
         Me.CalculateCanvasSize(grfx)
 
-        FontBitmap = Nothing
         '***************************************************
         Try
             ' The Bitmap constructor throws when the size is too large for GDI+. The Catch then
@@ -837,7 +836,8 @@ Public Class CalculateSizePaint
             ' fontHeightPixels holds the measured width and fontWidthpixels the height, so the
             ' message bitmap is text-wide and one line tall.
             Dim fontHeightPixels As Single = grfx.MeasureString(TextToDraw, captionFontBelow).Width
-
+            grfx.Dispose()
+            FontBitmap.Dispose()
 
             FontBitmap = New Bitmap(CInt(Fix(fontHeightPixels)), CInt(Fix(fontWidthpixels)))
             FontBitmap.SetResolution(resolution, resolution)
@@ -845,12 +845,18 @@ Public Class CalculateSizePaint
             grfx.PageUnit = GraphicsUnit.Pixel
             grfx.PageScale = 1
 
-            grfx.FillRectangle(New SolidBrush(Color.White), 0, 0, fontHeightPixels, fontWidthpixels)
-            grfx.DrawString(TextToDraw, captionFontBelow, New SolidBrush(Color.Black), 0, 0)
+            grfx.FillRectangle(Brushes.White, 0, 0, fontHeightPixels, fontWidthpixels)
+            grfx.DrawString(TextToDraw, captionFontBelow, Brushes.Black, 0, 0)
+            grfx.Dispose()
+            Me.inCheckCharacterInText = Stored_CheckCharacterInText
+            Me.checkCharacter = Stored_CheckCharacter
+            Me.ClearTableValues()
             Return FontBitmap
         End Try
         grfx.Dispose()
         grfx = Nothing
+        FontBitmap.Dispose()
+        FontBitmap = Nothing
 
         grfx = Graphics.FromImage(bmpPicture)
 
@@ -874,15 +880,14 @@ Public Class CalculateSizePaint
 
             Me.CalculateUPCEANTextPositions(grfx, textFont, Me.EncodedData.ToString)
 
-            ' Text on top is drawn at the original top margin. The margin then moves down past the
-            ' caption, text and text margin so the bars start lower. It is put back before the
-            ' bottom caption is drawn.
+            ' Text on top is drawn below the caption at the original top margin. The margin then
+            ' moves down past the text and text margin so the bars (which add the caption
+            ' themselves) start lower. It is put back before the bottom caption is drawn.
             If Me.showText = True Then
                 If Me.showTextLocation = HRTextPositions.Top Then
                     Me.DrawHRText(grfx, Me.HRText.ToString, resolution)
 
                     topMarginPixels = CurrentTopMargin
-                    If captionAbove <> "" Then topMarginPixels = topMarginPixels + captionTopSpacePixels + CaptionTextFontHeightAbove
                     topMarginPixels = topMarginPixels + HRTextFontHeight
                     topMarginPixels = topMarginPixels + hrMarginPixels
                 End If
@@ -922,9 +927,12 @@ Public Class CalculateSizePaint
             ' The first call only measures, so the canvas takes the size of the error text. A
             ' bitmap of that size is then made and the second call paints it.
             Me.DrawErrorText(grfx, Me.DataErrors.ErrorDescription, resolution, False)
+            grfx.Dispose()
+            bmpPicture.Dispose()
             bmpPicture = New Bitmap(CInt(Fix(CanvasSize.Width)), CInt(Fix(CanvasSize.Height)))
             grfx = Graphics.FromImage(bmpPicture)
             Me.DrawErrorText(grfx, Me.DataErrors.ErrorDescription, resolution, True)
+            grfx.Dispose()
         End If
 
         Me.inCheckCharacterInText = Stored_CheckCharacterInText
@@ -1282,7 +1290,7 @@ Public Class CalculateSizePaint
             Else
                 ' Text at the top is lifted by one bearer-bar thickness, so it clears the upper
                 ' bearer bar drawn at the top margin.
-                YCoordStart = Me.topMarginPixels - Me.bearerBarHorizontal * XDimensionPixels
+                YCoordStart += Me.topMarginPixels - Me.bearerBarHorizontal * XDimensionPixels
             End If
             If Me.symbology = Symbologies.IntelligentMail Then
                 myFormat.Alignment = StringAlignment.Near
@@ -1726,7 +1734,6 @@ Public Class CalculateSizePaint
                                 End If
                             End If
                         Next
-                        CanvasSize.Width = CanvasSize.Width + ((1 * Me.XDimensionPixels * Me.whiteBarIncrease))
                     Next
                 End If
                 CanvasSize.Height = CanvasSize.Height + Me.barHeightPixels
@@ -3182,7 +3189,9 @@ Public Class CalculateSizePaint
                 End If
             End If
             LocalBarPosition += Me.getCaptionAboveHeight()
-            grfx.FillRectangle(New SolidBrush(Me.barColor), Me.XCoordForBar + mXOffset, LocalBarPosition + mYOffset, Me.XDimensionPixels, LocalBarHeight)
+            Using barBrush As New SolidBrush(Me.barColor)
+                grfx.FillRectangle(barBrush, Me.XCoordForBar + mXOffset, LocalBarPosition + mYOffset, Me.XDimensionPixels, LocalBarHeight)
+            End Using
             Me.XCoordForBar += Me.XDimensionPixels
             Me.XCoordForBar += Me.postNetSpacingPixels
         Next n1
@@ -3219,7 +3228,9 @@ Public Class CalculateSizePaint
         If captionAbove <> "" Then
             LocalBarPosition += captionTopSpacePixels + Me.CaptionTextFontHeightAbove
         End If
-        grfx.FillRectangle(New SolidBrush(Me.barColor), Me.XCoordForBar + mXOffset, CSng(LocalBarPosition) + mYOffset, Me.XDimensionPixels, LocalBarHeight)
+        Using barBrush As New SolidBrush(Me.barColor)
+            grfx.FillRectangle(barBrush, Me.XCoordForBar + mXOffset, CSng(LocalBarPosition) + mYOffset, Me.XDimensionPixels, LocalBarHeight)
+        End Using
         Me.XCoordForBar += Me.XDimensionPixels + Me.postNetSpacingPixels
     End Sub
 

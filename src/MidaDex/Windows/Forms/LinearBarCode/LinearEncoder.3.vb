@@ -1135,30 +1135,31 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
             tempDataRight = UserData.Substring(6, 5)
 
             ' The branches reverse UPCe7To11. For example, 01230000045 (manufacturer 12300,
-            ' product 00045) matches "300" and becomes 0123453.
-            If tempDataLeft.Substring(2, 3) = "000" OrElse _
+            ' product 00045) matches "300" and becomes 0123453. Each branch needs the product
+            ' digits that it drops to be zeros; a number that no branch takes is an error.
+            If (tempDataLeft.Substring(2, 3) = "000" OrElse _
                     tempDataLeft.Substring(2, 3) = "100" OrElse _
-                    tempDataLeft.Substring(2, 3) = "200" Then
+                    tempDataLeft.Substring(2, 3) = "200") AndAlso tempDataRight.Substring(0, 2) = "00" Then
 
                 EncodedData.Append(UserData.Substring(0, 1))
                 EncodedData.Append(tempDataLeft.Substring(0, 2))
                 EncodedData.Append(tempDataRight.Substring(2, 3))
                 EncodedData.Append(tempDataLeft.Substring(2, 1))
 
-            ElseIf tempDataLeft.Substring(2, 3) = "300" OrElse _
+            ElseIf (tempDataLeft.Substring(2, 3) = "300" OrElse _
                     tempDataLeft.Substring(2, 3) = "400" OrElse _
                     tempDataLeft.Substring(2, 3) = "500" OrElse _
                     tempDataLeft.Substring(2, 3) = "600" OrElse _
                     tempDataLeft.Substring(2, 3) = "700" OrElse _
                     tempDataLeft.Substring(2, 3) = "800" OrElse _
-                    tempDataLeft.Substring(2, 3) = "900" Then
+                    tempDataLeft.Substring(2, 3) = "900") AndAlso tempDataRight.Substring(0, 3) = "000" Then
 
                 EncodedData.Append(UserData.Substring(0, 1))
                 EncodedData.Append(tempDataLeft.Substring(0, 3))
                 EncodedData.Append(tempDataRight.Substring(3, 2))
                 EncodedData.Append("3")
 
-            ElseIf tempDataLeft.Substring(3, 2) = "10" OrElse _
+            ElseIf (tempDataLeft.Substring(3, 2) = "10" OrElse _
                     tempDataLeft.Substring(3, 2) = "20" OrElse _
                     tempDataLeft.Substring(3, 2) = "30" OrElse _
                     tempDataLeft.Substring(3, 2) = "40" OrElse _
@@ -1166,19 +1167,21 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
                     tempDataLeft.Substring(3, 2) = "60" OrElse _
                     tempDataLeft.Substring(3, 2) = "70" OrElse _
                     tempDataLeft.Substring(3, 2) = "80" OrElse _
-                    tempDataLeft.Substring(3, 2) = "90" Then
+                    tempDataLeft.Substring(3, 2) = "90") AndAlso tempDataRight.Substring(0, 4) = "0000" Then
 
                 EncodedData.Append(UserData.Substring(0, 1))
                 EncodedData.Append(tempDataLeft.Substring(0, 4))
                 EncodedData.Append(tempDataRight.Substring(4, 1))
                 EncodedData.Append("4")
 
-            ElseIf tempDataLeft.Substring(4, 1) <> "0" Then
+            ElseIf tempDataLeft.Substring(4, 1) <> "0" AndAlso tempDataRight.Substring(0, 4) = "0000" AndAlso tempDataRight.Substring(4, 1) >= "5" Then
 
                 EncodedData.Append(UserData.Substring(0, 1))
                 EncodedData.Append(tempDataLeft)
                 EncodedData.Append(tempDataRight.Substring(4, 1))
 
+            Else
+                DataErrors.ErrorDescription = "The UPCE data is incorrect"
             End If
 
             ' The printed text is the number system digit plus six digits. The check digit is kept

@@ -602,7 +602,6 @@ Partial Public Class LinearEncoder
 							Case "_4"
 								HRText.Append("&")
 						End Select
-						HRText.Append(UserData.Substring(x, 1))
 						EncodedData.Append(UserData.Substring(x, 2))
 						x += 1
 					End If

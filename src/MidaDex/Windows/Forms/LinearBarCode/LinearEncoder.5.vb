@@ -455,10 +455,10 @@ Partial Public Class LinearEncoder
                         Case Code128CharacterSets.A
                             EncodedData.Append(c(i))
                         Case Code128CharacterSets.B
-                            If c(i) < " "c Then
+                            If i < UserData.Length - 1 AndAlso c(i + 1) < " "c AndAlso c(i + 1) > ChrW(0) Then
                                 EncodedData.Append(ChrW(SWITCH_TO_A))
                                 EncodedData.Append(ChrW(AscW(c(i)) + 96))
-                                EncodedData.Append(ChrW(AscW(EncodedData.Chars(i + 1)) + 96))
+                                EncodedData.Append(ChrW(AscW(c(i + 1)) + 96))
                                 EncodedData.Append(ChrW(SWITCH_TO_B))
                                 i += 1
                             Else
@@ -467,7 +467,7 @@ Partial Public Class LinearEncoder
                                 EncodedData.Append(ChrW(SWITCH_TO_B))
                             End If
                         Case Code128CharacterSets.C
-                            If c(i) < " "c Then
+                            If i < UserData.Length - 1 AndAlso c(i + 1) < " "c AndAlso c(i + 1) > ChrW(0) Then
                                 EncodedData.Append(ChrW(SWITCH_TO_A))
                                 EncodedData.Append(ChrW(SWITCH_TO_A))
                                 EncodedData.Append(ChrW(AscW(c(i)) + 64))
@@ -712,8 +712,8 @@ Partial Public Class LinearEncoder
                             reversed = ""
                             isValid = True
                             For ctr = modIndex To 0 Step -1
-                                If c(ctr - 3) = "~"c Then ctr -= 3
-                                If Char.IsDigit(c.ToString, ctr) Then
+                                If ctr >= 3 AndAlso c(ctr - 3) = "~"c Then ctr -= 3
+                                If Char.IsDigit(c(ctr - 1)) Then
                                     If reversed.Length >= modLength Then
                                         Exit For
                                     Else
