@@ -146,6 +146,34 @@ Public Class BarcodeTests
         Assert.Equal("HELLO-123", bc.DataToEncode)
     End Sub
 
+    ''' <summary>
+    ''' An integer-only box cuts a typed decimal part and reports the change; a positive-only box
+    ''' refuses a pasted negative number.
+    ''' </summary>
+    <Fact>
+    Public Sub NumberBoxKeepsToIntegersAndToPositiveNumbers()
+        Dim box As New NumberBox With {.numberOfDecimalPlaces = 0}
+        Dim changes As Integer = 0
+        AddHandler box.ValueChanged, Sub(sender, e) changes += 1
+        closeWhile(Of Form)(Sub() box.dataTextBoxField.Text = "1.5")
+        Assert.Equal("1", box.dataTextBoxField.Text)
+        Assert.NotEqual(0, changes)
+        box = New NumberBox With {.positiveNumbersOnly = True}
+        box.dataTextBoxField.Text = "-1"
+        Assert.Equal("", box.dataTextBoxField.Text)
+    End Sub
+
+    ''' <summary>
+    ''' Products of small decimals and of zero (run aside, so a product that never ends fails).
+    ''' </summary>
+    <Fact>
+    Public Sub PrecisionNumberMultipliesSmallDecimalsAndZero()
+        Assert.Equal(New precisionNumber(".01").Value, New precisionNumber("0.1").op_Multiply(New precisionNumber("0.1")).Value)
+        Dim product = Threading.Tasks.Task.Run(Function() New precisionNumber("0").op_Multiply(New precisionNumber("2.5")).Value)
+        Assert.True(product.Wait(10000))
+        Assert.Equal("0", product.Result)
+    End Sub
+
     <Fact>
     Public Sub StartupNoticeShowsOncePerDay()
         Registry.CurrentUser.CreateSubKey("Software\MidaDex.com\LinearFormsControl").SetValue("LastFreePopup", Date.Now.AddDays(-1).ToString())

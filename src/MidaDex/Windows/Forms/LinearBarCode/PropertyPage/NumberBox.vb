@@ -175,13 +175,16 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
                 ' Group separators are removed only for validation, and the text box keeps them
                 ' unless it is rewritten.
                 Dim input As String = dataTextBoxField.Text.Replace(CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator, "")
-                If IsNumeric(input) Then
+                ' In positive-only mode a negative number is refused like any other invalid text.
+                If IsNumeric(input) AndAlso Not (mpositiveNumbersOnly AndAlso Str_Left(input.Trim, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign) Then
                     If Str_Right(input, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
                         dataTextBoxField.Text = Str_Left(input, dataTextBoxField.Text.Length - 1)
                     End If
                     ' Each rewrite of the text re-enters this handler, so ValueChanged can be
                     ' raised more than once for one keystroke.
-                    If Me.numberOfDecimalPlaces = 0 AndAlso input.Trim <> "" Then dataTextBoxField.Text = Convert.ToString(Convert.ToInt32(input)) 'remove leading zero's
+                    ' With 0 places a decimal part or exponent is cut off: "1.5" becomes "1" and
+                    ' "1e3" becomes "1000".
+                    If Me.numberOfDecimalPlaces = 0 AndAlso input.Trim <> "" Then dataTextBoxField.Text = Math.Truncate(Double.Parse(input)).ToString("0") 'remove leading zero's
                 ElseIf Not mpositiveNumbersOnly Then
                     If Str_Left(input, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
                         If input.Length = 1 OrElse IsNumeric(Str_Right(input, input.Length - 1)) Then

@@ -120,7 +120,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
 
         Private Function IsNumeric(ByVal s As String) As Boolean
             Try
-                If s.Trim = "" Then Return True
+                If s = "" Then Return True
                 Dim d As Double = Double.Parse(s)
             Catch
                 Return False
@@ -233,16 +233,21 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
                 x -= 1
             End If
             ' The count-down stops only when ft's integer part reads "1", so the receiver's digits
-            ' with the separator removed must form a whole number of at least 1.
+            ' with the separator removed must form a whole number of at least 1; a zero receiver
+            ' gives zero at once.
+            If ft.integerValue = "0" Then Return New precisionNumber("0")
             Do Until ft.integerValue = "1"
                 ot1 = ot1.op_Add(ot)
                 ft = ft.op_Add(New precisionNumber("-1"))
             Loop
+            ' A product with fewer than x digits gets leading zeros: .1 times .1 gives "1" with x = 2,
+            ' read as "01", so .01.
+            Dim digits As String = ot1.Value.PadLeft(x, "0"c)
             ' The result is negative when exactly one operand is negative.
             If (pn.isPositive AndAlso Not isPositive) OrElse (Not pn.isPositive And isPositive) Then
-                Return New precisionNumber(CultureInfo.CurrentCulture.NumberFormat.NegativeSign & Str_Left(ot1.Value, ot1.Value.Length - x) & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Str_Right(ot1.Value, x))
+                Return New precisionNumber(CultureInfo.CurrentCulture.NumberFormat.NegativeSign & Str_Left(digits, digits.Length - x) & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Str_Right(digits, x))
             Else
-                Return New precisionNumber(Str_Left(ot1.Value, ot1.Value.Length - x) & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Str_Right(ot1.Value, x))
+                Return New precisionNumber(Str_Left(digits, digits.Length - x) & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Str_Right(digits, x))
             End If
         End Function
 
