@@ -65,7 +65,9 @@ Public Class BarcodeTests
     Private Shared Function saved(ByVal bc As Barcode) As Bitmap
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "BarcodeTests.png")
         Assert.True(bc.SaveImageAs(path, Imaging.ImageFormat.Png))
-        Return New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(path)))
+        Dim png() As Byte = IO.File.ReadAllBytes(path)
+        IO.File.Delete(path)
+        Return New Bitmap(New IO.MemoryStream(png))
     End Function
 
     Private Shared Function pixels(ByVal bmp As Bitmap, ByVal rows As Integer) As IEnumerable(Of Integer)
@@ -111,13 +113,10 @@ Public Class BarcodeTests
     Public Sub SaveImageAsWritesPngOfComputedSize()
         Dim bc As Barcode = newBarcode()
         bc.DataToEncode = "HELLO-123"
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "BarcodeTests.png")
-        Assert.True(bc.SaveImageAs(path, Imaging.ImageFormat.Png))
-        Using img As Image = Image.FromFile(path)
+        Using img As Image = saved(bc)
             Assert.Equal(Imaging.ImageFormat.Png.Guid, img.RawFormat.Guid)
             Assert.Equal(New Size(CInt(Fix(bc.CanvasSize.Width)), CInt(Fix(bc.CanvasSize.Height))), img.Size)
         End Using
-        IO.File.Delete(path)
     End Sub
 
     <Fact>
