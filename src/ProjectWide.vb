@@ -1,11 +1,11 @@
 Module ProjectWide
 
-    Private Function OnResolveAssembly(ByVal c As Object, _
-                                       ByVal d As System.ResolveEventArgs) As _
+    Private Function OnResolveAssembly(ByVal sender As Object, _
+                                       ByVal args As System.ResolveEventArgs) As _
                                        System.Reflection.Assembly
         Dim assemblyName As String = _
             "Vitevic.EmbeddedAssembly." & _
-            New System.Reflection.AssemblyName(d.Name).Name & ".dll"
+            New System.Reflection.AssemblyName(args.Name).Name & ".dll"
 
         Dim manifestResourceStream As System.IO.Stream = _
             System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(assemblyName)
