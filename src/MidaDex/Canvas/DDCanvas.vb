@@ -225,17 +225,17 @@ Public Class DDCanvas
     End Function
 
     ''' <summary>
-    ''' Puts an item on top of the label, read from node when one is given. A new item (flag) is a
-    ''' change of the label and becomes the selection.
+    ''' Puts an item on top of the label, read from node when one is given. An item the user
+    ''' adds (byUser) is a change of the label and becomes the selection.
     ''' </summary>
-    Private Function addItem(ByVal item As DDItem, ByVal node As XmlNode, ByVal flag As Boolean) As DDComponent
+    Private Function addItem(ByVal item As DDItem, ByVal node As XmlNode, ByVal byUser As Boolean) As DDComponent
         item.Canvas = Me
         If node IsNot Nothing Then item.readXml(node)
         Dim c As New DDComponent()
         c.DdSubComponent1 = item
-        If flag Then changing()
+        If byUser Then changing()
         items.Add(c)
-        If flag Then
+        If byUser Then
             selection.Clear()
             selection.Add(c)
             changed()
@@ -287,13 +287,13 @@ Public Class DDCanvas
     End Sub
 
     ''' <summary>
-    ''' An ellipse or a rectangle; with a node it is rebuilt from that XML. flag: a change of the
+    ''' An ellipse or a rectangle; with a node it is rebuilt from that XML. byUser: a change of the
     ''' label by the user (undo, selection); False just places it.
     ''' </summary>
-    Public Sub addShape(ByVal node As XmlNode, ByVal shape As DDShapes, ByVal flag As Boolean)
+    Public Sub addShape(ByVal node As XmlNode, ByVal shape As DDShapes, ByVal byUser As Boolean)
         Dim item As New DDShape()
         item.Shape = shape
-        addItem(item, node, flag)
+        addItem(item, node, byUser)
     End Sub
 
     ''' <summary>
