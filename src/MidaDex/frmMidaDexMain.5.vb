@@ -297,7 +297,7 @@ errorOut:
             If f.DesignSpace1.LabelComponent1.ExternalDataSet Is Nothing Then Exit Sub
             ' The classic toolbar button, its separator and the ribbon Sync button are shown or
             ' hidden together.
-            If f.DesignSpace1.LabelComponent1.ExternalDataSet.AnyNonExternalDataSets Then
+            If f.DesignSpace1.LabelComponent1.ExternalDataSet.AnyExternalDataSets Then
                 tbSeparator7.Visible = True
                 tbDBRefresh.Visible = True
                 ribButDataSetsSync.Visible = True

@@ -37,7 +37,7 @@ Public Class LinkedDataSet
     ''' <summary>
     ''' True when any entry is linked to a file (the refresh button shows).
     ''' </summary>
-    Public ReadOnly Property AnyNonExternalDataSets() As Boolean
+    Public ReadOnly Property AnyExternalDataSets() As Boolean
         Get
             For Each d As LinkedData In tables
                 If d.ExternalDataType <> LinkedData.ExternalDataTypes.Embedded Then Return True
