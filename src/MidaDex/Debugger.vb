@@ -207,7 +207,7 @@ Public Class Debugger
     ''' Note that this function is also used to report in cases where the method must block or is reentrant
     ''' </remarks>
     Public Shared Sub errorOut(headerMesg As String, Optional ByVal silent As Boolean = False, Optional ByVal DisplaySendOption As Boolean = True, Optional ByVal overrideErrNumber As Integer = Nothing, Optional ByVal overrideException As Exception = Nothing)
-        Dim EndLogged As Boolean
+        Dim errorLogged As Boolean
         ' With no exception passed, the error is taken from the current VB Err state, so call this
         ' from inside the handler. Any passed overrideErrNumber is then replaced by Err.Number.
         If overrideException Is Nothing Then
@@ -229,7 +229,7 @@ Public Class Debugger
         reportingThread = System.Threading.Thread.CurrentThread
         Try
             Dim longMesg As String = ""
-            Dim quickMesg As String = ""
+            Dim reportingErrors As String = ""
             Dim shortMesg As String = ""
             Dim sourceMesg As String = ""
             Dim numberMesg As String = ""
@@ -252,9 +252,9 @@ Public Class Debugger
                 firstErrorTime = Replace(Now.ToString, "/", "-")
                 firstErrorTime = Replace(firstErrorTime, ":", ".")
             End If
-            ' EndLogged records whether the disk log succeeded. The outer Catch uses it to choose
+            ' errorLogged records whether the disk log succeeded. The outer Catch uses it to choose
             ' between logging and a message box.
-            EndLogged = writeErrorOut(backLogMessage)
+            errorLogged = writeErrorOut(backLogMessage)
             'Just log and end
             debugOut(shortMesg, DebugLevels.Errors)
             ' Silent errors go only to the error log and debug log. No dialog is shown and no
@@ -275,9 +275,9 @@ Public Class Debugger
                 frmRep.Dispose()
                 Application.DoEvents()
             Catch ex2 As Exception
-                ' Failures during reporting are collected in quickMesg and sent in the report's
+                ' Failures during reporting are collected in reportingErrors and sent in the report's
                 ' ErrorsDuringReporing field.
-                quickMesg = quickMesg & vbCrLf & produceErrorMessage(ex2, "none", "Debugger:errorOut(displaying Error Message)")
+                reportingErrors = reportingErrors & vbCrLf & produceErrorMessage(ex2, "none", "Debugger:errorOut(displaying Error Message)")
                 writeErrorOut(produceErrorMessage(ex2, "none", "Debugger:errorOut(displaying Error Message)"))
             End Try
             ' When no send option was offered, nothing more is done, and no screenshot is taken.
@@ -288,7 +288,7 @@ Public Class Debugger
             Dim dataStream As New System.IO.MemoryStream
             ' When true, the multipart upload with the screenshot is used. A failed capture sets
             ' it false, and then only the query string is posted.
-            Dim success As Boolean = SENDSCREENSHOTWITHERROR
+            Dim sendScreenshot As Boolean = SENDSCREENSHOTWITHERROR
             Dim saveScreenshot As Boolean = SAVESCREENSHOTWITHERROR
             'Grab the screen:
             Try
@@ -299,8 +299,8 @@ Public Class Debugger
                 End Using
             Catch ex As Exception
                 saveScreenshot = False
-                success = False
-                quickMesg = quickMesg & vbCrLf & produceErrorMessage(ex, "none", "Debugger:errorOut(capturing info)")
+                sendScreenshot = False
+                reportingErrors = reportingErrors & vbCrLf & produceErrorMessage(ex, "none", "Debugger:errorOut(capturing info)")
                 writeErrorOut(produceErrorMessage(ex, "none", "Debugger:errorOut(capturing info)"))
             End Try
             Try
@@ -313,7 +313,7 @@ Public Class Debugger
                     objfile.Close()
                 End If
             Catch ex As Exception
-                quickMesg = quickMesg & vbCrLf & produceErrorMessage(ex, "none", "Debugger:errorOut(saving info)")
+                reportingErrors = reportingErrors & vbCrLf & produceErrorMessage(ex, "none", "Debugger:errorOut(saving info)")
                 writeErrorOut(produceErrorMessage(ex, "none", "Debugger:errorOut(saving info)"))
             End Try
 
@@ -338,10 +338,10 @@ Public Class Debugger
                     "&ErrorDescription=" & Uri.EscapeDataString(shortMesg) & _
                     "&Method=" & Uri.EscapeDataString(headerMesg) & _
                     "&StaceTrace=" & Uri.EscapeDataString(Replace(longMesg, vbLf, vbCr)) & _
-                    "&ErrorsDuringReporing=" & Uri.EscapeDataString(quickMesg) & _
+                    "&ErrorsDuringReporing=" & Uri.EscapeDataString(reportingErrors) & _
                     "&EmailAddress=" & Uri.EscapeDataString(EmailAddr)
 
-                    If Not success Then
+                    If Not sendScreenshot Then
                         'Just send a message
                         Dim serverRequest As System.Net.WebRequest = System.Net.WebRequest.Create(sendToServer)
                         serverRequest.Method = "POST"
@@ -405,7 +405,7 @@ Public Class Debugger
                 End If
             Catch ex As Exception
                 Try
-                    quickMesg = quickMesg & vbCrLf & produceErrorMessage(ex, "none", "Debugger:errorOut(sending report)")
+                    reportingErrors = reportingErrors & vbCrLf & produceErrorMessage(ex, "none", "Debugger:errorOut(sending report)")
                     writeErrorOut(produceErrorMessage(ex, "none", "Debugger:errorOut(sending report)"))
                 Catch
                 End Try
@@ -413,7 +413,7 @@ Public Class Debugger
         Catch ex As Exception
             ' The disk log worked earlier, so it is tried again. Otherwise a message box is the
             ' only remaining output.
-            If EndLogged Then
+            If errorLogged Then
                 writeErrorOut(produceErrorMessage(ex, "none", "errorOut(sending report)"))
             Else
                 MsgBox("An error occurred while handling the error." & vbCrLf & ex.Message & vbCr & ex.StackTrace.ToString, MsgBoxStyle.Critical, "Error: Debugger:errorOut")
@@ -464,8 +464,7 @@ Public Class Debugger
             lngResult = DeleteDC(lngDesktopDC)
             lngResult = DeleteDC(lngMemDC)
 
-            Dim bmpHandle As IntPtr = New IntPtr(lngBitmap)
-            CaptureScreen = System.Drawing.Image.FromHbitmap(bmpHandle)
+            CaptureScreen = System.Drawing.Image.FromHbitmap(New IntPtr(lngBitmap))
             lngResult = DeleteObject(lngBitmap)
 
 
