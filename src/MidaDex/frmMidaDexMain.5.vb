@@ -330,43 +330,43 @@ errorOut:
 
         Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbTopToolBar.ButtonClick
             On Error GoTo errorOut
-            ' The case numbers are positions in tbTopToolBar.Buttons, so inserting, removing or
-            ' reordering a button shifts every later index and each case must be renumbered to
-            ' match. Indices with no case, and the empty cases 25 and 26, do nothing.
+            ' The cases are positions in tbTopToolBar.Buttons, so inserting, removing or reordering
+            ' a button shifts every later index and toolbarMainButtons must be renumbered to match.
+            ' Indices with no case, and the empty cases ButtonAddMICR and ButtonRFID, do nothing.
             Select Case tbTopToolBar.Buttons.IndexOf(e.Button)
-                Case 0 : miFileNew_Click(sender, e)
-                Case 1 : miFileOpen_Click(sender, e)
-                Case 2 : miFileSave_Click(sender, e)
+                Case toolbarMainButtons.ButtonNew : miFileNew_Click(sender, e)
+                Case toolbarMainButtons.ButtonOpen : miFileOpen_Click(sender, e)
+                Case toolbarMainButtons.ButtonSave : miFileSave_Click(sender, e)
 
-                Case 4 : miFilePrint_Click(sender, e)
-                Case 5 : miFilePrintPreview_Click(sender, e)
+                Case toolbarMainButtons.ButtonPrint : miFilePrint_Click(sender, e)
+                Case toolbarMainButtons.ButtonPrintPreview : miFilePrintPreview_Click(sender, e)
 
-                Case 7 : miEditUndo_Click(sender, e)
-                Case 8 : miEditRedo_Click(sender, e)
+                Case toolbarMainButtons.ButtonUndo : miEditUndo_Click(sender, e)
+                Case toolbarMainButtons.ButtonRedo : miEditRedo_Click(sender, e)
 
-                Case 10 : miEditCopy_Click(sender, e)
-                Case 11 : miEditPaste_Click(sender, e)
+                Case toolbarMainButtons.ButtonCopy : miEditCopy_Click(sender, e)
+                Case toolbarMainButtons.ButtonPaste : miEditPaste_Click(sender, e)
 
-                Case 13 : miViewZoomIn_Click(sender, e)
-                Case 14 : miViewZoomOut_Click(sender, e)
+                Case toolbarMainButtons.ButtonZoomIn : miViewZoomIn_Click(sender, e)
+                Case toolbarMainButtons.ButtonZoomOut : miViewZoomOut_Click(sender, e)
 
-                Case 16 : miEditAddItemText_Click(sender, e)
-                Case 17 : miEditAddItemImage_Click(sender, e)
-                Case 18 : miEditAddItemBarcode_Click(sender, e)
-                Case 19 : miEditAddItemBarcodePDF417_Click(sender, e)
-                Case 20 : miEditAddItemBarcodeMaxicode_Click(sender, e)
-                Case 21 : miEditAddItemBarcodeDataMatrix_Click(sender, e)
-                Case 22 : miEditAddItemBarcodeAztec_Click(sender, e)
-                Case 23 : miEditAddItemBarcodeQRCode_Click(sender, e)
-                Case 24 : miEditAddItemBarcodeRSS_Click(sender, e)
+                Case toolbarMainButtons.ButtonAddText : miEditAddItemText_Click(sender, e)
+                Case toolbarMainButtons.ButtonAddImage : miEditAddItemImage_Click(sender, e)
+                Case toolbarMainButtons.ButtonAddBarcode : miEditAddItemBarcode_Click(sender, e)
+                Case toolbarMainButtons.ButtonADDBarcode_PDF417 : miEditAddItemBarcodePDF417_Click(sender, e)
+                Case toolbarMainButtons.ButtonADDBarcode_Maxicode : miEditAddItemBarcodeMaxicode_Click(sender, e)
+                Case toolbarMainButtons.ButtonADDBarcode_DataMatrix : miEditAddItemBarcodeDataMatrix_Click(sender, e)
+                Case toolbarMainButtons.ButtonADDBarcode_Aztec : miEditAddItemBarcodeAztec_Click(sender, e)
+                Case toolbarMainButtons.ButtonADDBarcode_QRCode : miEditAddItemBarcodeQRCode_Click(sender, e)
+                Case toolbarMainButtons.ButtonADDBarCode_Databar : miEditAddItemBarcodeRSS_Click(sender, e)
 
-                Case 25
-                Case 26
-                Case 27 : miEditAddItemLine_Click(sender, e)
-                Case 28 : miEditAddItemShapeEllipse_Click(sender, e)
-                Case 29 : miEditAddItemShapeRectangle_Click(sender, e)
-                Case 31 : miEditDelete_Click(sender, e)
-                Case 33 : toolbarDBRefesh()
+                Case toolbarMainButtons.ButtonAddMICR
+                Case toolbarMainButtons.ButtonRFID
+                Case toolbarMainButtons.ButtonAddLine : miEditAddItemLine_Click(sender, e)
+                Case toolbarMainButtons.ButtonAddEllipse : miEditAddItemShapeEllipse_Click(sender, e)
+                Case toolbarMainButtons.ButtonAddRectangle : miEditAddItemShapeRectangle_Click(sender, e)
+                Case toolbarMainButtons.ButtonDelete : miEditDelete_Click(sender, e)
+                Case toolbarMainButtons.ButtonDBRefresh : toolbarDBRefesh()
 
             End Select
             Exit Sub
@@ -378,18 +378,18 @@ errorOut:
         Private Sub ToolBar2_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbLeftToolBar.ButtonClick
             On Error GoTo errorOut
             ' Dispatch is by position in tbLeftToolBar.Buttons, so any change to the button order
-            ' needs these indices renumbered. Indices with no case do nothing.
+            ' needs toolbarAlignmentButtons renumbered. Indices with no case do nothing.
             Select Case tbLeftToolBar.Buttons.IndexOf(e.Button)
-                Case 0 : Call miEditAlignVerticalLeft_Click(sender, e)
-                Case 1 : Call miEditAlignVerticalMiddle_Click(sender, e)
-                Case 2 : Call miEditAlignVerticalRight_Click(sender, e)
-                Case 4 : Call miEditAlignHorizontalTop_Click(sender, e)
-                Case 5 : Call miEditAlignHorizontalMiddle_Click(sender, e)
-                Case 6 : Call miEditAlignHorizontalBottom_Click(sender, e)
-                Case 8 : Call miEditRotateClockwise_Click(sender, e)
-                Case 9 : Call miEditRotateCounterClockwise_Click(sender, e)
-                Case 11 : Call miEditSpacingHorizontal_Click(sender, e)
-                Case 12 : Call miEditSpacingVertical_Click(sender, e)
+                Case toolbarAlignmentButtons.ButtonAlignLefts : Call miEditAlignVerticalLeft_Click(sender, e)
+                Case toolbarAlignmentButtons.ButtonAlignCenter_VerticalMiddle : Call miEditAlignVerticalMiddle_Click(sender, e)
+                Case toolbarAlignmentButtons.ButtonAlignRight : Call miEditAlignVerticalRight_Click(sender, e)
+                Case toolbarAlignmentButtons.ButtonAlignTop : Call miEditAlignHorizontalTop_Click(sender, e)
+                Case toolbarAlignmentButtons.ButtonAlignMiddle_HorizontalMiddle : Call miEditAlignHorizontalMiddle_Click(sender, e)
+                Case toolbarAlignmentButtons.ButtonAlignBottom : Call miEditAlignHorizontalBottom_Click(sender, e)
+                Case toolbarAlignmentButtons.ButtonRotationClockwise90 : Call miEditRotateClockwise_Click(sender, e)
+                Case toolbarAlignmentButtons.ButtonRotationCounterClockwise90 : Call miEditRotateCounterClockwise_Click(sender, e)
+                Case toolbarAlignmentButtons.ButtonSpacingHorizontal : Call miEditSpacingHorizontal_Click(sender, e)
+                Case toolbarAlignmentButtons.ButtonSpacingVertical : Call miEditSpacingVertical_Click(sender, e)
             End Select
             Exit Sub
 errorOut:
