@@ -343,7 +343,7 @@ miFilePrint_Click_Error:
                     ribOrbRecentItem10.ToolTip = recentFileList.Item(y)
                     miFileRecentFiles10.Visible = True
                     ribOrbRecentItem10.Enabled = True
-                ElseIf y = WM_SETREDRAW Then
+                ElseIf y = RecentFiles.maxSavedRecentDocuments + 1 Then
                     MsgBox("miFile_Click  does not support more than " & RecentFiles.maxSavedRecentDocuments & "key values")
                 End If
 
