@@ -1,9 +1,7 @@
 #Region " Imports "
 
-Imports MidaDex.LINQSQL.Repositories
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Window
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Window.ResizeBottom
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.StartPanel
 
 #End Region
