@@ -15,13 +15,13 @@ Partial Public Class frmMidaDexMain
     ''' </summary>
     Public Sub OpenNewDocument()
         On Error GoTo miFileNew_Click_Error
-        Dim resetLicensingStates As Boolean = True
+        Dim noDocumentRestored As Boolean = True
         ' When the ribbon is shown and a document is already open, that document is restored
-        ' before the new one is maximized. resetLicensingStates records that this happened.
+        ' before the new one is maximized. noDocumentRestored turns False when this happens.
         If Ribbon1.Visible Then
             If Not ActiveMdiChild Is Nothing Then
                 ActiveMdiChild.WindowState = System.Windows.Forms.FormWindowState.Normal 'restore the doc when the ribbon is active
-                resetLicensingStates = False
+                noDocumentRestored = False
             End If
         End If
         Dim MdiChild As New frmMidaDexDocument
@@ -32,7 +32,7 @@ Partial Public Class frmMidaDexMain
         If MdiChild.Visible Then 'if the wizard was successful, the child form will be visible
             ' This follows the restore of the previous child. The new child is set to Normal
             ' before Maximized so that it passes through the normal state first.
-            If Not resetLicensingStates Then
+            If Not noDocumentRestored Then
                 MdiChild.WindowState = System.Windows.Forms.FormWindowState.Normal
             End If
             MdiChild.WindowState = System.Windows.Forms.FormWindowState.Maximized
