@@ -28,7 +28,7 @@ Partial Public Class frmMidaDexMain
         MdiChild.MdiParent = Me
         ' The wizard receives the child it fills in, and success is read from the child's Visible
         ' property rather than from a return value.
-        Dim x As New NewDocumentWizard(MdiChild)
+        Dim newLabelWizard As New NewDocumentWizard(MdiChild)
         If MdiChild.Visible Then 'if the wizard was successful, the child form will be visible
             ' This follows the restore of the previous child. The new child is set to Normal
             ' before Maximized so that it passes through the normal state first.

@@ -196,7 +196,7 @@ ByVal Redraw As Boolean)
 
                             ''create new label
 
-                            Dim wizx As New NewDocumentWizard(doc)
+                            Dim newLabelWizard As New NewDocumentWizard(doc)
                             ' The new-label path maximizes the document but does not call Show here.
                             doc.WindowState = FormWindowState.Maximized
                             Application.DoEvents()
