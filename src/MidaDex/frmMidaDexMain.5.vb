@@ -133,15 +133,15 @@ errorOut:
 
             ' With no document active, the dialog gets inches and an empty test printer name.
             Dim printerUnit As supportedUnits = supportedUnits.inch
-            Dim testLabelString As String = ""
+            Dim printerName As String = ""
             If TypeOf Me.ActiveMdiChild Is frmMidaDexDocument = False Then
 
             Else
                 printerUnit = CType(Me.ActiveMdiChild, frmMidaDexDocument).DesignSpace1.units
-                testLabelString = CType(Me.ActiveMdiChild, frmMidaDexDocument).DesignSpace1.LabelComponent1.PrintingLayout.getPrintSettings().PrinterName
+                printerName = CType(Me.ActiveMdiChild, frmMidaDexDocument).DesignSpace1.LabelComponent1.PrintingLayout.getPrintSettings().PrinterName
             End If
 
-            Dim ThisPrinterConfig As New frmPrinterConfig(printerUnit, testLabelString)
+            Dim ThisPrinterConfig As New frmPrinterConfig(printerUnit, printerName)
             ' On OK, every open document reloads its known printers, not just the active one.
             If ThisPrinterConfig.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
                 Dim mainChild As Form
@@ -285,17 +285,17 @@ errorOut:
 
 #Region "   Tool Bar "
 
-        Private Sub updateDB_RefreshIcon(ByVal f As frmMidaDexDocument)
+        Private Sub updateDB_RefreshIcon(ByVal doc As frmMidaDexDocument)
             On Error GoTo errorOut
             ' If any link in the chain is missing, or the document has no data set, the Refresh
             ' controls keep their current visibility.
-            If f Is Nothing Then Exit Sub
-            If f.DesignSpace1 Is Nothing Then Exit Sub
-            If f.DesignSpace1.LabelComponent1 Is Nothing Then Exit Sub
-            If f.DesignSpace1.LabelComponent1.ExternalDataSet Is Nothing Then Exit Sub
+            If doc Is Nothing Then Exit Sub
+            If doc.DesignSpace1 Is Nothing Then Exit Sub
+            If doc.DesignSpace1.LabelComponent1 Is Nothing Then Exit Sub
+            If doc.DesignSpace1.LabelComponent1.ExternalDataSet Is Nothing Then Exit Sub
             ' The classic toolbar button, its separator and the ribbon Sync button are shown or
             ' hidden together.
-            If f.DesignSpace1.LabelComponent1.ExternalDataSet.AnyExternalDataSets Then
+            If doc.DesignSpace1.LabelComponent1.ExternalDataSet.AnyExternalDataSets Then
                 tbSeparator7.Visible = True
                 tbDBRefresh.Visible = True
                 ribButDataSetsSync.Visible = True
@@ -538,22 +538,22 @@ errorOut:
         End Sub
 
         Public ribbonFontsOK As Boolean
-        Public Sub fixFonts(ByVal cA As Control)
-            Dim cB As Control
-            For Each cB In cA.Controls
-                If TypeOf cB Is Panel Or TypeOf cB Is GroupBox Or TypeOf cB Is TabControl Or TypeOf cB Is TabPage Then
-                    fixFonts(cB)
+        Public Sub fixFonts(ByVal parent As Control)
+            Dim child As Control
+            For Each child In parent.Controls
+                If TypeOf child Is Panel Or TypeOf child Is GroupBox Or TypeOf child Is TabControl Or TypeOf child Is TabPage Then
+                    fixFonts(child)
                 End If
                 ' This converts a point size to a pixel size at 96 DPI, for example 9 * 96 / 72 =
                 ' 12 pixels. Only Panel, GroupBox, TabControl and TabPage are recursed into, so
                 ' children of other containers keep their fonts.
-                cB.Font = New Font(cB.Font.FontFamily, cB.Font.Size * 96 / 72, cB.Font.Style, GraphicsUnit.Pixel)
+                child.Font = New Font(child.Font.FontFamily, child.Font.Size * 96 / 72, child.Font.Style, GraphicsUnit.Pixel)
             Next
 
-            If TypeOf cA Is Ribbon Then
+            If TypeOf parent Is Ribbon Then
                 ' The ribbon's own font takes its size from Ribbon1, whichever ribbon is passed
                 ' in.
-                cA.Font = New Font(cA.Font.FontFamily, Ribbon1.Font.Size * 96 / 72, cA.Font.Style, GraphicsUnit.Pixel)
+                parent.Font = New Font(parent.Font.FontFamily, Ribbon1.Font.Size * 96 / 72, parent.Font.Style, GraphicsUnit.Pixel)
             End If
         End Sub
 
