@@ -156,7 +156,7 @@ errorOut:
             Call Debugger.errorOut("frmMidaDexMain:miToolsConfigurePrinter_Click", False, True, 0, Nothing) : Exit Sub
         End Sub
 
-        Private Sub miToolsNoDirectX_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribButAdvancedToolsRenderingOptions.Click, miToolsAdvancedRenderingOptions.Click
+        Private Sub miToolsAdvancedRenderingOptions_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribButAdvancedToolsRenderingOptions.Click, miToolsAdvancedRenderingOptions.Click
             On Error GoTo errorOut
 
             ' Nothing happens while the main form is hidden.
@@ -326,7 +326,7 @@ errorOut:
             Call Debugger.errorOut("frmMidaDexMain:miEditProperties_Click", False, True, 0, Nothing) : Exit Sub
         End Sub
 
-        Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbTopToolBar.ButtonClick
+        Private Sub tbTopToolBar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbTopToolBar.ButtonClick
             On Error GoTo errorOut
             ' The cases are positions in tbTopToolBar.Buttons, so inserting, removing or reordering
             ' a button shifts every later index and toolbarMainButtons must be renumbered to match.
@@ -373,7 +373,7 @@ errorOut:
         End Sub
 
 
-        Private Sub ToolBar2_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbLeftToolBar.ButtonClick
+        Private Sub tbLeftToolBar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbLeftToolBar.ButtonClick
             On Error GoTo errorOut
             ' Dispatch is by position in tbLeftToolBar.Buttons, so any change to the button order
             ' needs toolbarAlignmentButtons renumbered. Indices with no case do nothing.

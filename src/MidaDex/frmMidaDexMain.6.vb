@@ -360,7 +360,7 @@ Partial Public Class frmMidaDexMain
         End If
     End Sub
 
-    Private Sub Ribbon1_TabIndexChanged(sender As System.Object, e As System.EventArgs) Handles Ribbon1.ActiveTabChanged
+    Private Sub addLabelNumberControlsOnTabChange(sender As System.Object, e As System.EventArgs) Handles Ribbon1.ActiveTabChanged
         ' The check on the child's type is what makes the implicit conversion to
         ' frmMidaDexDocument in the next line succeed.
         If TypeOf ActiveMdiChild Is frmMidaDexDocument Then
@@ -368,7 +368,7 @@ Partial Public Class frmMidaDexMain
         End If
     End Sub
 
-    Private Sub frmMidaDexDocument_LostFocus(sender As System.Object, e As System.EventArgs) Handles Me.Deactivate
+    Private Sub frmMidaDexMain_Deactivate(sender As System.Object, e As System.EventArgs) Handles Me.Deactivate
         If Ribbon1.Visible = True Then Ribbon1.Refresh()
     End Sub
 
@@ -384,7 +384,7 @@ Partial Public Class frmMidaDexMain
             End If
 
             ' After the Home tab changes visibility, the tab-change logic is run directly so the
-            ' label number controls are rebuilt for the child that is now active.
+            ' Tools or View options follow the tab that is now active.
             Ribbon1_ActiveTabChanged(Nothing, Nothing)
             Ribbon1.Refresh()
         End If
