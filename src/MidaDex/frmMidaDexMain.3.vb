@@ -212,7 +212,7 @@ miFilePrintPreview_Click_Error:
             Dim Printable As frmMidaDexDocument = ActiveMdiChild
             Printable.DesignSpace1.LabelComponent1.PrintingLayout.Print(False)
         ElseIf TypeOf ActiveMdiChild Is PrintPreviewDialog Then
-            CType(ActiveMdiChild, PrintPreviewDialog).Close()
+            ActiveMdiChild.Close()
             Dim Printable As frmMidaDexDocument = ActiveMdiChild
             Printable.DesignSpace1.LabelComponent1.PrintingLayout.Print(True)
         End If
@@ -275,8 +275,6 @@ miFilePrint_Click_Error:
         ' slot.
         Dim recentFileList As Collection = RecentFiles.getRecentFiles
         If Not recentFileList Is Nothing Then
-
-            Dim nullspaces As New Collection
 
             Dim y As Integer
             y = 1

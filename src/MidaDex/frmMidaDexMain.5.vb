@@ -32,7 +32,6 @@ Namespace MidaDex
                 If CType(ActiveChild.MdiParent, frmMidaDexMain).Ribbon1.Visible = True Then
                     ActiveChild.WindowState = FormWindowState.Normal
                 End If
-                Dim MyExternalDataSet As LinkedDataSet
                 Dim ExternalDataForm As frmExternalDataEditor
 
                 'set label to active for editing.
