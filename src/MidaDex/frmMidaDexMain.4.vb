@@ -370,15 +370,14 @@ errHand:
     ''' </summary>
     Private Sub miView_Select(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miView.Select
         On Error GoTo errHand
-        ' Nothing converts to False for a Boolean, so both panels start hidden. Only the branch
-        ' for a document window shows them again.
-        ribPanelMeasurement.Visible = Nothing
-        ribPanelZoom2.Visible = Nothing
+        ' Both panels start hidden. Only the branch for a document window shows them again.
+        ribPanelMeasurement.Visible = False
+        ribPanelZoom2.Visible = False
 
         If Me.ActiveMdiChild Is Nothing Then
-            miViewUnitsInCentimeters.Checked = Nothing
-            miViewUnitsInInches.Checked = Nothing
-            miViewShowGridLines.Checked = Nothing
+            miViewUnitsInCentimeters.Checked = False
+            miViewUnitsInInches.Checked = False
+            miViewShowGridLines.Checked = False
 
             ribButMeasureInches.Checked = False
             ribButMeasureCM.Checked = False
@@ -419,9 +418,9 @@ errHand:
 
             ' The active window is not a label document, so unit and grid checks are cleared and
             ' the panels stay hidden.
-            miViewUnitsInCentimeters.Checked = Nothing
-            miViewUnitsInInches.Checked = Nothing
-            miViewShowGridLines.Checked = Nothing
+            miViewUnitsInCentimeters.Checked = False
+            miViewUnitsInInches.Checked = False
+            miViewShowGridLines.Checked = False
 
             ribButMeasureCM.Checked = False
             ribButMeasureInches.Checked = False
