@@ -660,15 +660,15 @@ Public Class CalculateSizePaint
         grfx.SmoothingMode = SmoothingMode.AntiAlias 'turn on for fonts
         grfx.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
 
-        Dim purpleBrush As New SolidBrush(captionTopColor)
+        Dim captionBrush As New SolidBrush(captionTopColor)
         Dim rect As New RectangleF(mXOffset, mYOffset + topMarginPixels, CanvasSize.Width, CaptionTextFontHeightAbove)
 
         Dim cStringFormat As StringFormat = New StringFormat(StringFormat.GenericTypographic)
         cStringFormat.Alignment = captionTopAlignment
         cStringFormat.FormatFlags = StringFormatFlags.MeasureTrailingSpaces
-        grfx.DrawString(captionAbove, actualCaptionFontAbove, purpleBrush, rect, cStringFormat)
-        purpleBrush.Dispose()
-        purpleBrush = Nothing
+        grfx.DrawString(captionAbove, actualCaptionFontAbove, captionBrush, rect, cStringFormat)
+        captionBrush.Dispose()
+        captionBrush = Nothing
         cStringFormat.Dispose()
         grfx.SmoothingMode = myMode
         grfx.TextRenderingHint = myInterpolationMode
@@ -683,7 +683,7 @@ Public Class CalculateSizePaint
         grfx.TextContrast = 6
         grfx.SmoothingMode = SmoothingMode.AntiAlias 'turn on for fonts
         grfx.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
-        Dim purpleBrush As New SolidBrush(backgroundColor)
+        Dim captionBrush As New SolidBrush(backgroundColor)
         Dim HeightSum As Single = 0
         HeightSum += topMarginPixels
         If captionAbove <> "" Then
@@ -723,10 +723,10 @@ Public Class CalculateSizePaint
         Dim cStringFormat As StringFormat = New StringFormat(StringFormat.GenericTypographic)
         cStringFormat.FormatFlags = StringFormatFlags.MeasureTrailingSpaces
         cStringFormat.Alignment = captionBottomAlignment
-        purpleBrush.Color = captionBottomColor
-        grfx.DrawString(captionBelow, actualCaptionFontBelow, purpleBrush, rect, cStringFormat)
-        purpleBrush.Dispose()
-        purpleBrush = Nothing
+        captionBrush.Color = captionBottomColor
+        grfx.DrawString(captionBelow, actualCaptionFontBelow, captionBrush, rect, cStringFormat)
+        captionBrush.Dispose()
+        captionBrush = Nothing
 
         grfx.SmoothingMode = myMode
         grfx.TextRenderingHint = myInterpolationMode
@@ -951,7 +951,7 @@ Public Class CalculateSizePaint
     ''' still has a live font.
     ''' </summary>
     Friend Sub DrawErrorText(ByVal grfx As Graphics, ByVal TextToDraw As String, ByVal resolution As Integer, ByVal doPaint As Boolean)
-        Dim purpleBrush As Brush = New SolidBrush(barColor)
+        Dim textBrush As Brush = New SolidBrush(barColor)
         Me.SetCaptionFont(grfx, resolution)
         Dim FontToMeasure As Font = Me.actualCaptionFontAbove
         CanvasSize.Width = grfx.MeasureString(TextToDraw, FontToMeasure).Width
@@ -962,10 +962,10 @@ Public Class CalculateSizePaint
         Dim rect As New RectangleF(mXOffset, mYOffset, CanvasSize.Width, CanvasSize.Height)
         If doPaint = True Then
             grfx.FillRectangle(New SolidBrush(backgroundColor), rect)
-            grfx.DrawString(TextToDraw, FontToMeasure, purpleBrush, rect)
+            grfx.DrawString(TextToDraw, FontToMeasure, textBrush, rect)
         End If
-        purpleBrush.Dispose()
-        purpleBrush = Nothing
+        textBrush.Dispose()
+        textBrush = Nothing
         FontToMeasure.Dispose()
         FontToMeasure = Nothing
     End Sub
@@ -1196,7 +1196,7 @@ Public Class CalculateSizePaint
         grfx.SmoothingMode = SmoothingMode.AntiAlias 'turn on for fonts
         grfx.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
 
-        Dim purpleBrush As Brush = New SolidBrush(fontColor)
+        Dim textBrush As Brush = New SolidBrush(fontColor)
 
         Dim XCoordStart As Single = 0
         Dim YCoordStart As Single = 0
@@ -1228,7 +1228,7 @@ Public Class CalculateSizePaint
                 If captionAbove <> "" Then
                     points(0).Y += getCaptionAboveHeight()
                 End If
-                grfx.DrawString(Me.UPCEANSupplement, Me.textFont, purpleBrush, points(0))
+                grfx.DrawString(Me.UPCEANSupplement, Me.textFont, textBrush, points(0))
             End If
             ' Each inner group is centred in the gap between guards. The leading and trailing
             ' digits are drawn at a point, left of and right of the bars.
@@ -1238,43 +1238,43 @@ Public Class CalculateSizePaint
                 Case Is = Symbologies.UPCa
                     points(0).X = UPC_HR_TextPosition.FirstCharacterStart + mXOffset
                     points(0).Y = YCoordStart + mYOffset
-                    grfx.DrawString(TextToDraw.Substring(0, 1), Me.textFont, purpleBrush, points(0))
+                    grfx.DrawString(TextToDraw.Substring(0, 1), Me.textFont, textBrush, points(0))
                     Spacing = (UPC_HR_TextPosition.SecondCharacterEnd - UPC_HR_TextPosition.SecondCharacterStart)
                     rect = New RectangleF(UPC_HR_TextPosition.SecondCharacterStart + mXOffset, YCoordStart + mYOffset, Spacing, Me.HRTextFontHeight)
-                    grfx.DrawString(TextToDraw.Substring(1, 5), Me.textFont, purpleBrush, rect, myFormat)
+                    grfx.DrawString(TextToDraw.Substring(1, 5), Me.textFont, textBrush, rect, myFormat)
                     Spacing = (UPC_HR_TextPosition.ThirdCharacterEnd - UPC_HR_TextPosition.ThirdCharacterStart)
                     rect = New RectangleF(UPC_HR_TextPosition.ThirdCharacterStart + mXOffset, YCoordStart + mYOffset, Spacing, Me.HRTextFontHeight)
-                    grfx.DrawString(TextToDraw.Substring(6, 5), Me.textFont, purpleBrush, rect, myFormat)
+                    grfx.DrawString(TextToDraw.Substring(6, 5), Me.textFont, textBrush, rect, myFormat)
                     points(0).X = UPC_HR_TextPosition.FourthCharacterStart + mXOffset
                     points(0).Y = YCoordStart + mYOffset
-                    grfx.DrawString(TextToDraw.Substring(11, 1), Me.textFont, purpleBrush, points(0))
+                    grfx.DrawString(TextToDraw.Substring(11, 1), Me.textFont, textBrush, points(0))
                 Case Is = Symbologies.UPCe
                     points(0).X = UPC_HR_TextPosition.FirstCharacterStart + mXOffset
                     points(0).Y = YCoordStart + mYOffset
-                    grfx.DrawString(TextToDraw.Substring(0, 1), Me.textFont, purpleBrush, points(0))
+                    grfx.DrawString(TextToDraw.Substring(0, 1), Me.textFont, textBrush, points(0))
                     Spacing = (UPC_HR_TextPosition.SecondCharacterEnd - UPC_HR_TextPosition.SecondCharacterStart)
                     rect = New RectangleF(UPC_HR_TextPosition.SecondCharacterStart + mXOffset, YCoordStart + mYOffset, Spacing, Me.HRTextFontHeight)
-                    grfx.DrawString(TextToDraw.Substring(1, 6), Me.textFont, purpleBrush, rect, myFormat)
+                    grfx.DrawString(TextToDraw.Substring(1, 6), Me.textFont, textBrush, rect, myFormat)
                     points(0).X = UPC_HR_TextPosition.ThirdCharacterStart + mXOffset
                     points(0).Y = YCoordStart + mYOffset
-                    grfx.DrawString(TextToDraw.Substring(7, 1), Me.textFont, purpleBrush, points(0))
+                    grfx.DrawString(TextToDraw.Substring(7, 1), Me.textFont, textBrush, points(0))
                 Case Is = Symbologies.Ean8
                     Spacing = (UPC_HR_TextPosition.SecondCharacterEnd - UPC_HR_TextPosition.SecondCharacterStart)
                     rect = New RectangleF(UPC_HR_TextPosition.SecondCharacterStart + mXOffset, YCoordStart + mYOffset, Spacing, Me.HRTextFontHeight)
-                    grfx.DrawString(TextToDraw.Substring(0, 4), Me.textFont, purpleBrush, rect, myFormat)
+                    grfx.DrawString(TextToDraw.Substring(0, 4), Me.textFont, textBrush, rect, myFormat)
                     Spacing = (UPC_HR_TextPosition.ThirdCharacterEnd - UPC_HR_TextPosition.ThirdCharacterStart)
                     rect = New RectangleF(UPC_HR_TextPosition.ThirdCharacterStart + mXOffset, YCoordStart + mYOffset, Spacing, Me.HRTextFontHeight)
-                    grfx.DrawString(TextToDraw.Substring(4, 4), Me.textFont, purpleBrush, rect, myFormat)
+                    grfx.DrawString(TextToDraw.Substring(4, 4), Me.textFont, textBrush, rect, myFormat)
                 Case Is = Symbologies.Ean13
                     points(0).X = UPC_HR_TextPosition.FirstCharacterStart + mXOffset
                     points(0).Y = YCoordStart + mYOffset
-                    grfx.DrawString(TextToDraw.Substring(0, 1), Me.textFont, purpleBrush, points(0))
+                    grfx.DrawString(TextToDraw.Substring(0, 1), Me.textFont, textBrush, points(0))
                     Spacing = (UPC_HR_TextPosition.SecondCharacterEnd - UPC_HR_TextPosition.SecondCharacterStart)
                     rect = New RectangleF(UPC_HR_TextPosition.SecondCharacterStart + mXOffset, YCoordStart + mYOffset, Spacing, Me.HRTextFontHeight)
-                    grfx.DrawString(TextToDraw.Substring(1, 6), Me.textFont, purpleBrush, rect, myFormat)
+                    grfx.DrawString(TextToDraw.Substring(1, 6), Me.textFont, textBrush, rect, myFormat)
                     Spacing = (UPC_HR_TextPosition.ThirdCharacterEnd - UPC_HR_TextPosition.ThirdCharacterStart)
                     rect = New RectangleF(UPC_HR_TextPosition.ThirdCharacterStart + mXOffset, YCoordStart + mYOffset, Spacing, Me.HRTextFontHeight)
-                    grfx.DrawString(TextToDraw.Substring(7, 6), Me.textFont, purpleBrush, rect, myFormat)
+                    grfx.DrawString(TextToDraw.Substring(7, 6), Me.textFont, textBrush, rect, myFormat)
             End Select
         Else 'ALL OTHER SYMBOLOGIES
             ' Other symbologies: text at the bottom goes below the bars, the lower bearer bar and
@@ -1294,18 +1294,18 @@ Public Class CalculateSizePaint
             End If
             If Me.symbology = Symbologies.IntelligentMail Then
                 myFormat.Alignment = StringAlignment.Near
-                grfx.DrawString(TextToDraw, Me.textFont, purpleBrush, New PointF(mXOffset + Me.IMBTextXCoord, YCoordStart + mYOffset), myFormat)
+                grfx.DrawString(TextToDraw, Me.textFont, textBrush, New PointF(mXOffset + Me.IMBTextXCoord, YCoordStart + mYOffset), myFormat)
             Else
                 myFormat.Alignment = StringAlignment.Center
                 myFormat.FormatFlags = StringFormatFlags.MeasureTrailingSpaces
                 ' The text is centred across the whole canvas width, not just the bars, so it
                 ' stays centred when the canvas is widened for a wide caption.
                 Dim rect As New RectangleF(mXOffset, YCoordStart + mYOffset, CanvasSize.Width, Me.HRTextFontHeight)
-                grfx.DrawString(TextToDraw, Me.textFont, purpleBrush, rect, myFormat)
+                grfx.DrawString(TextToDraw, Me.textFont, textBrush, rect, myFormat)
             End If
         End If
-        purpleBrush.Dispose()
-        purpleBrush = Nothing
+        textBrush.Dispose()
+        textBrush = Nothing
         grfx.SmoothingMode = myMode
         grfx.TextRenderingHint = myInterpolationMode
     End Sub
@@ -2893,7 +2893,7 @@ Public Class CalculateSizePaint
     ''' HeightAdjust the vertical width.
     ''' </summary>
     Private Sub DrawBearerBars(ByVal grfx As Graphics)
-        Dim purpleBrush As New SolidBrush(barColor)
+        Dim barBrush As New SolidBrush(barColor)
         Dim NewHeight As Single = 0
         Dim BarHeight As Single = Me.barHeightPixels
         Dim WidthAdjust As Single = XDimensionPixels * bearerBarHorizontal
@@ -2915,14 +2915,14 @@ Public Class CalculateSizePaint
             If Me.leftMarginPixels < (10 * XDimensionPixels) Then
                 leftMarginPixels = 10 * XDimensionPixels
             End If
-            grfx.FillRectangle(purpleBrush, mXOffset, YCoord, HeightAdjust, BarHeight + NewHeight)
-            grfx.FillRectangle(purpleBrush, mXOffset + Me.CanvasSize.Width - HeightAdjust, YCoord, HeightAdjust, BarHeight + NewHeight)
+            grfx.FillRectangle(barBrush, mXOffset, YCoord, HeightAdjust, BarHeight + NewHeight)
+            grfx.FillRectangle(barBrush, mXOffset + Me.CanvasSize.Width - HeightAdjust, YCoord, HeightAdjust, BarHeight + NewHeight)
         End If
         If bearerBarHorizontal > 0 Then
-            grfx.FillRectangle(purpleBrush, mXOffset, YCoord, Me.CanvasSize.Width, WidthAdjust)
-            grfx.FillRectangle(purpleBrush, mXOffset, YCoord + BarHeight + NewHeight, Me.CanvasSize.Width, WidthAdjust)
+            grfx.FillRectangle(barBrush, mXOffset, YCoord, Me.CanvasSize.Width, WidthAdjust)
+            grfx.FillRectangle(barBrush, mXOffset, YCoord + BarHeight + NewHeight, Me.CanvasSize.Width, WidthAdjust)
         End If
-        purpleBrush.Dispose()
+        barBrush.Dispose()
     End Sub
     ''' <summary>
     ''' Symbologies not listed here draw no bars, but bearer bars are still drawn.
@@ -3142,10 +3142,10 @@ Public Class CalculateSizePaint
                 Dim XCoord As Single = Me.XCoordForBar + mXOffset
                 Dim YCoord As Single = Me.topMarginPixels + mYOffset
                 YCoord += Me.getCaptionAboveHeight()
-                Dim purpleBrush As New SolidBrush(barColor)
-                grfx.FillRectangle(purpleBrush, XCoord, YCoord, WidthToDraw, HeightToDraw)
-                purpleBrush.Dispose()
-                purpleBrush = Nothing
+                Dim barBrush As New SolidBrush(barColor)
+                grfx.FillRectangle(barBrush, XCoord, YCoord, WidthToDraw, HeightToDraw)
+                barBrush.Dispose()
+                barBrush = Nothing
                 XCoordForBar = XCoordForBar + WidthToDraw
             Else
                 ' The white-space increase widens spaces only; bars keep their width. Example: X =
