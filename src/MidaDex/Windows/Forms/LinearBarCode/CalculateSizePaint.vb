@@ -654,8 +654,8 @@ Public Class CalculateSizePaint
     ''' stays at 6.
     ''' </summary>
     Friend Sub DrawTopCaption(ByVal grfx As Graphics)
-        Dim myMode As SmoothingMode = grfx.SmoothingMode
-        Dim myInterpolationMode As TextRenderingHint = grfx.TextRenderingHint
+        Dim savedSmoothingMode As SmoothingMode = grfx.SmoothingMode
+        Dim savedTextRenderingHint As TextRenderingHint = grfx.TextRenderingHint
         grfx.TextContrast = 6
         grfx.SmoothingMode = SmoothingMode.AntiAlias 'turn on for fonts
         grfx.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
@@ -670,16 +670,16 @@ Public Class CalculateSizePaint
         captionBrush.Dispose()
         captionBrush = Nothing
         cStringFormat.Dispose()
-        grfx.SmoothingMode = myMode
-        grfx.TextRenderingHint = myInterpolationMode
+        grfx.SmoothingMode = savedSmoothingMode
+        grfx.TextRenderingHint = savedTextRenderingHint
     End Sub
     ''' <summary>
     ''' Draws the bottom caption below everything else. It rebuilds the y position from the same
     ''' parts that make up the canvas height, so the two sums must change together.
     ''' </summary>
     Friend Sub DrawBottomCaption(ByVal grfx As Graphics)
-        Dim myMode As SmoothingMode = grfx.SmoothingMode
-        Dim myInterpolationMode As TextRenderingHint = grfx.TextRenderingHint
+        Dim savedSmoothingMode As SmoothingMode = grfx.SmoothingMode
+        Dim savedTextRenderingHint As TextRenderingHint = grfx.TextRenderingHint
         grfx.TextContrast = 6
         grfx.SmoothingMode = SmoothingMode.AntiAlias 'turn on for fonts
         grfx.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
@@ -728,8 +728,8 @@ Public Class CalculateSizePaint
         captionBrush.Dispose()
         captionBrush = Nothing
 
-        grfx.SmoothingMode = myMode
-        grfx.TextRenderingHint = myInterpolationMode
+        grfx.SmoothingMode = savedSmoothingMode
+        grfx.TextRenderingHint = savedTextRenderingHint
     End Sub
 
 #End Region
@@ -832,20 +832,18 @@ Public Class CalculateSizePaint
             bmpPicture.SetResolution(resolution, resolution)
         Catch
             Dim TextToDraw As String = "The pixel size of the image has been exceeded. Please reduce the values of either the Xdimension, or the Image Resolution."
-            Dim fontWidthpixels As Single = grfx.MeasureString(TextToDraw, captionFontBelow).Height
-            ' fontHeightPixels holds the measured width and fontWidthpixels the height, so the
-            ' message bitmap is text-wide and one line tall.
-            Dim fontHeightPixels As Single = grfx.MeasureString(TextToDraw, captionFontBelow).Width
+            Dim messageHeightPixels As Single = grfx.MeasureString(TextToDraw, captionFontBelow).Height
+            Dim messageWidthPixels As Single = grfx.MeasureString(TextToDraw, captionFontBelow).Width
             grfx.Dispose()
             FontBitmap.Dispose()
 
-            FontBitmap = New Bitmap(CInt(Fix(fontHeightPixels)), CInt(Fix(fontWidthpixels)))
+            FontBitmap = New Bitmap(CInt(Fix(messageWidthPixels)), CInt(Fix(messageHeightPixels)))
             FontBitmap.SetResolution(resolution, resolution)
             grfx = Graphics.FromImage(FontBitmap)
             grfx.PageUnit = GraphicsUnit.Pixel
             grfx.PageScale = 1
 
-            grfx.FillRectangle(Brushes.White, 0, 0, fontHeightPixels, fontWidthpixels)
+            grfx.FillRectangle(Brushes.White, 0, 0, messageWidthPixels, messageHeightPixels)
             grfx.DrawString(TextToDraw, captionFontBelow, Brushes.Black, 0, 0)
             grfx.Dispose()
             Me.inCheckCharacterInText = Stored_CheckCharacterInText
@@ -1190,8 +1188,8 @@ Public Class CalculateSizePaint
     End Function
     Friend Sub DrawHRText(ByVal grfx As Graphics, ByVal TextToDraw As String, ByVal dpi As Single)
         TextToDraw = SpliceText(New StringBuilder(TextToDraw)).ToString
-        Dim myMode As SmoothingMode = grfx.SmoothingMode
-        Dim myInterpolationMode As TextRenderingHint = grfx.TextRenderingHint
+        Dim savedSmoothingMode As SmoothingMode = grfx.SmoothingMode
+        Dim savedTextRenderingHint As TextRenderingHint = grfx.TextRenderingHint
         Dim myFormat As StringFormat = New StringFormat(StringFormat.GenericTypographic)
         grfx.SmoothingMode = SmoothingMode.AntiAlias 'turn on for fonts
         grfx.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
@@ -1306,8 +1304,8 @@ Public Class CalculateSizePaint
         End If
         textBrush.Dispose()
         textBrush = Nothing
-        grfx.SmoothingMode = myMode
-        grfx.TextRenderingHint = myInterpolationMode
+        grfx.SmoothingMode = savedSmoothingMode
+        grfx.TextRenderingHint = savedTextRenderingHint
     End Sub
 
     ''' <summary>
