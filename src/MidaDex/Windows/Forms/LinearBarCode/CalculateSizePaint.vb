@@ -2887,15 +2887,14 @@ Public Class CalculateSizePaint
     ''' <summary>
     ''' Draws bearer bars after the symbol. Vertical bars sit at both canvas edges,
     ''' bearerBarVertical × X wide. Horizontal bars span the full width at the top of the bars and
-    ''' right below them, bearerBarHorizontal × X thick. WidthAdjust is the horizontal thickness and
-    ''' HeightAdjust the vertical width.
+    ''' right below them, bearerBarHorizontal × X thick.
     ''' </summary>
     Private Sub DrawBearerBars(ByVal grfx As Graphics)
         Dim barBrush As New SolidBrush(barColor)
         Dim NewHeight As Single = 0
         Dim BarHeight As Single = Me.barHeightPixels
-        Dim WidthAdjust As Single = XDimensionPixels * bearerBarHorizontal
-        Dim HeightAdjust As Single = XDimensionPixels * bearerBarVertical
+        Dim horizontalBarThickness As Single = XDimensionPixels * bearerBarHorizontal
+        Dim verticalBarWidth As Single = XDimensionPixels * bearerBarVertical
 
         If symbology = Symbologies.Postnet OrElse symbology = Symbologies.Planet Then
             BarHeight = postNetTallBarHeightPixels
@@ -2913,12 +2912,12 @@ Public Class CalculateSizePaint
             If Me.leftMarginPixels < (10 * XDimensionPixels) Then
                 leftMarginPixels = 10 * XDimensionPixels
             End If
-            grfx.FillRectangle(barBrush, mXOffset, YCoord, HeightAdjust, BarHeight + NewHeight)
-            grfx.FillRectangle(barBrush, mXOffset + Me.CanvasSize.Width - HeightAdjust, YCoord, HeightAdjust, BarHeight + NewHeight)
+            grfx.FillRectangle(barBrush, mXOffset, YCoord, verticalBarWidth, BarHeight + NewHeight)
+            grfx.FillRectangle(barBrush, mXOffset + Me.CanvasSize.Width - verticalBarWidth, YCoord, verticalBarWidth, BarHeight + NewHeight)
         End If
         If bearerBarHorizontal > 0 Then
-            grfx.FillRectangle(barBrush, mXOffset, YCoord, Me.CanvasSize.Width, WidthAdjust)
-            grfx.FillRectangle(barBrush, mXOffset, YCoord + BarHeight + NewHeight, Me.CanvasSize.Width, WidthAdjust)
+            grfx.FillRectangle(barBrush, mXOffset, YCoord, Me.CanvasSize.Width, horizontalBarThickness)
+            grfx.FillRectangle(barBrush, mXOffset, YCoord + BarHeight + NewHeight, Me.CanvasSize.Width, horizontalBarThickness)
         End If
         barBrush.Dispose()
     End Sub
