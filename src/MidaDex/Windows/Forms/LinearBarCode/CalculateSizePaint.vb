@@ -1336,7 +1336,7 @@ Public Class CalculateSizePaint
         CanvasSize.Width = (leftMarginPixels * 2)
         Dim TempDisplayString As String = ""
         Dim TempDisplayPattern As String = ""
-        Dim clntmp93()() As String = set93
+        Dim code39Or93Table()() As String = set93
         Dim TempWhiteBarIncrease As Single = Me.whiteBarIncrease
 
         Select Case symbology
@@ -1352,8 +1352,8 @@ Public Class CalculateSizePaint
                 CanvasSize.Width = CanvasSize.Width + (EncodedData.Length * (3 * wideBarWidthPixels))
                 If Me.whiteBarIncrease > 0 Then 'white space customization
                     TempDisplayPattern = CODE39_BAR_PATTERN
-                    clntmp93 = set39
-                    increaseWhiteSpaceOnly(clntmp93, TempDisplayPattern)
+                    code39Or93Table = set39
+                    increaseWhiteSpaceOnly(code39Or93Table, TempDisplayPattern)
                     ' With the white-space increase, the gaps between characters grow by X ×
                     ' increase. increaseWhiteSpaceOnly has already widened the spaces inside each
                     ' character.
@@ -1373,8 +1373,8 @@ Public Class CalculateSizePaint
                 CanvasSize.Width = CanvasSize.Width + (EncodedData.Length * (3 * wideBarWidthPixels))
                 If Me.whiteBarIncrease > 0 Then 'white space customization
                     TempDisplayPattern = CODE39_BAR_PATTERN
-                    clntmp93 = set39
-                    increaseWhiteSpaceOnly(clntmp93, TempDisplayPattern)
+                    code39Or93Table = set39
+                    increaseWhiteSpaceOnly(code39Or93Table, TempDisplayPattern)
                     CanvasSize.Width = CanvasSize.Width + (((EncodedData.Length - 1) * (Me.XDimensionPixels + (Me.XDimensionPixels * Me.whiteBarIncrease))))
                 Else
                     CanvasSize.Width = CanvasSize.Width + ((EncodedData.Length - 1) * Me.XDimensionPixels)
@@ -1398,7 +1398,7 @@ Public Class CalculateSizePaint
                     CanvasSize.Width = CanvasSize.Width + (ReplaceCodes.Length - 2) * (9 * Me.XDimensionPixels)
                 End If
                 If Me.whiteBarIncrease > 0 Then
-                    clntmp93 = set93
+                    code39Or93Table = set93
                     TempDisplayPattern = CODE39_BAR_PATTERN
                     ' These replacements turn each marker character into a two-character "_n"
                     ' code, the same way PaintCode93New does. The results contain no marker
@@ -1409,7 +1409,7 @@ Public Class CalculateSizePaint
                     EncodedData.Replace("@", "_4")
                     For n As Integer = 0 To EncodedData.Length - 1
                         Dim charValue As Integer = 0
-                        TempDisplayString = clntmp93(charValue)(1)
+                        TempDisplayString = code39Or93Table(charValue)(1)
                         If EncodedData.ToString.Substring(n, 1) = "(" Then
                             TempDisplayPattern = "bwbwbw"
                             TempDisplayString = "111141"
@@ -1418,13 +1418,13 @@ Public Class CalculateSizePaint
                             TempDisplayString = "1111411"
                         ElseIf EncodedData.ToString.Substring(n, 1) = "_" Then
                             TempDisplayPattern = CODE93_BAR_PATTERN
-                            charValue = findChar(clntmp93, EncodedData.ToString.Substring(n, 2))
-                            TempDisplayString = clntmp93(charValue)(1)
+                            charValue = findChar(code39Or93Table, EncodedData.ToString.Substring(n, 2))
+                            TempDisplayString = code39Or93Table(charValue)(1)
                             n = n + 1
                         Else
                             TempDisplayPattern = CODE93_BAR_PATTERN
-                            charValue = findChar(clntmp93, EncodedData.ToString.Substring(n, 1))
-                            TempDisplayString = clntmp93(charValue)(1)
+                            charValue = findChar(code39Or93Table, EncodedData.ToString.Substring(n, 1))
+                            TempDisplayString = code39Or93Table(charValue)(1)
                         End If
                         ' Only space elements ("w" in the bar pattern) grow. Numeric widths grow
                         ' by that many X times the increase.
@@ -1464,7 +1464,7 @@ Public Class CalculateSizePaint
                     CanvasSize.Width = CanvasSize.Width + (ReplaceCodes.Length - 2) * (9 * Me.XDimensionPixels)
                 End If
                 If Me.whiteBarIncrease > 0 Then
-                    clntmp93 = set93
+                    code39Or93Table = set93
                     TempDisplayPattern = CODE39_BAR_PATTERN
 
                     EncodedData.Replace("!", "_1")
@@ -1474,7 +1474,7 @@ Public Class CalculateSizePaint
 
                     For n As Integer = 0 To EncodedData.Length - 1
                         Dim charValue As Integer = 0
-                        TempDisplayString = clntmp93(charValue)(1)
+                        TempDisplayString = code39Or93Table(charValue)(1)
                         If EncodedData.ToString.Substring(n, 1) = "(" Then
                             TempDisplayPattern = "bwbwbw"
                             TempDisplayString = "111141"
@@ -1483,13 +1483,13 @@ Public Class CalculateSizePaint
                             TempDisplayString = "1111411"
                         ElseIf EncodedData.ToString.Substring(n, 1) = "_" Then
                             TempDisplayPattern = CODE93_BAR_PATTERN
-                            charValue = findChar(clntmp93, EncodedData.ToString.Substring(n, 2))
-                            TempDisplayString = clntmp93(charValue)(1)
+                            charValue = findChar(code39Or93Table, EncodedData.ToString.Substring(n, 2))
+                            TempDisplayString = code39Or93Table(charValue)(1)
                             n = n + 1
                         Else
                             TempDisplayPattern = CODE93_BAR_PATTERN
-                            charValue = findChar(clntmp93, EncodedData.ToString.Substring(n, 1))
-                            TempDisplayString = clntmp93(charValue)(1)
+                            charValue = findChar(code39Or93Table, EncodedData.ToString.Substring(n, 1))
+                            TempDisplayString = code39Or93Table(charValue)(1)
                         End If
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("n") Then
@@ -1527,28 +1527,28 @@ Public Class CalculateSizePaint
                 CanvasSize.Width = CanvasSize.Width + ((2 * Me.XDimensionPixels) + wideBarWidthPixels) 'STARTING WHITEBAR + BLACK BAR
                 CanvasSize.Width = CanvasSize.Width + ((EncodedData.Length - 2) * ((2 * Me.wideBarWidthPixels) + (3 * Me.XDimensionPixels)))
                 If Me.whiteBarIncrease > 0 Then 'white space customization
-                    Dim lclTmpNom As String
-                    Dim TempClntmp25()() As String = set25
+                    Dim spaceWidths As String
+                    Dim characterSetTable()() As String = set25
                     CanvasSize.Width = CanvasSize.Width + (2 * Me.XDimensionPixels * Me.whiteBarIncrease)
                     CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                     ' Only the second digit of each pair is used here. In the interleaved pair,
                     ' that digit gives the space widths.
                     For n As Integer = 1 To EncodedData.Length - 2 Step 2
-                        lclTmpNom = ""
+                        spaceWidths = ""
                         Dim charvalue1 As Integer = 0
                         Dim charValue2 As Integer = 0
                         Dim barDimension1 As String = EncodedData.ToString.Substring(n, 1)
                         Dim barDimension2 As String = EncodedData.ToString.Substring(n + 1, 1)
-                        charvalue1 = findChar(TempClntmp25, EncodedData.ToString.Substring(n, 1))
-                        charValue2 = findChar(TempClntmp25, EncodedData.ToString.Substring(n + 1, 1))
-                        barDimension1 = TempClntmp25(charvalue1)(1)
-                        lclTmpNom = TempClntmp25(charValue2)(1)
+                        charvalue1 = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                        charValue2 = findChar(characterSetTable, EncodedData.ToString.Substring(n + 1, 1))
+                        barDimension1 = characterSetTable(charvalue1)(1)
+                        spaceWidths = characterSetTable(charValue2)(1)
                         For counter As Integer = 0 To 5 - 1
                             TempDisplayPattern = "w"
-                            If lclTmpNom.Substring(counter, 1).Equals("n") Then
+                            If spaceWidths.Substring(counter, 1).Equals("n") Then
                                 CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                             End If
-                            If lclTmpNom.Substring(counter, 1).Equals("w") Then
+                            If spaceWidths.Substring(counter, 1).Equals("w") Then
                                 CanvasSize.Width = CanvasSize.Width + (Me.whiteBarIncrease * wideBarWidthPixels)
                             End If
                         Next
@@ -1775,14 +1775,14 @@ Public Class CalculateSizePaint
                 If Me.whiteBarIncrease > 0 Then 'white space customization
                     TempDisplayPattern = CODE128_BAR_PATTERN
                     TempDisplayString = ""
-                    Dim CLntmp128B() As String = set128B
-                    Dim CLntmp128() As String = set128
+                    Dim characterSetTable() As String = set128B
+                    Dim widthTable() As String = set128
                     If Me.Code128CharacterSet = Code128CharacterSets.A Then
-                        CLntmp128B = set128A
+                        characterSetTable = set128A
                     ElseIf Me.Code128CharacterSet = Code128CharacterSets.C Then
-                        CLntmp128B = set128C
+                        characterSetTable = set128C
                     Else
-                        CLntmp128B = set128B
+                        characterSetTable = set128B
                     End If
                     Dim c() As Char = EncodedData.ToString.ToCharArray()
                     For n As Integer = 0 To EncodedData.Length - 1
@@ -1791,18 +1791,18 @@ Public Class CalculateSizePaint
                         ' In sets A and C, the character at Length - 2 is looked up in the set B
                         ' table. PaintCode128New uses the same rule, so width and bars match.
                         If Me.Code128CharacterSet = Code128CharacterSets.A AndAlso n = EncodedData.Length - 2 Then
-                            CLntmp128B = set128B
-                            charValue = findChar(CLntmp128B, EncodedData.ToString.Substring(n, 1))
-                            CLntmp128B = set128A
+                            characterSetTable = set128B
+                            charValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                            characterSetTable = set128A
                         ElseIf Me.Code128CharacterSet = Code128CharacterSets.C AndAlso n = EncodedData.Length - 2 Then
-                            CLntmp128B = set128B
-                            charValue = findChar(CLntmp128B, EncodedData.ToString.Substring(n, 1))
-                            CLntmp128B = set128C
+                            characterSetTable = set128B
+                            charValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                            characterSetTable = set128C
                         ElseIf Me.Code128CharacterSet = Code128CharacterSets.C AndAlso AscW(c(n)) <> 205 AndAlso AscW(c(n)) <> 206 Then
-                            charValue = findChar(CLntmp128B, EncodedData.ToString.Substring(n, 2))
+                            charValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 2))
                             n = n + 1
                         Else
-                            charValue = findChar(CLntmp128B, EncodedData.ToString.Substring(n, 1))
+                            charValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
                         End If
 
                         ' Characters 203 to 206 have fixed patterns in PaintCode128New. Here they
@@ -1821,7 +1821,7 @@ Public Class CalculateSizePaint
                                 CanvasSize.Width = CanvasSize.Width + (5 * Me.whiteBarIncrease * Me.XDimensionPixels)
                                 Continue For
                         End Select
-                        TempDisplayString = CLntmp128(charValue)
+                        TempDisplayString = widthTable(charValue)
                         For counter As Integer = 0 To TempDisplayPattern.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -1873,10 +1873,10 @@ Public Class CalculateSizePaint
 
                     TempDisplayString = ""
                     Dim Value As Integer = 0
-                    Dim CLntmp()() As String = setEANLeftA
+                    Dim characterSetTable()() As String = setEANLeftA
                     Me.XCoordForBar += UPCXCoord + Me.XDimensionPixels
                     CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
-                    Dim TempDisplayPat As String = setEANCode(ToInt32(Me.EncodedData.ToString.Substring(0, 1)))
+                    Dim parityPattern As String = setEANCode(ToInt32(Me.EncodedData.ToString.Substring(0, 1)))
                     TempDisplayPattern = "wbwb"
                     Value = findChar(setEANLeftA, Me.EncodedData.ToString.Substring(1, 1))
                     TempDisplayString = setEANLeftA(Value)(1)
@@ -1896,15 +1896,15 @@ Public Class CalculateSizePaint
                     Next
                     For n As Integer = 2 To 11
                         If n <= 6 Then
-                            CLntmp = setEANLeftA
-                            If TempDisplayPat.Substring(n - 2, 1) = "B" Then CLntmp = setEANLeftB
+                            characterSetTable = setEANLeftA
+                            If parityPattern.Substring(n - 2, 1) = "B" Then characterSetTable = setEANLeftB
                             TempDisplayPattern = "wbwb"
                         Else
-                            CLntmp = setEANRight
+                            characterSetTable = setEANRight
                             TempDisplayPattern = "bwbw"
                         End If
-                        Value = findChar(CLntmp, EncodedData.ToString.Substring(n, 1))
-                        TempDisplayString = CLntmp(Value)(1)
+                        Value = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                        TempDisplayString = characterSetTable(Value)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -1925,10 +1925,10 @@ Public Class CalculateSizePaint
                             CanvasSize.Width = CanvasSize.Width + (3 * Me.XDimensionPixels * Me.whiteBarIncrease)
                         End If
                     Next
-                    CLntmp = setEANRight
+                    characterSetTable = setEANRight
                     TempDisplayPattern = "bwbw"
-                    Value = findChar(CLntmp, EncodedData.ToString.Substring(12, 1))
-                    TempDisplayString = CLntmp(Value)(1)
+                    Value = findChar(characterSetTable, EncodedData.ToString.Substring(12, 1))
+                    TempDisplayString = characterSetTable(Value)(1)
                     For counter As Integer = 0 To TempDisplayString.Length - 1
                         If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                             CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -1973,20 +1973,20 @@ Public Class CalculateSizePaint
                         End Select
                         TempDisplayPattern = ""
                         TempDisplayString = ""
-                        Dim lclSetA()() As String = setUPCEOdd
+                        Dim supplementSetTable()() As String = setUPCEOdd
                         Dim CharValue As Integer = 0
 
                         TempDisplayPattern = "bwb"
                         TempDisplayString = "112"
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         If UPCParity.Substring(0, 1) = "E" Then
-                            lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEEven
                         Else
-                            lclSetA = setUPCEOdd
+                            supplementSetTable = setUPCEOdd
                         End If
-                        CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(0, 1))
+                        CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(0, 1))
                         TempDisplayPattern = "wbwb"
-                        TempDisplayString = lclSetA(CharValue)(1)
+                        TempDisplayString = supplementSetTable(CharValue)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2005,13 +2005,13 @@ Public Class CalculateSizePaint
                         TempDisplayString = "11"
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         If UPCParity.Substring(1, 1) = "E" Then
-                            lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEEven
                         Else
-                            lclSetA = setUPCEOdd
+                            supplementSetTable = setUPCEOdd
                         End If
-                        CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(1, 1))
+                        CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(1, 1))
                         TempDisplayPattern = "wbwb"
-                        TempDisplayString = lclSetA(CharValue)(1)
+                        TempDisplayString = supplementSetTable(CharValue)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2039,7 +2039,7 @@ Public Class CalculateSizePaint
                         End If
                         Me.barHeightPixels = (Me.barHeightPixels - Me.HRTextFontHeight)
                         Dim LeftRight As Boolean = True
-                        Dim TempBarCode As String
+                        Dim supplementParity As String
                         Dim oddTotal As Integer = 0
                         Dim evenTotal As Integer = 0
                         Dim n As Integer = 0
@@ -2058,20 +2058,20 @@ Public Class CalculateSizePaint
                         evenTotal = (oddTotal * 3) + (evenTotal * 9)
                         Dim CheckTotal As String = evenTotal.ToString()
 
-                        TempBarCode = Me.fiveSuplement(ToInt32(CheckTotal.Substring(CheckTotal.Length - 1)))
+                        supplementParity = Me.fiveSuplement(ToInt32(CheckTotal.Substring(CheckTotal.Length - 1)))
                         TempDisplayPattern = ""
                         TempDisplayString = ""
-                        Dim lclSetA()() As String = setUPCEOdd
+                        Dim supplementSetTable()() As String = setUPCEOdd
                         Dim CharValue As Integer = 0
                         TempDisplayPattern = "bwb"
                         TempDisplayString = "112"
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         For loopA As Integer = 0 To 4
-                            lclSetA = setUPCEOdd
-                            If TempBarCode.Substring(loopA, 1) = "E" Then lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEOdd
+                            If supplementParity.Substring(loopA, 1) = "E" Then supplementSetTable = setUPCEEven
                             TempDisplayPattern = "wbwb"
-                            CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(loopA, 1))
-                            TempDisplayString = lclSetA(CharValue)(1)
+                            CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(loopA, 1))
+                            TempDisplayString = supplementSetTable(CharValue)(1)
                             For counter As Integer = 0 To TempDisplayString.Length - 1
                                 If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                     CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2115,7 +2115,7 @@ Public Class CalculateSizePaint
                 If Me.showTextLocation = HRTextPositions.Top Then
                     If Me.showText = True Then CanvasSize.Height = CanvasSize.Height + (Me.HRTextFontHeight * 0.5F)
                 End If
-                Dim tmpsetA()() As String = setEANLeftA
+                Dim characterSetTable()() As String = setEANLeftA
                 If Me.whiteBarIncrease > 0 Then
                     TempDisplayPattern = "bwb"
                     TempDisplayString = "nnn"
@@ -2123,14 +2123,14 @@ Public Class CalculateSizePaint
                     For n As Integer = 0 To EncodedData.Length - 1
                         Dim Value As Integer = 0
                         If n <= 3 Then
-                            tmpsetA = setEANLeftA
+                            characterSetTable = setEANLeftA
                             TempDisplayPattern = "wbwb"
                         ElseIf n > 3 Then
-                            tmpsetA = setEANRight
+                            characterSetTable = setEANRight
                             TempDisplayPattern = "bwbw"
                         End If
-                        Value = findChar(tmpsetA, EncodedData.ToString.Substring(n, 1))
-                        TempDisplayString = tmpsetA(Value)(1)
+                        Value = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                        TempDisplayString = characterSetTable(Value)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2177,20 +2177,20 @@ Public Class CalculateSizePaint
                         End Select
                         TempDisplayPattern = ""
                         TempDisplayString = ""
-                        Dim lclSetA()() As String = setUPCEOdd
+                        Dim supplementSetTable()() As String = setUPCEOdd
                         Dim charValue As Integer = 0
 
                         TempDisplayPattern = "bwb"
                         TempDisplayString = "112"
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         If UPCParity.Substring(0, 1) = "E" Then
-                            lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEEven
                         Else
-                            lclSetA = setUPCEOdd
+                            supplementSetTable = setUPCEOdd
                         End If
-                        charValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(0, 1))
+                        charValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(0, 1))
                         TempDisplayPattern = "wbwb"
-                        TempDisplayString = lclSetA(charValue)(1)
+                        TempDisplayString = supplementSetTable(charValue)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2207,13 +2207,13 @@ Public Class CalculateSizePaint
                         Next
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         If UPCParity.Substring(1, 1) = "E" Then
-                            lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEEven
                         Else
-                            lclSetA = setUPCEOdd
+                            supplementSetTable = setUPCEOdd
                         End If
-                        charValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(1, 1))
+                        charValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(1, 1))
                         TempDisplayPattern = "wbwb"
-                        TempDisplayString = lclSetA(charValue)(1)
+                        TempDisplayString = supplementSetTable(charValue)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2241,7 +2241,7 @@ Public Class CalculateSizePaint
                         End If
                         Me.barHeightPixels = (Me.barHeightPixels - Me.HRTextFontHeight)
                         Dim LeftRight As Boolean = True
-                        Dim TempBarCode As String
+                        Dim supplementParity As String
                         Dim oddTotal As Integer = 0
                         Dim evenTotal As Integer = 0
                         Dim n As Integer = 0
@@ -2256,22 +2256,22 @@ Public Class CalculateSizePaint
                         evenTotal = (oddTotal * 3) + (evenTotal * 9)
                         Dim CheckTotal As String = evenTotal.ToString()
 
-                        TempBarCode = Me.fiveSuplement(ToInt32(CheckTotal.Substring(CheckTotal.Length - 1)))
+                        supplementParity = Me.fiveSuplement(ToInt32(CheckTotal.Substring(CheckTotal.Length - 1)))
                         TempDisplayPattern = ""
                         TempDisplayString = ""
-                        Dim lclSetA()() As String = setUPCEOdd
+                        Dim supplementSetTable()() As String = setUPCEOdd
                         Dim CharValue As Integer = 0
                         TempDisplayPattern = "bwb"
                         TempDisplayString = "112"
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         For loopA As Integer = 0 To 4
-                            lclSetA = setUPCEOdd
-                            If TempBarCode.Substring(loopA, 1) = "E" Then
-                                lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEOdd
+                            If supplementParity.Substring(loopA, 1) = "E" Then
+                                supplementSetTable = setUPCEEven
                             End If
                             TempDisplayPattern = "wbwb"
-                            CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(loopA, 1))
-                            TempDisplayString = lclSetA(CharValue)(1)
+                            CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(loopA, 1))
+                            TempDisplayString = supplementSetTable(CharValue)(1)
                             For counter As Integer = 0 To TempDisplayString.Length - 1
                                 If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                     CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2324,42 +2324,42 @@ Public Class CalculateSizePaint
                     'CALCULATE THE WIDTH
                     TempDisplayPattern = ""
                     TempDisplayString = ""
-                    Dim clntmp() As String = UPCESystem0
-                    Dim findCode As String = ""
+                    Dim paritySetTable() As String = UPCESystem0
+                    Dim parityPattern As String = ""
                     Dim number As Integer = 0
                     ' "AUTO" picks the number-system table from the first user digit. A first
                     ' digit other than "0" or "1" keeps the system 0 table.
                     If Me.inUPCESystem.ToUpper.Equals("AUTO") Then
                         If Me.UserData.Substring(0, 1) = "0" Then
-                            clntmp = UPCESystem0
+                            paritySetTable = UPCESystem0
                         ElseIf Me.UserData.Substring(0, 1) = "1" Then
-                            clntmp = UPCESystem1
+                            paritySetTable = UPCESystem1
                         End If
                     Else
                         If inUPCESystem = "1" Then
-                            clntmp = UPCESystem1
+                            paritySetTable = UPCESystem1
                         Else
-                            clntmp = UPCESystem0
+                            paritySetTable = UPCESystem0
                         End If
                     End If
                     ' The last encoded character is the check digit. It indexes the parity string
                     ' that sets odd or even for each digit.
                     number = ToInt32(Me.EncodedData.ToString.Substring(EncodedData.Length - 1, 1))
-                    findCode = clntmp(number)
+                    parityPattern = paritySetTable(number)
                     Dim CurrX As Single = 0
                     CurrX = Me.MeasureStringOnPageUnits(grfx, textFont, Me.EncodedData.ToString.Substring(0, 1))
                     Me.XCoordForBar += CurrX + Me.XDimensionPixels
                     CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                     For count As Integer = 1 To EncodedData.Length - 2
-                        Dim clntmp2()() As String
-                        If findCode.Substring(count - 1, 1) = "O" Then
-                            clntmp2 = setUPCEOdd
+                        Dim characterSetTable()() As String
+                        If parityPattern.Substring(count - 1, 1) = "O" Then
+                            characterSetTable = setUPCEOdd
                         Else
-                            clntmp2 = setUPCEEven
+                            characterSetTable = setUPCEEven
                         End If
-                        number = findChar(clntmp2, EncodedData.ToString.Substring(count, 1))
+                        number = findChar(characterSetTable, EncodedData.ToString.Substring(count, 1))
                         TempDisplayPattern = "wbwb"
-                        TempDisplayString = clntmp2(number)(1)
+                        TempDisplayString = characterSetTable(number)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2398,19 +2398,19 @@ Public Class CalculateSizePaint
                         End Select
                         TempDisplayPattern = ""
                         TempDisplayString = ""
-                        Dim lclSetA()() As String = setUPCEOdd
+                        Dim supplementSetTable()() As String = setUPCEOdd
                         Dim CharValue As Integer = 0
                         TempDisplayPattern = "bwb"
                         TempDisplayString = "112"
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         If UPCParity.Substring(0, 1) = "E" Then
-                            lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEEven
                         Else
-                            lclSetA = setUPCEOdd
+                            supplementSetTable = setUPCEOdd
                         End If
-                        CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(0, 1))
+                        CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(0, 1))
                         TempDisplayPattern = "wbwb"
-                        TempDisplayString = lclSetA(CharValue)(1)
+                        TempDisplayString = supplementSetTable(CharValue)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2427,13 +2427,13 @@ Public Class CalculateSizePaint
                         Next
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         If UPCParity.Substring(1, 1) = "E" Then
-                            lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEEven
                         Else
-                            lclSetA = setUPCEOdd
+                            supplementSetTable = setUPCEOdd
                         End If
-                        CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(1, 1))
+                        CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(1, 1))
                         TempDisplayPattern = "wbwb"
-                        TempDisplayString = lclSetA(CharValue)(1)
+                        TempDisplayString = supplementSetTable(CharValue)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2461,7 +2461,7 @@ Public Class CalculateSizePaint
                         End If
                         Me.barHeightPixels = (Me.barHeightPixels - Me.HRTextFontHeight)
                         Dim LeftRight As Boolean = True
-                        Dim TempBarCode As String
+                        Dim supplementParity As String
                         Dim oddTotal As Integer = 0
                         Dim evenTotal As Integer = 0
                         Dim n As Integer = 0
@@ -2476,22 +2476,22 @@ Public Class CalculateSizePaint
                         evenTotal = (oddTotal * 3) + (evenTotal * 9)
                         Dim CheckTotal As String = evenTotal.ToString()
 
-                        TempBarCode = Me.fiveSuplement(ToInt32(CheckTotal.Substring(CheckTotal.Length - 1)))
+                        supplementParity = Me.fiveSuplement(ToInt32(CheckTotal.Substring(CheckTotal.Length - 1)))
                         TempDisplayPattern = ""
                         TempDisplayString = ""
-                        Dim lclSetA()() As String = setUPCEOdd
+                        Dim supplementSetTable()() As String = setUPCEOdd
                         Dim CharValue As Integer = 0
                         TempDisplayPattern = "bwb"
                         TempDisplayString = "112"
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         For loopA As Integer = 0 To 4
-                            lclSetA = setUPCEOdd
-                            If TempBarCode.Substring(loopA, 1) = "E" Then
-                                lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEOdd
+                            If supplementParity.Substring(loopA, 1) = "E" Then
+                                supplementSetTable = setUPCEEven
                             End If
                             TempDisplayPattern = "wbwb"
-                            CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(loopA, 1))
-                            TempDisplayString = lclSetA(CharValue)(1)
+                            CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(loopA, 1))
+                            TempDisplayString = supplementSetTable(CharValue)(1)
                             For counter As Integer = 0 To TempDisplayString.Length - 1
                                 If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                     CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2555,16 +2555,16 @@ Public Class CalculateSizePaint
                     Me.XCoordForBar = Me.XCoordForBar + CurrX
                     CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                     For count As Integer = 0 To EncodedData.Length - 1
-                        Dim CLntmp()() As String
+                        Dim characterSetTable()() As String
                         If count <= 5 Then
-                            CLntmp = setUPCALeft
+                            characterSetTable = setUPCALeft
                             TempDisplayPattern = "wbwb"
                         Else
-                            CLntmp = setUPCARight
+                            characterSetTable = setUPCARight
                             TempDisplayPattern = "bwbw"
                         End If
-                        Value = findChar(CLntmp, EncodedData.ToString.Substring(count, 1))
-                        TempDisplayString = CLntmp(Value)(1)
+                        Value = findChar(characterSetTable, EncodedData.ToString.Substring(count, 1))
+                        TempDisplayString = characterSetTable(Value)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2606,19 +2606,19 @@ Public Class CalculateSizePaint
                         End Select
                         TempDisplayPattern = ""
                         TempDisplayString = ""
-                        Dim lclSetA()() As String = setUPCEOdd
+                        Dim supplementSetTable()() As String = setUPCEOdd
                         Dim CharValue As Integer = 0
                         TempDisplayPattern = "bwb"
                         TempDisplayString = "112"
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         If UPCParity.Substring(0, 1) = "E" Then
-                            lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEEven
                         Else
-                            lclSetA = setUPCEOdd
+                            supplementSetTable = setUPCEOdd
                         End If
-                        CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(0, 1))
+                        CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(0, 1))
                         TempDisplayPattern = "wbwb"
-                        TempDisplayString = lclSetA(CharValue)(1)
+                        TempDisplayString = supplementSetTable(CharValue)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2636,13 +2636,13 @@ Public Class CalculateSizePaint
 
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         If UPCParity.Substring(1, 1) = "E" Then
-                            lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEEven
                         Else
-                            lclSetA = setUPCEOdd
+                            supplementSetTable = setUPCEOdd
                         End If
-                        CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(1, 1))
+                        CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(1, 1))
                         TempDisplayPattern = "wbwb"
-                        TempDisplayString = lclSetA(CharValue)(1)
+                        TempDisplayString = supplementSetTable(CharValue)(1)
                         For counter As Integer = 0 To TempDisplayString.Length - 1
                             If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                 CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2670,7 +2670,7 @@ Public Class CalculateSizePaint
                         End If
                         Me.barHeightPixels = (Me.barHeightPixels - Me.HRTextFontHeight)
                         Dim LeftRight As Boolean = True
-                        Dim TempBarCode As String
+                        Dim supplementParity As String
                         Dim oddTotal As Integer = 0
                         Dim evenTotal As Integer = 0
                         Dim n As Integer = 0
@@ -2685,22 +2685,22 @@ Public Class CalculateSizePaint
                         evenTotal = (oddTotal * 3) + (evenTotal * 9)
                         Dim CheckTotal As String = evenTotal.ToString()
 
-                        TempBarCode = Me.fiveSuplement(ToInt32(CheckTotal.Substring(CheckTotal.Length - 1)))
+                        supplementParity = Me.fiveSuplement(ToInt32(CheckTotal.Substring(CheckTotal.Length - 1)))
                         TempDisplayPattern = ""
                         TempDisplayString = ""
-                        Dim lclSetA()() As String = setUPCEOdd
+                        Dim supplementSetTable()() As String = setUPCEOdd
                         Dim CharValue As Integer = 0
                         TempDisplayPattern = "bwb"
                         TempDisplayString = "112"
                         CanvasSize.Width = CanvasSize.Width + (Me.XDimensionPixels * Me.whiteBarIncrease)
                         For loopA As Integer = 0 To 4
-                            lclSetA = setUPCEOdd
-                            If TempBarCode.Substring(loopA, 1) = "E" Then
-                                lclSetA = setUPCEEven
+                            supplementSetTable = setUPCEOdd
+                            If supplementParity.Substring(loopA, 1) = "E" Then
+                                supplementSetTable = setUPCEEven
                             End If
                             TempDisplayPattern = "wbwb"
-                            CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(loopA, 1))
-                            TempDisplayString = lclSetA(CharValue)(1)
+                            CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(loopA, 1))
+                            TempDisplayString = supplementSetTable(CharValue)(1)
                             For counter As Integer = 0 To TempDisplayString.Length - 1
                                 If TempDisplayPattern.Substring(counter, 1).Equals("w") AndAlso TempDisplayString.Substring(counter, 1).Equals("1") Then
                                     CanvasSize.Width = CanvasSize.Width + Me.whiteBarIncrease * Me.XDimensionPixels
@@ -2962,7 +2962,7 @@ Public Class CalculateSizePaint
     Private Sub PaintTelepen(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
-        Dim clntmp() As String = setTELEPEN
+        Dim characterSetTable() As String = setTELEPEN
         Me.DrawBar(grfx, "bwbwbwbwbwbw", TELEPEN_START, False)
         Dim X_Plus_SEC As Single = Me.XDimensionPixels
         XCoordForBar = XCoordForBar + X_Plus_SEC
@@ -2970,7 +2970,7 @@ Public Class CalculateSizePaint
         For n As Integer = 0 To EncodedData.Length - 1
             Dim lc As Integer = AscW(tmpChar(n))
             If lc >= 0 AndAlso lc <= 127 Then
-                TempDisplayString = clntmp(lc)
+                TempDisplayString = characterSetTable(lc)
                 TempDisplayPattern = "b"
                 Dim bcolor As Boolean = True
                 For counter As Integer = 2 To TempDisplayString.Length
@@ -2995,11 +2995,11 @@ Public Class CalculateSizePaint
     Private Sub PaintCode39New(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = CODE39_BAR_PATTERN
         Dim TempDisplayString As String = ""
-        Dim clntmp()() As String = set39
+        Dim characterSetTable()() As String = set39
         For num2 As Integer = 0 To EncodedData.Length - 1
             Dim iValue As Integer = 0
-            iValue = findChar(clntmp, EncodedData.ToString.Substring(num2, 1))
-            TempDisplayString = clntmp(iValue)(1)
+            iValue = findChar(characterSetTable, EncodedData.ToString.Substring(num2, 1))
+            TempDisplayString = characterSetTable(iValue)(1)
             Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             XCoordForBar = XCoordForBar + Me.XDimensionPixels
         Next
@@ -3013,13 +3013,13 @@ Public Class CalculateSizePaint
     Private Sub PaintCode128New(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = CODE128_BAR_PATTERN
         Dim TempDisplayString As String = ""
-        Dim clntmp() As String = set128B
+        Dim characterSetTable() As String = set128B
         If Me.Code128CharacterSet = Code128CharacterSets.A Then
-            clntmp = set128A
+            characterSetTable = set128A
         ElseIf Me.Code128CharacterSet = Code128CharacterSets.C Then
-            clntmp = set128C
+            characterSetTable = set128C
         Else
-            clntmp = set128B
+            characterSetTable = set128B
         End If
         Dim c() As Char = EncodedData.ToString.ToCharArray()
         For n As Integer = 0 To EncodedData.Length - 1
@@ -3029,18 +3029,18 @@ Public Class CalculateSizePaint
                 ' The character at Length - 2 always comes from the set B table, even in sets A
                 ' and C.
                 If Me.Code128CharacterSet = Code128CharacterSets.A AndAlso n = EncodedData.Length - 2 Then
-                    clntmp = set128B
-                    charValue = findChar(clntmp, EncodedData.ToString.Substring(n, 1))
-                    clntmp = set128A
+                    characterSetTable = set128B
+                    charValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                    characterSetTable = set128A
                 ElseIf Me.Code128CharacterSet = Code128CharacterSets.C AndAlso n = EncodedData.Length - 2 Then
-                    clntmp = set128B
-                    charValue = findChar(clntmp, EncodedData.ToString.Substring(n, 1))
-                    clntmp = set128C
+                    characterSetTable = set128B
+                    charValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                    characterSetTable = set128C
                 ElseIf Me.Code128CharacterSet = Code128CharacterSets.C AndAlso AscW(c(n)) <> 205 AndAlso AscW(c(n)) <> 206 Then
-                    charValue = findChar(clntmp, EncodedData.ToString.Substring(n, 2))
+                    charValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 2))
                     n = n + 1
                 Else
-                    charValue = findChar(clntmp, EncodedData.ToString.Substring(n, 1))
+                    charValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
                 End If
 
                 ' Characters 203 to 206 use fixed element strings instead of a table entry. 206
@@ -3066,7 +3066,7 @@ Public Class CalculateSizePaint
             End Try
 
         Next
-        clntmp = Nothing
+        characterSetTable = Nothing
         c = Nothing
     End Sub
 
@@ -3078,7 +3078,7 @@ Public Class CalculateSizePaint
     Private Sub PaintI2of5New(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
-        Dim clntmp()() As String = set25
+        Dim characterSetTable()() As String = set25
         For n As Integer = 0 To EncodedData.Length - 1
             If n = 0 Then
                 TempDisplayPattern = "bwbw"
@@ -3095,10 +3095,10 @@ Public Class CalculateSizePaint
                 Dim charValue2 As Integer = 0
                 barDimension1 = EncodedData.ToString.Substring(n, 1)
                 barDimension2 = EncodedData.ToString.Substring(n + 1, 1)
-                charvalue1 = findChar(clntmp, EncodedData.ToString.Substring(n, 1))
-                charValue2 = findChar(clntmp, EncodedData.ToString.Substring(n + 1, 1))
-                barDimension1 = clntmp(charvalue1)(1)
-                barDimension2 = clntmp(charValue2)(1)
+                charvalue1 = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                charValue2 = findChar(characterSetTable, EncodedData.ToString.Substring(n + 1, 1))
+                barDimension1 = characterSetTable(charvalue1)(1)
+                barDimension2 = characterSetTable(charValue2)(1)
                 For n1 As Integer = 0 To 5 - 1
                     TempDisplayPattern = "b"
                     Me.DrawBar(grfx, TempDisplayPattern, barDimension1.Substring(n1, 1), False)
@@ -3273,7 +3273,7 @@ Public Class CalculateSizePaint
     Private Sub PaintInd2of5New(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
-        Dim clntmp()() As String = set25
+        Dim characterSetTable()() As String = set25
         Dim CharValue As Integer = 0
         For n As Integer = 0 To EncodedData.Length - 1
             If EncodedData.ToString.Substring(n, 1) = "(" Then
@@ -3285,7 +3285,7 @@ Public Class CalculateSizePaint
                 TempDisplayString = "wwnww"
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             Else
-                CharValue = findChar(clntmp, EncodedData.ToString.Substring(n, 1))
+                CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
                 TempDisplayString = set25(CharValue)(1)
                 ' Only bars carry data here; every space is wide.
                 For count As Integer = 0 To TempDisplayString.Length - 1
@@ -3298,17 +3298,17 @@ Public Class CalculateSizePaint
     Private Sub PaintCodabarNew(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = CODABAR_BAR_PATTERN
         Dim TempDisplayString As String = ""
-        Dim clntmp()() As String = setCODABAR
+        Dim characterSetTable()() As String = setCODABAR
         Dim CharValue As Integer = 0
         For n As Integer = 0 To EncodedData.Length - 1
-            CharValue = findChar(clntmp, EncodedData.ToString.Substring(n, 1))
+            CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
             ' The last character uses a seven-element pattern with no trailing gap, matching the
             ' sizing in CalculateCanvasSize.
             If n < EncodedData.Length - 1 Then
-                TempDisplayString = clntmp(CharValue)(1) & "n"
+                TempDisplayString = characterSetTable(CharValue)(1) & "n"
             Else
                 TempDisplayPattern = "bwbwbwb"
-                TempDisplayString = clntmp(CharValue)(1)
+                TempDisplayString = characterSetTable(CharValue)(1)
             End If
             Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
         Next
@@ -3320,7 +3320,7 @@ Public Class CalculateSizePaint
     Private Sub PaintCode11New(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
-        Dim clntmp()() As String = set11
+        Dim characterSetTable()() As String = set11
         Dim CharValue As Integer = 0
         For n As Integer = 0 To EncodedData.Length - 1
             If EncodedData.ToString.Substring(n, 1) = "(" Then
@@ -3333,8 +3333,8 @@ Public Class CalculateSizePaint
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             Else
                 TempDisplayPattern = CODE11_BAR_PATTERN
-                CharValue = findChar(clntmp, EncodedData.ToString.Substring(n, 1))
-                TempDisplayString = clntmp(CharValue)(1) & "n"
+                CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                TempDisplayString = characterSetTable(CharValue)(1) & "n"
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             End If
         Next
@@ -3347,7 +3347,7 @@ Public Class CalculateSizePaint
     Private Sub PaintCode93New(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
-        Dim clntmp()() As String = set93
+        Dim characterSetTable()() As String = set93
         Dim CharValue As Integer = 0
         EncodedData.Replace("!", "_1")
         EncodedData.Replace("#", "_2")
@@ -3364,14 +3364,14 @@ Public Class CalculateSizePaint
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             ElseIf EncodedData.ToString.Substring(n, 1) = "_" Then
                 TempDisplayPattern = CODE93_BAR_PATTERN
-                CharValue = findChar(clntmp, EncodedData.ToString.Substring(n, 2))
-                TempDisplayString = clntmp(CharValue)(1)
+                CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 2))
+                TempDisplayString = characterSetTable(CharValue)(1)
                 n += 1
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             Else
                 TempDisplayPattern = CODE93_BAR_PATTERN
-                CharValue = findChar(clntmp, EncodedData.ToString.Substring(n, 1))
-                TempDisplayString = clntmp(CharValue)(1)
+                CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                TempDisplayString = characterSetTable(CharValue)(1)
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             End If
         Next
@@ -3380,7 +3380,7 @@ Public Class CalculateSizePaint
     Private Sub PaintCode93EXTNew(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
-        Dim clntmp()() As String = set93
+        Dim characterSetTable()() As String = set93
         Dim CharValue As Integer = 0
 
         EncodedData.Replace("!", "_1")
@@ -3399,14 +3399,14 @@ Public Class CalculateSizePaint
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             ElseIf EncodedData.ToString.Substring(n, 1) = "_" Then
                 TempDisplayPattern = CODE93_BAR_PATTERN
-                CharValue = findChar(clntmp, EncodedData.ToString.Substring(n, 2))
-                TempDisplayString = clntmp(CharValue)(1)
+                CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 2))
+                TempDisplayString = characterSetTable(CharValue)(1)
                 n += 1
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             Else
                 TempDisplayPattern = CODE93_BAR_PATTERN
-                CharValue = findChar(clntmp, EncodedData.ToString.Substring(n, 1))
-                TempDisplayString = clntmp(CharValue)(1)
+                CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                TempDisplayString = characterSetTable(CharValue)(1)
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             End If
         Next
@@ -3418,7 +3418,7 @@ Public Class CalculateSizePaint
     Private Sub PaintMatrix2Of5New(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
-        Dim clntmp()() As String = set25
+        Dim characterSetTable()() As String = set25
         Dim CharValue As Integer = 0
         For n As Integer = 0 To EncodedData.Length - 1
             If n = 0 Then
@@ -3431,8 +3431,8 @@ Public Class CalculateSizePaint
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             Else
                 TempDisplayPattern = "bwbwbw"
-                CharValue = findChar(clntmp, EncodedData.ToString.Substring(n, 1))
-                TempDisplayString = clntmp(CharValue)(1) & "n"
+                CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+                TempDisplayString = characterSetTable(CharValue)(1) & "n"
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             End If
         Next
@@ -3443,7 +3443,7 @@ Public Class CalculateSizePaint
     ''' </summary>
     Private Sub PaintPlanetNew(ByVal grfx As Graphics)
         Dim CharValue As Integer = 0
-        Dim clntmp()() As String = setPLANET
+        Dim characterSetTable()() As String = setPLANET
         Dim TempDisplayString As String = ""
         For n1 As Integer = 0 To EncodedData.Length - 1
             If EncodedData.ToString.Substring(n1, 1) = "(" OrElse EncodedData.ToString.Substring(n1, 1) = ")" Then
@@ -3451,8 +3451,8 @@ Public Class CalculateSizePaint
             ElseIf EncodedData.ToString.Substring(n1, 1) = "*" Then
                 TempDisplayString = "1"
             Else
-                CharValue = findChar(clntmp, EncodedData.ToString.Substring(n1, 1))
-                TempDisplayString = clntmp(CharValue)(1)
+                CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(n1, 1))
+                TempDisplayString = characterSetTable(CharValue)(1)
             End If
             Me.DrawPostNetBar(grfx, TempDisplayString, True)
         Next
@@ -3461,15 +3461,15 @@ Public Class CalculateSizePaint
         'postnet simply uses alternative set25 but adds 2 leading and trailing bars
 
         Dim CharValue As Integer = 0
-        Dim clntmp()() As String = setPOSTNET
+        Dim characterSetTable()() As String = setPOSTNET
         Dim TempDisplayString As String = ""
         For n1 As Integer = 0 To EncodedData.Length - 1
             ' The framing characters each give one tall bar.
             If EncodedData.ToString.Substring(n1, 1) = "(" OrElse EncodedData.ToString.Substring(n1, 1) = ")" Then
                 TempDisplayString = "1"
             Else
-                CharValue = findChar(clntmp, EncodedData.ToString.Substring(n1, 1))
-                TempDisplayString = clntmp(CharValue)(1)
+                CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(n1, 1))
+                TempDisplayString = characterSetTable(CharValue)(1)
             End If
             Me.DrawPostNetBar(grfx, TempDisplayString, False)
         Next
@@ -3483,7 +3483,7 @@ Public Class CalculateSizePaint
     Private Sub PaintUPCANew(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
-        Dim clntmp()() As String
+        Dim characterSetTable()() As String
         Dim CharValue As Integer = 0
         Dim UPCXCoord As Single = 0
 
@@ -3496,14 +3496,14 @@ Public Class CalculateSizePaint
 
         For counter As Integer = 0 To EncodedData.Length - 1
             If counter <= 5 Then
-                clntmp = setUPCALeft
+                characterSetTable = setUPCALeft
                 TempDisplayPattern = "wbwb"
             Else
-                clntmp = setUPCARight
+                characterSetTable = setUPCARight
                 TempDisplayPattern = "bwbw"
             End If
-            CharValue = findChar(clntmp, EncodedData.ToString.Substring(counter, 1))
-            TempDisplayString = clntmp(CharValue)(1)
+            CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(counter, 1))
+            TempDisplayString = characterSetTable(CharValue)(1)
             Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             If counter = 5 Then
                 ' The centre guard goes after the sixth digit.
@@ -3531,7 +3531,7 @@ Public Class CalculateSizePaint
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
         Dim CharValue As Integer = 0
-        Dim clntmp()() As String = setEANLeftA
+        Dim characterSetTable()() As String = setEANLeftA
         Dim UPCXCoord As Single = 0
         UPCXCoord = Me.MeasureStringOnPageUnits(grfx, textFont, Me.EncodedData.ToString.Substring(1, 1))
         Me.XCoordForBar += UPCXCoord + Me.XDimensionPixels
@@ -3542,7 +3542,7 @@ Public Class CalculateSizePaint
         Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, True)
 
         'DRAW 1ST CHARACTER PAIR
-        Dim TempDisplayPat As String = setEANCode(ToInt32(Me.EncodedData.ToString.Substring(0, 1)))
+        Dim parityPattern As String = setEANCode(ToInt32(Me.EncodedData.ToString.Substring(0, 1)))
         TempDisplayPattern = "wbwb"
         CharValue = findChar(setEANLeftA, Me.EncodedData.ToString.Substring(1, 1))
         TempDisplayString = setEANLeftA(CharValue)(1)
@@ -3550,18 +3550,18 @@ Public Class CalculateSizePaint
 
         For counter As Integer = 2 To 11
             If counter <= 6 Then
-                clntmp = setEANLeftA
-                If TempDisplayPat.Substring(counter - 2, 1) = "B" Then
-                    clntmp = setEANLeftB
+                characterSetTable = setEANLeftA
+                If parityPattern.Substring(counter - 2, 1) = "B" Then
+                    characterSetTable = setEANLeftB
                 End If
                 TempDisplayPattern = "wbwb"
             Else
-                clntmp = setEANRight
+                characterSetTable = setEANRight
                 TempDisplayPattern = "bwbw"
             End If
 
-            CharValue = findChar(clntmp, EncodedData.ToString.Substring(counter, 1))
-            TempDisplayString = clntmp(CharValue)(1)
+            CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(counter, 1))
+            TempDisplayString = characterSetTable(CharValue)(1)
             Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             If counter = 6 Then
                 TempDisplayPattern = "wbwbw"
@@ -3570,10 +3570,10 @@ Public Class CalculateSizePaint
             End If
         Next
         'ADD RIGHTSIDE OF BARCODE
-        clntmp = setEANRight
+        characterSetTable = setEANRight
         TempDisplayPattern = "bwbw"
-        CharValue = findChar(clntmp, EncodedData.ToString.Substring(12, 1))
-        TempDisplayString = clntmp(CharValue)(1)
+        CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(12, 1))
+        TempDisplayString = characterSetTable(CharValue)(1)
         Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
         'GUARDPATTERN
         TempDisplayPattern = "bwb"
@@ -3594,7 +3594,7 @@ Public Class CalculateSizePaint
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
         Dim CharValue As Integer = 0
-        Dim clntmp()() As String = setEANLeftA
+        Dim characterSetTable()() As String = setEANLeftA
         'DRAW LEFT GUARDBARS
         TempDisplayPattern = "bwb"
         TempDisplayString = "nnn"
@@ -3602,14 +3602,14 @@ Public Class CalculateSizePaint
 
         For counter As Integer = 0 To EncodedData.Length - 1
             If counter <= 3 Then
-                clntmp = setEANLeftA
+                characterSetTable = setEANLeftA
                 TempDisplayPattern = "wbwb"
             ElseIf counter > 3 Then
-                clntmp = setEANRight
+                characterSetTable = setEANRight
                 TempDisplayPattern = "bwbw"
             End If
-            CharValue = findChar(clntmp, EncodedData.ToString.Substring(counter, 1))
-            TempDisplayString = clntmp(CharValue)(1)
+            CharValue = findChar(characterSetTable, EncodedData.ToString.Substring(counter, 1))
+            TempDisplayString = characterSetTable(CharValue)(1)
             Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             If counter = 3 Then
                 TempDisplayPattern = "wbwbw"
@@ -3636,28 +3636,28 @@ Public Class CalculateSizePaint
     Private Sub PaintUPCENew(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
-        Dim clntmp() As String = UPCESystem0
-        Dim findCode As String = ""
+        Dim paritySetTable() As String = UPCESystem0
+        Dim parityPattern As String = ""
         Dim number As Integer = 0
 
         ' "AUTO" picks the table from the first user digit. A first digit other than "0" or "1"
         ' keeps system 0.
         If Me.inUPCESystem.ToUpper.Equals("AUTO") Then
             If Me.UserData.Substring(0, 1) = "0" Then
-                clntmp = UPCESystem0
+                paritySetTable = UPCESystem0
             ElseIf Me.UserData.Substring(0, 1) = "1" Then
-                clntmp = UPCESystem1
+                paritySetTable = UPCESystem1
             End If
         Else
             If inUPCESystem = "1" Then
-                clntmp = UPCESystem1
+                paritySetTable = UPCESystem1
             Else
-                clntmp = UPCESystem0
+                paritySetTable = UPCESystem0
             End If
         End If
 
         number = ToInt32(Me.EncodedData.ToString.Substring(EncodedData.Length - 1, 1))
-        findCode = clntmp(number)
+        parityPattern = paritySetTable(number)
 
         Dim LclXCoord As Single = 0
         LclXCoord = Me.MeasureStringOnPageUnits(grfx, textFont, Me.EncodedData.ToString.Substring(0, 1))
@@ -3669,15 +3669,15 @@ Public Class CalculateSizePaint
         Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, True)
 
         For count As Integer = 1 To EncodedData.Length - 2
-            Dim clntmp2()() As String
-            If findCode.Substring(count - 1, 1) = "O" Then
-                clntmp2 = setUPCEOdd
+            Dim characterSetTable()() As String
+            If parityPattern.Substring(count - 1, 1) = "O" Then
+                characterSetTable = setUPCEOdd
             Else
-                clntmp2 = setUPCEEven
+                characterSetTable = setUPCEEven
             End If
-            number = findChar(clntmp2, EncodedData.ToString.Substring(count, 1))
+            number = findChar(characterSetTable, EncodedData.ToString.Substring(count, 1))
             TempDisplayPattern = "wbwb"
-            TempDisplayString = clntmp2(number)(1)
+            TempDisplayString = characterSetTable(number)(1)
             Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
         Next
         'draw right guardbars
@@ -3720,7 +3720,7 @@ Public Class CalculateSizePaint
         End Select
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
-        Dim lclSetA()() As String = setUPCEOdd
+        Dim supplementSetTable()() As String = setUPCEOdd
         Dim CharValue As Integer = 0
         ' The start is a 1-module bar, 1-module space and 2-module bar. Every supplement element
         ' is drawn as a guard bar, so it reaches half a text height lower.
@@ -3728,26 +3728,26 @@ Public Class CalculateSizePaint
         TempDisplayString = "112"
         Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, True)
         If UPCParity.Substring(0, 1) = "E" Then
-            lclSetA = setUPCEEven
+            supplementSetTable = setUPCEEven
         Else
-            lclSetA = setUPCEOdd
+            supplementSetTable = setUPCEOdd
         End If
-        CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(0, 1))
+        CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(0, 1))
         TempDisplayPattern = "wbwb"
-        TempDisplayString = lclSetA(CharValue)(1)
+        TempDisplayString = supplementSetTable(CharValue)(1)
         Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, True)
         ' A 1-module space and bar separate the two digits.
         TempDisplayPattern = "wb"
         TempDisplayString = "11"
         Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, True)
         If UPCParity.Substring(1, 1) = "E" Then
-            lclSetA = setUPCEEven
+            supplementSetTable = setUPCEEven
         Else
-            lclSetA = setUPCEOdd
+            supplementSetTable = setUPCEOdd
         End If
-        CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(1, 1))
+        CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(1, 1))
         TempDisplayPattern = "wbwb"
-        TempDisplayString = lclSetA(CharValue)(1)
+        TempDisplayString = supplementSetTable(CharValue)(1)
         Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, True)
         Me.topMarginPixels = myTopMarginPixels
         Me.barHeightPixels = myBarHeightPixels
@@ -3787,13 +3787,13 @@ Public Class CalculateSizePaint
         evenTotal = (oddTotal * 3) + (evenTotal * 9)
         Dim CheckTotal As String = evenTotal.ToString()
 
-        Dim TempBarCode As String = Me.fiveSuplement(ToInt32(CheckTotal.Substring(CheckTotal.Length - 1)))
+        Dim supplementParity As String = Me.fiveSuplement(ToInt32(CheckTotal.Substring(CheckTotal.Length - 1)))
 
         'DRAW LEFTSIDE OF BARCODE
         'GUARDPATTERN
         Dim TempDisplayPattern As String = ""
         Dim TempDisplayString As String = ""
-        Dim lclSetA()() As String = setUPCEOdd
+        Dim supplementSetTable()() As String = setUPCEOdd
         Dim CharValue As Integer = 0
 
         TempDisplayPattern = "bwb"
@@ -3801,13 +3801,13 @@ Public Class CalculateSizePaint
         Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, True)
 
         For loopA As Integer = 0 To 4
-            lclSetA = setUPCEOdd
-            If TempBarCode.Substring(loopA, 1) = "E" Then
-                lclSetA = setUPCEEven
+            supplementSetTable = setUPCEOdd
+            If supplementParity.Substring(loopA, 1) = "E" Then
+                supplementSetTable = setUPCEEven
             End If
             TempDisplayPattern = "wbwb"
-            CharValue = findChar(lclSetA, Me.UPCEANSupplement.Substring(loopA, 1))
-            TempDisplayString = lclSetA(CharValue)(1)
+            CharValue = findChar(supplementSetTable, Me.UPCEANSupplement.Substring(loopA, 1))
+            TempDisplayString = supplementSetTable(CharValue)(1)
             Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, True)
             ' A separator goes between digits but not after the fifth one.
             If loopA < 4 Then 'only draw if not last bar
