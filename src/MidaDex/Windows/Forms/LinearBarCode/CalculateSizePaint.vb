@@ -58,7 +58,7 @@ Public Class CalculateSizePaint
     Friend fontColor As Color = Color.Black
     Private bearerBarVertical As Single
     Private bearerBarHorizontal As Single
-    Private bm As Bitmap
+    Private oneBitBitmap As Bitmap
 #End Region
 
 #Region "VARIABLES FOR CALCULATING IN Mils"
@@ -468,9 +468,9 @@ Public Class CalculateSizePaint
         End If
     End Function
     ''' <summary>
-    ''' Returns a 1-bit copy of the bitmap and also keeps it in bm. A source that is not 32bppPArgb
-    ''' is copied to that format and then disposed, so callers must not use it afterwards. A source
-    ''' already in that format is kept and stays locked only until the end of the method.
+    ''' Returns a 1-bit copy of the bitmap and also keeps it in oneBitBitmap. A source that is not
+    ''' 32bppPArgb is copied to that format and then disposed, so callers must not use it afterwards.
+    ''' A source already in that format is kept and stays locked only until the end of the method.
     ''' </summary>
     Friend Function OneBitPerPixel(ByVal bmpPicture As Bitmap) As Bitmap
         '****************************************************************
@@ -493,9 +493,9 @@ Public Class CalculateSizePaint
         Dim bmd As BitmapData = _
             bmSource.LockBits(New Rectangle(0, 0, bmSource.Width, bmSource.Height), _
             ImageLockMode.ReadOnly, bmSource.PixelFormat)
-        bm = New Bitmap(bmpPicture.Width, bmpPicture.Height, PixelFormat.Format1bppIndexed)
+        oneBitBitmap = New Bitmap(bmpPicture.Width, bmpPicture.Height, PixelFormat.Format1bppIndexed)
         Dim bmd2 As BitmapData = _
-                    bm.LockBits(New Rectangle(0, 0, bm.Width, bm.Height), _
+                    oneBitBitmap.LockBits(New Rectangle(0, 0, oneBitBitmap.Width, oneBitBitmap.Height), _
                                        ImageLockMode.ReadWrite, PixelFormat.Format1bppIndexed)
         For y As Integer = 0 To bmSource.Height - 1
             For x As Integer = 0 To bmSource.Width - 1
@@ -515,9 +515,9 @@ Public Class CalculateSizePaint
                 End If
             Next
         Next
-        bm.UnlockBits(bmd2)
+        oneBitBitmap.UnlockBits(bmd2)
         bmSource.UnlockBits(bmd)
-        OneBitPerPixel = bm
+        OneBitPerPixel = oneBitBitmap
     End Function
     ''' <summary>
     ''' Sets or clears one pixel in a locked 1-bit image. Eight pixels share one byte, with the
@@ -2964,8 +2964,8 @@ Public Class CalculateSizePaint
         Dim TempDisplayString As String = ""
         Dim characterSetTable() As String = setTELEPEN
         Me.DrawBar(grfx, "bwbwbwbwbwbw", TELEPEN_START, False)
-        Dim X_Plus_SEC As Single = Me.XDimensionPixels
-        XCoordForBar = XCoordForBar + X_Plus_SEC
+        Dim characterGap As Single = Me.XDimensionPixels
+        XCoordForBar = XCoordForBar + characterGap
         Dim tmpChar() As Char = EncodedData.ToString.ToCharArray()
         For n As Integer = 0 To EncodedData.Length - 1
             Dim lc As Integer = AscW(tmpChar(n))
@@ -2983,7 +2983,7 @@ Public Class CalculateSizePaint
                     End If
                 Next
                 Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
-                XCoordForBar = XCoordForBar + X_Plus_SEC
+                XCoordForBar = XCoordForBar + characterGap
             End If
         Next
         Me.DrawBar(grfx, "bwbwbwbwbwb", TELEPEN_STOP, False)
@@ -2996,10 +2996,10 @@ Public Class CalculateSizePaint
         Dim TempDisplayPattern As String = CODE39_BAR_PATTERN
         Dim TempDisplayString As String = ""
         Dim characterSetTable()() As String = set39
-        For num2 As Integer = 0 To EncodedData.Length - 1
-            Dim iValue As Integer = 0
-            iValue = findChar(characterSetTable, EncodedData.ToString.Substring(num2, 1))
-            TempDisplayString = characterSetTable(iValue)(1)
+        For n As Integer = 0 To EncodedData.Length - 1
+            Dim charValue As Integer = 0
+            charValue = findChar(characterSetTable, EncodedData.ToString.Substring(n, 1))
+            TempDisplayString = characterSetTable(charValue)(1)
             Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             XCoordForBar = XCoordForBar + Me.XDimensionPixels
         Next
@@ -3234,10 +3234,10 @@ Public Class CalculateSizePaint
     Private Sub PaintCode39EXTNew(ByVal grfx As Graphics)
         Dim TempDisplayPattern As String = CODE39_BAR_PATTERN
         Dim TempDisplayString As String = ""
-        For num2 As Integer = 0 To EncodedData.Length - 1
-            Dim iValue As Integer = 0
-            iValue = findChar(set39, EncodedData.ToString.Substring(num2, 1))
-            TempDisplayString = set39(iValue)(1)
+        For n As Integer = 0 To EncodedData.Length - 1
+            Dim charValue As Integer = 0
+            charValue = findChar(set39, EncodedData.ToString.Substring(n, 1))
+            TempDisplayString = set39(charValue)(1)
             Me.DrawBar(grfx, TempDisplayPattern, TempDisplayString, False)
             XCoordForBar = XCoordForBar + Me.XDimensionPixels
         Next
