@@ -91,8 +91,7 @@ Public Class CalculateSizePaint
     ''' </summary>
     Friend Property inTopMarginCM() As Single
         Get
-            Dim ReturnValue As Single = getDeci(topMarginCM, 1000, 1000)
-            Return ReturnValue
+            Return getDeci(topMarginCM, 1000, 1000)
         End Get
         Set(ByVal Value As Single)
             topMarginCM = Value
@@ -104,8 +103,7 @@ Public Class CalculateSizePaint
     ''' </summary>
     Friend Property inLeftMarginCM() As Single
         Get
-            Dim ReturnValue As Single = getDeci(leftMarginCM, 1000, 1000)
-            Return ReturnValue
+            Return getDeci(leftMarginCM, 1000, 1000)
         End Get
         Set(ByVal Value As Single)
             leftMarginCM = Value
@@ -121,16 +119,15 @@ Public Class CalculateSizePaint
     Friend Property inXDimensionMILS() As Single
         Get
             'ALLOWS FOR 1000s place accuracy
-            Dim ReturnValue As Single = getDeci(X_Dimension_Mils, 10000, 10000)
-            Return ReturnValue
+            Return getDeci(X_Dimension_Mils, 10000, 10000)
         End Get
         Set(ByVal Value As Single)
-            Dim XReturnValue As Single = X_Dimension_Mils
+            Dim previousValue As Single = X_Dimension_Mils
             If Value >= 1 Then
                 X_Dimension_Mils = Value
                 X_Dimension = (Value * 0.00254F)
             Else
-                X_Dimension_Mils = XReturnValue
+                X_Dimension_Mils = previousValue
                 X_Dimension = X_Dimension_Mils * 0.00254F
             End If
         End Set
@@ -141,16 +138,15 @@ Public Class CalculateSizePaint
     Friend Property inXDimensionCM() As Single
         Get
             'ALLOWS FOR 1000s place accuracy
-            Dim ReturnValue As Single = getDeci(X_Dimension, 10000, 10000)
-            Return ReturnValue
+            Return getDeci(X_Dimension, 10000, 10000)
         End Get
         Set(ByVal Value As Single)
-            Dim XReturnValue As Single = X_Dimension
+            Dim previousValue As Single = X_Dimension
             If Value >= 0.0001 Then
                 X_Dimension = Value
                 X_Dimension_Mils = (Value / 0.00254F)
             Else
-                X_Dimension = XReturnValue
+                X_Dimension = previousValue
                 X_Dimension_Mils = X_Dimension / 0.00254F
             End If
         End Set
@@ -160,29 +156,27 @@ Public Class CalculateSizePaint
     ''' </summary>
     Friend Property inCaptionBottomSpace() As Single
         Get
-            Dim ReturnValue As Single = getDeci(captionBottomSpace, 100, 100)
-            Return ReturnValue
+            Return getDeci(captionBottomSpace, 100, 100)
         End Get
         Set(ByVal Value As Single)
-            Dim ReturnValue As Single = captionBottomSpace
+            Dim previousValue As Single = captionBottomSpace
             If Value >= 0 And Value <= 3 Then
                 captionBottomSpace = Value
             Else
-                captionBottomSpace = ReturnValue
+                captionBottomSpace = previousValue
             End If
         End Set
     End Property
     Friend Property inCaptionTopSpace() As Single
         Get
-            Dim ReturnValue As Single = getDeci(captionTopSpace, 100, 100)
-            Return ReturnValue
+            Return getDeci(captionTopSpace, 100, 100)
         End Get
         Set(ByVal Value As Single)
-            Dim ReturnValue As Single = captionTopSpace
+            Dim previousValue As Single = captionTopSpace
             If Value >= 0 And Value <= 3 Then
                 captionTopSpace = Value
             Else
-                captionTopSpace = ReturnValue
+                captionTopSpace = previousValue
             End If
         End Set
     End Property
@@ -220,8 +214,7 @@ Public Class CalculateSizePaint
     ''' </summary>
     Friend Property inPostnetSpacing() As Single
         Get
-            Dim ReturnValue As Single = getDeci(postnetSpacing, 1000, 1000)
-            Return ReturnValue
+            Return getDeci(postnetSpacing, 1000, 1000)
         End Get
         Set(ByVal Value As Single)
             postnetSpacing = Value
@@ -229,8 +222,7 @@ Public Class CalculateSizePaint
     End Property
     Friend Property inTextMarginCM() As Single
         Get
-            Dim ReturnValue As Single = getDeci(hrMargin, 1000, 1000)
-            Return ReturnValue
+            Return getDeci(hrMargin, 1000, 1000)
         End Get
         Set(ByVal Value As Single)
             hrMargin = Value
@@ -294,17 +286,16 @@ Public Class CalculateSizePaint
             Return spacingNumber
         End Get
         Set(ByVal Value As Integer)
-            Dim ReturnValue As Single = Value
-            If ReturnValue < 3 Or ReturnValue > 5 Then
-                ReturnValue = 0
+            Dim groupSize As Single = Value
+            If groupSize < 3 Or groupSize > 5 Then
+                groupSize = 0
             End If
-            spacingNumber = ReturnValue
+            spacingNumber = groupSize
         End Set
     End Property
     Friend Property inSuppSeparationCM() As Single
         Get
-            Dim ReturnValue As Single = getDeci(supSeparationCM, 1000, 1000)
-            Return ReturnValue
+            Return getDeci(supSeparationCM, 1000, 1000)
         End Get
         Set(ByVal Value As Single)
             supSeparationCM = Value
@@ -333,13 +324,12 @@ Public Class CalculateSizePaint
     ''' </summary>
     Friend Property inNarrowToWideRatio() As Single
         Get
-            Dim ReturnValue As Single = getDeci(narrow2WideRatio, 10, 10)
-            Return ReturnValue
+            Return getDeci(narrow2WideRatio, 10, 10)
         End Get
         Set(ByVal Value As Single)
-            Dim ReturnValue As Single = narrow2WideRatio
+            Dim previousValue As Single = narrow2WideRatio
             If Value <= 1 Then
-                narrow2WideRatio = ReturnValue
+                narrow2WideRatio = previousValue
             Else
                 narrow2WideRatio = Value
             End If
@@ -350,8 +340,7 @@ Public Class CalculateSizePaint
     End Property
     Friend Property inPostnetHeightTall() As Single
         Get
-            Dim ReturnValue As Single = getDeci(postnetHeightTallBar, 10000, 10000)
-            Return ReturnValue
+            Return getDeci(postnetHeightTallBar, 10000, 10000)
         End Get
         Set(ByVal Value As Single)
             postnetHeightTallBar = Value
@@ -359,8 +348,7 @@ Public Class CalculateSizePaint
     End Property
     Friend Property inPostnetHeightShort() As Single
         Get
-            Dim ReturnValue As Single = getDeci(postnetHeightShortBar, 10000, 10000)
-            Return ReturnValue
+            Return getDeci(postnetHeightShortBar, 10000, 10000)
         End Get
         Set(ByVal Value As Single)
             postnetHeightShortBar = Value
@@ -371,15 +359,14 @@ Public Class CalculateSizePaint
     ''' </summary>
     Friend Property inBarHeightCM() As Single
         Get
-            Dim ReturnValue As Single = getDeci(barHeightCM, 1000, 1000)
-            Return ReturnValue
+            Return getDeci(barHeightCM, 1000, 1000)
         End Get
         Set(ByVal Value As Single)
-            Dim XReturnValue As Single = barHeightCM
+            Dim previousValue As Single = barHeightCM
             If Value >= 0.02 Then
                 barHeightCM = Value
             Else
-                barHeightCM = XReturnValue
+                barHeightCM = previousValue
             End If
         End Set
     End Property
