@@ -520,8 +520,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
     Public Property ResolutionCustomDPI() As Single
         Get
             ' The value is truncated to two decimals, so 203.456 reads as 203.45.
-            Dim roundedResolution As Single = CInt(Fix(currentResolution * 100.0F)) / 100.0F
-            Return roundedResolution
+            Return CInt(Fix(currentResolution * 100.0F)) / 100.0F
         End Get
         Set(ByVal value As Single)
             Dim previousResolution As Single = currentResolution

@@ -974,7 +974,7 @@ Public Class CalculateSizePaint
             ' trailing digit. Example: X = 4 px and a 20 px digit put the second group at start +
             ' 32 and its end at start + 200.
             Case Is = Symbologies.UPCa
-                LclXCoord = Me.MeasureStringOnPageUnits(lclGrfx, lclFont, TextToCheck.ToString.Substring(0, 1))
+                LclXCoord = Me.MeasureStringOnPageUnits(lclGrfx, lclFont, TextToCheck.Substring(0, 1))
                 UPCXCoord = UPC_HR_TextPosition.FirstCharacterStart + LclXCoord + (3 * Me.XDimensionPixels)
                 If Me.whiteBarIncrease > 0 Then
                     UPCXCoord += CSng(1.5 * Me.XDimensionPixels * Me.whiteBarIncrease)
@@ -1026,7 +1026,7 @@ Public Class CalculateSizePaint
             ' UPC-E: 4 modules after the leading digit, then 43 modules for the six encoded
             ' digits, and 6 more to the trailing digit.
             Case Is = Symbologies.UPCe
-                LclXCoord = MeasureStringOnPageUnits(lclGrfx, lclFont, TextToCheck.ToString.Substring(0, 1))
+                LclXCoord = MeasureStringOnPageUnits(lclGrfx, lclFont, TextToCheck.Substring(0, 1))
                 UPCXCoord = UPC_HR_TextPosition.FirstCharacterStart + LclXCoord + (4 * Me.XDimensionPixels)
                 If Me.whiteBarIncrease > 0 Then
                     UPCXCoord += (2 * Me.XDimensionPixels * Me.whiteBarIncrease)
@@ -1102,7 +1102,7 @@ Public Class CalculateSizePaint
             ' PaintEAN13New leaves after the digit. FourthCharacterStart is 0 because EAN-13
             ' prints no trailing digit.
             Case Is = Symbologies.Ean13
-                LclXCoord = MeasureStringOnPageUnits(lclGrfx, lclFont, TextToCheck.ToString.Substring(0, 1))
+                LclXCoord = MeasureStringOnPageUnits(lclGrfx, lclFont, TextToCheck.Substring(0, 1))
                 UPCXCoord = UPC_HR_TextPosition.FirstCharacterStart + LclXCoord + (4 * Me.XDimensionPixels)
                 If Me.whiteBarIncrease > 0 Then
                     UPCXCoord += (2 * Me.XDimensionPixels * Me.whiteBarIncrease)
@@ -1160,7 +1160,7 @@ Public Class CalculateSizePaint
         Dim newString As New StringBuilder
         Dim charCount As Integer = 0
         For n As Integer = 0 To input.Length - 1
-            Dim checkChar As Char = ToChar(input(n))
+            Dim checkChar As Char = input(n)
             If AscW(checkChar) > 31 AndAlso AscW(checkChar) < 128 Then
                 newString.Append(input(n))
                 charCount += 1
@@ -1168,7 +1168,7 @@ Public Class CalculateSizePaint
             ' The group check runs every pass, even when a character was dropped. A dropped
             ' character at a group boundary therefore adds a second space.
             If charCount Mod Me.spacingNumber = 0 Then
-                newString.Append(ToChar(32))
+                newString.Append(ToChar(ASCII_SPACE_CHARACTER))
             End If
         Next
         Return newString
