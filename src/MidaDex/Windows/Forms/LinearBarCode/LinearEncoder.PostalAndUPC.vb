@@ -239,18 +239,18 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
             If data.IndexOf(".") <> data.LastIndexOf(".") Then Return False
 
             Dim chars As Char() = data.ToCharArray
-            Dim t As Boolean = True
+            Dim allDigits As Boolean = True
             For i As Integer = 0 To chars.Length - 1
                 If Not Convert.ToChar(chars(i)) = "." Then
                     If Convert.ToChar(chars(i)) < "0" OrElse _
                             Convert.ToChar(chars(i)) > "9" Then
-                        t = False
+                        allDigits = False
                         Exit For
                     End If
                 End If
             Next
 
-            Return t
+            Return allDigits
 
         End Function
 
@@ -260,17 +260,17 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
         ''' </summary>
         Protected Friend Overridable Function findChar(ByVal table As String()(), ByVal CharacterToFind As String) As Integer
             findChar = -1
-            For tempMetcalc = 0 To table.Length - 1
-                If CharacterToFind.CompareTo(table(tempMetcalc)(0)) = 0 Then
-                    findChar = tempMetcalc
+            For row = 0 To table.Length - 1
+                If CharacterToFind.CompareTo(table(row)(0)) = 0 Then
+                    findChar = row
                 End If
             Next
         End Function
         Protected Friend Overridable Function findChar(ByVal table As String(), ByVal CharacterToFind As String) As Integer
             findChar = -1
-            For tempMetcalc = 0 To table.Length - 1
-                If CharacterToFind.CompareTo(table(tempMetcalc)) = 0 Then
-                    findChar = tempMetcalc
+            For row = 0 To table.Length - 1
+                If CharacterToFind.CompareTo(table(row)) = 0 Then
+                    findChar = row
                 End If
             Next
         End Function
@@ -336,7 +336,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
         (ByVal ByteArrayPtr() As Byte, ByVal NumberOfBytes As Integer, _
         ByVal Addend As UInt16) As Boolean
             Dim _
-                Indexx As Integer, _
+                Index As Integer, _
                 Sum As Integer, _
                 AccumulatedSum As Integer
 
@@ -352,12 +352,12 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
             ByteArrayPtr(NumberOfBytes - 1) = CByte(Sum And &HFF)
             ByteArrayPtr(NumberOfBytes - 2) = CByte((Sum >> 8) And &HFF)
             AccumulatedSum = Sum >> 16
-            For Indexx = NumberOfBytes - 3 To 1 Step -1
+            For Index = NumberOfBytes - 3 To 1 Step -1
                 If AccumulatedSum <> 1 Then Exit For
-                Sum = AccumulatedSum + ByteArrayPtr(Indexx)
-                ByteArrayPtr(Indexx) = CByte(Sum And &HFF)
+                Sum = AccumulatedSum + ByteArrayPtr(Index)
+                ByteArrayPtr(Index) = CByte(Sum And &HFF)
                 AccumulatedSum = Sum >> 8
-            Next Indexx
+            Next Index
 
             Return True
 
@@ -606,16 +606,16 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
             Dim strDestination As System.Text.StringBuilder = New Text.StringBuilder
             Dim strTracking As System.Text.StringBuilder = New Text.StringBuilder
 
-            Dim BarcodeIdentifier As String = ""
+            Dim digits As String = ""
 
             For j As Integer = 0 To DataArray.Length - 1
                 For t As Integer = 0 To DataArray(j).Length - 1
                     If Char.IsNumber(DataArray(j), t) Then
-                        BarcodeIdentifier &= DataArray(j)(t)
+                        digits &= DataArray(j)(t)
                     End If
                 Next
-                DataArray(j) = BarcodeIdentifier
-                BarcodeIdentifier = ""
+                DataArray(j) = digits
+                digits = ""
             Next
 
             'determine which format type to use
@@ -883,12 +883,12 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
              sumEven As Integer = 0, _
              modCheckDigit As Integer = 0
 
-            Dim tempMetcalc As Integer
-            For tempMetcalc = DataToCheck.Length - 1 To 0 Step -1
+            Dim position As Integer
+            For position = DataToCheck.Length - 1 To 0 Step -1
                 If oddCalcFlag Then
-                    sumOdd += Integer.Parse(DataToCheck(tempMetcalc))
+                    sumOdd += Integer.Parse(DataToCheck(position))
                 Else
-                    sumEven += Integer.Parse(DataToCheck(tempMetcalc))
+                    sumEven += Integer.Parse(DataToCheck(position))
                 End If
                 oddCalcFlag = Not oddCalcFlag
             Next
@@ -909,9 +909,9 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
         Private Sub EncodeUPCA()
             Dim oddLength As Boolean = True
 
-            Dim tempMetcalc As Integer
-            For tempMetcalc = 0 To UserData.Length - 1
-                If Not Char.IsNumber(UserData, tempMetcalc) Then
+            Dim position As Integer
+            For position = 0 To UserData.Length - 1
+                If Not Char.IsNumber(UserData, position) Then
                     blnUPCEANSupplement5 = False
                     blnUPCEANSupplement2 = False
                     UPCEANSupplement = ""
