@@ -241,9 +241,9 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
             Dim chars As Char() = data.ToCharArray
             Dim allDigits As Boolean = True
             For i As Integer = 0 To chars.Length - 1
-                If Not Convert.ToChar(chars(i)) = "." Then
-                    If Convert.ToChar(chars(i)) < "0" OrElse _
-                            Convert.ToChar(chars(i)) > "9" Then
+                If Not chars(i) = "." Then
+                    If chars(i) < "0" OrElse _
+                            chars(i) > "9" Then
                         allDigits = False
                         Exit For
                     End If
@@ -315,7 +315,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
             For i = (NumberOfBytes - 1) To 1 Step -2
                 Sum = byteArray(i)
                 Sum = Sum Or (CInt(byteArray(i - 1)) << 8)
-                Sum = CInt(Sum * Multiplicand)
+                Sum = Sum * Multiplicand
                 Sum += AccumulatedSum
                 byteArray(i) = CByte(Sum And &HFF)
                 byteArray(i - 1) = CByte((Sum >> 8) And &HFF)
@@ -449,7 +449,6 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
                  Reverse As Integer, _
                  Index As Integer, _
                  LoIndex As Integer, _
-                 reversed As Integer, _
                  bit As Integer, _
                  selfReversing As Boolean
 
@@ -593,8 +592,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
              BarTopValue As Integer(), _
              BarBottomValue As Integer(), _
              EncodedCharacters As NumberRecordType(), _
-             FrameCheckSequence As UInt16 = 0, _
-             StrBuff As New System.Text.StringBuilder
+             FrameCheckSequence As UInt16 = 0
 
             BarTopValue = New Integer(64) {}
             BarBottomValue = New Integer(64) {}
@@ -788,7 +786,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
                 If ((FrameCheckSequence And (1 << i)) <> 0) Then
                     ' Masking to 13 bits turns a 5-of-13 character into an 8-of-13 one and a
                     ' 2-of-13 into an 11-of-13 one, so the two sets stay distinct.
-                    EncodedCharacters(i).Number = (Not EncodedCharacters(i).Number) And CInt(&H1FFF)
+                    EncodedCharacters(i).Number = (Not EncodedCharacters(i).Number) And &H1FFF
                 End If
             Next
 
@@ -1003,7 +1001,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
             ' Six digits are taken to have number system 0. Any length other than 6 or 7 expands
             ' the all-zero code.
             If DataToExpand.Length = 6 Then
-                DataToExpand = CStr("0" & DataToExpand)
+                DataToExpand = "0" & DataToExpand
             End If
 
             If DataToExpand.Length <> 7 Then
@@ -1028,25 +1026,25 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
 
             Select Case digit6
                 Case "0"
-                    UPCe7To11 = CStr(numSystem & digit1 & digit2 & "00000" & digit3 & digit4 & digit5)
+                    UPCe7To11 = numSystem & digit1 & digit2 & "00000" & digit3 & digit4 & digit5
                 Case "1"
-                    UPCe7To11 = CStr(numSystem & digit1 & digit2 & digit6 & "0000" & digit3 & digit4 & digit5)
+                    UPCe7To11 = numSystem & digit1 & digit2 & digit6 & "0000" & digit3 & digit4 & digit5
                 Case "2"
-                    UPCe7To11 = CStr(numSystem & digit1 & digit2 & digit6 & "0000" & digit3 & digit4 & digit5)
+                    UPCe7To11 = numSystem & digit1 & digit2 & digit6 & "0000" & digit3 & digit4 & digit5
                 Case "3"
-                    UPCe7To11 = CStr(numSystem & digit1 & digit2 & digit3 & "00000" & digit4 & digit5)
+                    UPCe7To11 = numSystem & digit1 & digit2 & digit3 & "00000" & digit4 & digit5
                 Case "4"
-                    UPCe7To11 = CStr(numSystem & digit1 & digit2 & digit3 & digit4 & "00000" & digit5)
+                    UPCe7To11 = numSystem & digit1 & digit2 & digit3 & digit4 & "00000" & digit5
                 Case "5"
-                    UPCe7To11 = CStr(numSystem & digit1 & digit2 & digit3 & digit4 & digit5 & "0000" & digit6)
+                    UPCe7To11 = numSystem & digit1 & digit2 & digit3 & digit4 & digit5 & "0000" & digit6
                 Case "6"
-                    UPCe7To11 = CStr(numSystem & digit1 & digit2 & digit3 & digit4 & digit5 & "0000" & digit6)
+                    UPCe7To11 = numSystem & digit1 & digit2 & digit3 & digit4 & digit5 & "0000" & digit6
                 Case "7"
-                    UPCe7To11 = CStr(numSystem & digit1 & digit2 & digit3 & digit4 & digit5 & "0000" & digit6)
+                    UPCe7To11 = numSystem & digit1 & digit2 & digit3 & digit4 & digit5 & "0000" & digit6
                 Case "8"
-                    UPCe7To11 = CStr(numSystem & digit1 & digit2 & digit3 & digit4 & digit5 & "0000" & digit6)
+                    UPCe7To11 = numSystem & digit1 & digit2 & digit3 & digit4 & digit5 & "0000" & digit6
                 Case "9"
-                    UPCe7To11 = CStr(numSystem & digit1 & digit2 & digit3 & digit4 & digit5 & "0000" & digit6)
+                    UPCe7To11 = numSystem & digit1 & digit2 & digit3 & digit4 & digit5 & "0000" & digit6
             End Select
         End Function
 
