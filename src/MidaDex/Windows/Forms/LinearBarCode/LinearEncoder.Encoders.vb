@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Namespace MidaDex.Windows.Forms.LinearBarCode
 Partial Public Class LinearEncoder
 	Inherits UserControl
-	#Region "Codaes"
+	#Region " Encoders"
 	Private Sub EncodeEAN13()
 		For pos As Integer = 0 To UserData.Length - 1
 			If Not Char.IsNumber(UserData, pos) Then
@@ -326,11 +326,11 @@ Partial Public Class LinearEncoder
 				If AscW(userDataArray(x)) <= 16 Then
 					EncodedData.Append(userDataArray(x).ToString())
 				ElseIf x = userDatatoEnter.Length - 1 Then
-					EncodedData.Append(ChrW(16))
+					EncodedData.Append(ChrW(TELEPEN_DLE_CHAR))
 					EncodedData.Append(userDataArray(x).ToString())
 				ElseIf x <= userDatatoEnter.Length - 2 AndAlso AscW(userDataArray(x + 1)) <= 16 Then
 					If AscW(userDataArray(x + 1)) <= 16 Then
-						EncodedData.Append(ChrW(16))
+						EncodedData.Append(ChrW(TELEPEN_DLE_CHAR))
 						EncodedData.Append(userDataArray(x).ToString())
 						EncodedData.Append(userDataArray(x + 1).ToString())
 						compressedCount += 1
@@ -394,22 +394,22 @@ Partial Public Class LinearEncoder
 					EncodedData.Append(ChrW(ctr).ToString())
 					k += 2
 				End While
-				EncodedData.Append(ChrW(16))
+				EncodedData.Append(ChrW(TELEPEN_DLE_CHAR))
 				EncodedData.Append(UserData.Substring(beginNumeric))
 				CalculateTelepenCheckDigit(CheckDigit, EncodedData)
 			ElseIf endNumeric > beginNumeric Then
 				Dim strCode As String = ""
-				Dim p1 As Integer = 0
+				Dim numericStart As Integer = 0
 				If endNumeric Mod 2 = 0 Then
-					p1 = UserData.Length - endNumeric
-					strCode = UserData.Substring(p1)
+					numericStart = UserData.Length - endNumeric
+					strCode = UserData.Substring(numericStart)
 				Else
-					p1 = UserData.Length - endNumeric + 1
-					strCode = UserData.Substring(p1)
+					numericStart = UserData.Length - endNumeric + 1
+					strCode = UserData.Substring(numericStart)
 					endNumeric -= 1
 				End If
-				EncodedData.Append(UserData.Substring(0, p1))
-				EncodedData.Append(ChrW(16))
+				EncodedData.Append(UserData.Substring(0, numericStart))
+				EncodedData.Append(ChrW(TELEPEN_DLE_CHAR))
 				Dim j As Integer = 0
 				While j < endNumeric
 					Dim ctr As Integer = findChar(setCompressedTELEPEN, strCode.Substring(j, 2))
@@ -576,8 +576,8 @@ Partial Public Class LinearEncoder
 	End Sub
 	Private Sub EncodeCode93()
 		For x As Integer = 0 To UserData.Length - 1
-			Dim y As Integer = AscW(UserData.Substring(x, 1).ToCharArray()(0))
-			If y <= 126 Then
+			Dim charCode As Integer = AscW(UserData.Substring(x, 1).ToCharArray()(0))
+			If charCode <= 126 Then
 				If Char.IsUpper(UserData, x) Then
 					EncodedData.Append(UserData.Substring(x, 1))
 					HRText.Append(UserData.Substring(x, 1))
@@ -609,14 +609,14 @@ Partial Public Class LinearEncoder
 			End If
 		Next x
 		If checkCharacter Then
-			Dim tries As Integer = 1
+			Dim weight As Integer = 1
 			Dim total As Integer = 0
 			For x As Integer = EncodedData.Length - 1 To 0 Step -1
-				total += findChar(set93, EncodedData.ToString().Substring(x, 1)) * tries
-				tries += 1
+				total += findChar(set93, EncodedData.ToString().Substring(x, 1)) * weight
+				weight += 1
 				' First check: weights 1 to 20 from the right, repeating, mod 47.
-				If tries = 21 Then
-					tries = 1
+				If weight = 21 Then
+					weight = 1
 				End If
 			Next x
 			total = total Mod 47
@@ -635,19 +635,19 @@ Partial Public Class LinearEncoder
 					CheckDigit.Append(set93(total)(0))
 			End Select
 			Dim secondCheckDigit As String = set93(total)(0)
-			tries = 1
+			weight = 1
 			total = 0
 			' Second check: the first check is counted at weight 1, then the data at weights 2 to
 			' 15, repeating.
-			total = findChar(set93, secondCheckDigit) * tries
-			tries += 1
+			total = findChar(set93, secondCheckDigit) * weight
+			weight += 1
 			For x As Integer = EncodedData.Length - 1 To 0 Step -1
 				Dim strCharacter As String = EncodedData.ToString().Substring(x, 1)
 				Dim cellValue As Integer = findChar(set93, strCharacter)
-				total += cellValue * tries
-				tries += 1
-				If tries = 16 Then
-					tries = 1
+				total += cellValue * weight
+				weight += 1
+				If weight = 16 Then
+					weight = 1
 				End If
 			Next x
 			total = total Mod 47
@@ -734,7 +734,6 @@ Partial Public Class LinearEncoder
 			firstPos = 1
 			' total is not reset here, so the first check's remainder carries into the second
 			' check at weight 1, and the data weights start at 2.
-			total = total
 			firstPos += 1
 			For x As Integer = UserData.Length - 1 To 0 Step -1
 				cellValue = AscW(chars(x))
