@@ -544,15 +544,15 @@ Partial Public Class LinearEncoder
 			Return
 		End If
 		If checkCharacter Then
-			Dim firstPosition As Integer = 1
+			Dim weight As Integer = 1
 			Dim total As Integer = 0
-			firstPosition = 1
+			weight = 1
 			' Weights run 1 to 10 from the right and then repeat.
 			For x As Integer = EncodedData.Length - 1 To 0 Step -1
-				total += findChar(set11, EncodedData.ToString().Substring(x, 1)) * firstPosition
-				firstPosition += 1
-				If firstPosition = 11 Then
-					firstPosition = 1
+				total += findChar(set11, EncodedData.ToString().Substring(x, 1)) * weight
+				weight += 1
+				If weight = 11 Then
+					weight = 1
 				End If
 			Next x
 			total = total Mod 11
@@ -560,13 +560,13 @@ Partial Public Class LinearEncoder
 			' A second check is added only for more than 10 digits. It counts the first check at
 			' weight 1, then the data from weight 2 upward, wrapping after 9.
 			If EncodedData.Length > 10 Then
-				Dim secondPosition As Integer = 2
+				Dim secondWeight As Integer = 2
 				Dim secondTotal As Integer = total
 				For x As Integer = EncodedData.Length - 1 To 0 Step -1
-					secondTotal += findChar(set11, EncodedData.ToString().Substring(x, 1)) * secondPosition
-					secondPosition += 1
-					If secondPosition = 10 Then
-						secondPosition = 1
+					secondTotal += findChar(set11, EncodedData.ToString().Substring(x, 1)) * secondWeight
+					secondWeight += 1
+					If secondWeight = 10 Then
+						secondWeight = 1
 					End If
 				Next x
 				secondTotal = secondTotal Mod 11
@@ -683,7 +683,7 @@ Partial Public Class LinearEncoder
 			End If
 		Next x
 		If checkCharacter Then
-			Dim firstPos As Integer = 1
+			Dim weight As Integer = 1
 			Dim total As Integer = 0
 			Dim cellValue As Integer = 0
 			Dim strCharacter As String = ""
@@ -697,23 +697,23 @@ Partial Public Class LinearEncoder
 					' weight.
 					If strCharacter.Length = 3 Then
 						cellValue = findChar(set93, strCharacter.Substring(0, 2))
-						total += cellValue * (firstPos + 1)
+						total += cellValue * (weight + 1)
 						cellValue = findChar(set93, strCharacter.Substring(2, 1))
-						total += cellValue * firstPos
-						firstPos += 1
-						If firstPos = 21 Then
-							firstPos = 1
+						total += cellValue * weight
+						weight += 1
+						If weight = 21 Then
+							weight = 1
 						End If
-						firstPos += 1
-						If firstPos = 21 Then
-							firstPos = 1
+						weight += 1
+						If weight = 21 Then
+							weight = 1
 						End If
 					Else
 						cellValue = findChar(set93, strCharacter)
-						total += cellValue * firstPos
-						firstPos += 1
-						If firstPos = 21 Then
-							firstPos = 1
+						total += cellValue * weight
+						weight += 1
+						If weight = 21 Then
+							weight = 1
 						End If
 					End If
 				End If
@@ -731,32 +731,32 @@ Partial Public Class LinearEncoder
 				Case Else
 					CheckDigit.Append(set93(total)(0))
 			End Select
-			firstPos = 1
+			weight = 1
 			' total is not reset here, so the first check's remainder carries into the second
 			' check at weight 1, and the data weights start at 2.
-			firstPos += 1
+			weight += 1
 			For x As Integer = UserData.Length - 1 To 0 Step -1
 				cellValue = AscW(chars(x))
 				If cellValue < 128 Then
 					strCharacter = set93Ext(cellValue)
 					If strCharacter.Length = 3 Then
 						cellValue = findChar(set93, strCharacter.Substring(0, 2))
-						total += cellValue * (firstPos + 1)
+						total += cellValue * (weight + 1)
 						cellValue = findChar(set93, strCharacter.Substring(2, 1))
-						total += cellValue * firstPos
-						firstPos += 1
-						If firstPos = 16 Then
-							firstPos = 1
+						total += cellValue * weight
+						weight += 1
+						If weight = 16 Then
+							weight = 1
 						End If
-						firstPos += 1
-						If firstPos = 16 Then
-							firstPos = 1
+						weight += 1
+						If weight = 16 Then
+							weight = 1
 						End If
 					Else
-						total += findChar(set93, strCharacter) * firstPos
-						firstPos += 1
-						If firstPos = 16 Then
-							firstPos = 1
+						total += findChar(set93, strCharacter) * weight
+						weight += 1
+						If weight = 16 Then
+							weight = 1
 						End If
 					End If
 				End If
