@@ -21,7 +21,7 @@ Partial Public Class LinearEncoder
     ''' </summary>
     Private Sub EncodeCode128()
         Dim c() As Char
-        Dim set128() As String = set128B
+        Dim characterSetTable() As String = set128B
         Dim defaultSet As Char = "B"c
         Dim weight As Integer = 1
         Dim iChk As Integer = 0
@@ -58,7 +58,7 @@ Partial Public Class LinearEncoder
             Dim addMod As String
             Dim reverseChar As Char()
             Dim skipIt As Integer
-            Dim num As Integer
+            Dim identifierPrefix As Integer
             Dim countOfNumeric As Integer
             Dim numberFound As Boolean
             Dim nextDigit As String
@@ -137,7 +137,7 @@ Partial Public Class LinearEncoder
                             skipIt += 1
                         End While
                         If countOfNumeric = 1 Then
-                            EncodedData.Append(ChrW(Convert.ToInt32(c(index - 1))))
+                            EncodedData.Append(c(index - 1))
                             index += 1
                         End If
                     End If
@@ -171,7 +171,7 @@ Partial Public Class LinearEncoder
                             ElseIf AscW(c(index - 1)) > 31 Then
                                 EncodedData.Append(c(index - 1))
                             ElseIf c(index - 1) = " "c Then
-                                EncodedData.Append(ChrW(194))
+                                EncodedData.Append(ChrW(SPACE_REPLACEMENT))
                             ElseIf AscW(c(index - 1)) = 31 Then
                                 EncodedData.Append(ChrW(195))
                             End If
@@ -299,11 +299,11 @@ Partial Public Class LinearEncoder
                     If AscW(c(i)) = 202 OrElse AscW(c(i)) > 211 Then
                         If ProcData.Length > i + 2 AndAlso Char.IsDigit(c(i + 1)) AndAlso Char.IsDigit(c(i + 2)) Then
                             nextDigit = ""
-                            num = 0
+                            identifierPrefix = 0
                             numberFound = False
                             nextDigit = ProcData.Substring(i + 1, 2)
-                            'num is the next two digits, e.g. "(30)".
-                            num = Convert.ToInt32(nextDigit)
+                            'identifierPrefix is the next two digits, e.g. "(30)".
+                            identifierPrefix = Convert.ToInt32(nextDigit)
                             If AscW(c(i)) = 212 Then
                                 HRText.Append(" (")
                                 HRText.Append(ProcData, i + 1, 2)
@@ -351,7 +351,7 @@ Partial Public Class LinearEncoder
                             ' 90 to 99 take two digits; then come the three-digit and four-digit
                             ' ranges. Any other prefix takes four digits when enough characters
                             ' remain.
-                            If (num <= 30 AndAlso num >= 0) OrElse (num <= 99 AndAlso num >= 90) Then
+                            If (identifierPrefix <= 30 AndAlso identifierPrefix >= 0) OrElse (identifierPrefix <= 99 AndAlso identifierPrefix >= 90) Then
                                 HRText.Append(" (")
                                 HRText.Append(ProcData, i + 1, 2)
                                 HRText.Append(") ")
@@ -361,7 +361,7 @@ Partial Public Class LinearEncoder
                             End If
 
                             If i < (ProcData.Length - 2) Then
-                                If (num <= 49 AndAlso num >= 40) OrElse (num <= 25 AndAlso num >= 23) Then
+                                If (identifierPrefix <= 49 AndAlso identifierPrefix >= 40) OrElse (identifierPrefix <= 25 AndAlso identifierPrefix >= 23) Then
                                     If (ProcData.Length > (i + 3)) Then
                                         HRText.Append(" (")
                                         HRText.Append(ProcData, i + 1, 3)
@@ -373,7 +373,7 @@ Partial Public Class LinearEncoder
                                 End If
                             End If
                             If i < (ProcData.Length - 3) Then
-                                If (num <= 81 AndAlso num >= 80) OrElse (num <= 34 AndAlso num >= 31) Then
+                                If (identifierPrefix <= 81 AndAlso identifierPrefix >= 80) OrElse (identifierPrefix <= 34 AndAlso identifierPrefix >= 31) Then
                                     If (ProcData.Length > (i + 4)) Then
                                         HRText.Append(" (")
                                         HRText.Append(ProcData, i + 1, 4)
@@ -569,13 +569,13 @@ Partial Public Class LinearEncoder
 
         If AscW(c(0)) = 203 Then
             iChk = 103
-            set128 = set128A
+            characterSetTable = set128A
         ElseIf AscW(c(0)) = 204 Then
             iChk = 104
-            set128 = set128B
+            characterSetTable = set128B
         ElseIf AscW(c(0)) = 205 Then
             iChk = 105
-            set128 = set128C
+            characterSetTable = set128C
         End If
 
         c = StartChar.ToString.ToCharArray()
@@ -585,7 +585,7 @@ Partial Public Class LinearEncoder
             ' In Auto, every EncodedData character is looked up singly in set128B, whichever start
             ' character was picked.
             If Code128CharacterSet = Code128CharacterSets.Auto Then
-                set128 = set128B
+                characterSetTable = set128B
             End If
             For i = 0 To EncodedData.Length - 1
                 Dim eChar As String = EncodedData.ToString.Substring(i, 1)
@@ -594,9 +594,9 @@ Partial Public Class LinearEncoder
                 'Find and set the encoded position for each character
                 encodePostion = 0
                 If Char.IsLower(EncodedData.ToString(), i) AndAlso Code128CharacterSet = Code128CharacterSets.A Then
-                    encodePostion = findChar(set128, eChar.ToUpper)
+                    encodePostion = findChar(characterSetTable, eChar.ToUpper)
                 Else
-                    encodePostion = findChar(set128, EncodedData.ToString.Substring(i, 1))
+                    encodePostion = findChar(characterSetTable, EncodedData.ToString.Substring(i, 1))
                 End If
                 ' The checksum is the start value plus each position times its 1-based place. With
                 ' start B and positions 33 and 34: 104 + 33×1 + 34×2 = 205, and 205 Mod 103 = 102.
@@ -612,7 +612,7 @@ Partial Public Class LinearEncoder
 
                 'Find and set the encoded position for each character
                 encodePostion = 0
-                encodePostion = findChar(set128, eChar)
+                encodePostion = findChar(characterSetTable, eChar)
                 encodePostion = (encodePostion * weight)
                 iChk += encodePostion
                 i += 1
@@ -645,7 +645,7 @@ Partial Public Class LinearEncoder
                 CheckDigit.Append(checkChar.ToString)
             End If
         End If
-        set128 = Nothing
+        characterSetTable = Nothing
 
     End Sub
 

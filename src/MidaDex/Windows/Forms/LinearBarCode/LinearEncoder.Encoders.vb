@@ -546,7 +546,6 @@ Partial Public Class LinearEncoder
 		If checkCharacter Then
 			Dim weight As Integer = 1
 			Dim total As Integer = 0
-			weight = 1
 			' Weights run 1 to 10 from the right and then repeat.
 			For x As Integer = EncodedData.Length - 1 To 0 Step -1
 				total += findChar(set11, EncodedData.ToString().Substring(x, 1)) * weight
