@@ -703,11 +703,6 @@ Namespace MidaDex.Windows.Forms.LinearBarCode
                 AddShortToBytes(byteArray, 13, CType(Convert.ToUInt16(strTracking(pos)) - 48, UInt16))
             Next pos
 
-            Dim lst As String = ""
-            For x As Integer = 0 To 12
-                lst &= byteArray(x).ToString & " "
-            Next
-
             'Calculate the FrameCheckSequence from the Binary Input Array
             FrameCheckSequence = GenerateCRC11FrameCheckSequence(byteArray)
             'Retrieve 13 bit 5-of-13 and 2-of-13 tables.
