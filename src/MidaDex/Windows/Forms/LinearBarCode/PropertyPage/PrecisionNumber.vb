@@ -19,14 +19,14 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
                 If isPositive() Then Return False
                 Return True
             Else
-                Dim bv1, bv2 As Byte
+                Dim otherDigit, ownDigit As Byte
                 For i As Integer = 1 To n.uValue.Length
-                    bv1 = Convert.ToByte(n.uValue.Substring(i - 1, 1))
-                    bv2 = Convert.ToByte(uValue.Substring(i - 1, 1))
-                    If bv2 > bv1 Then
+                    otherDigit = Convert.ToByte(n.uValue.Substring(i - 1, 1))
+                    ownDigit = Convert.ToByte(uValue.Substring(i - 1, 1))
+                    If ownDigit > otherDigit Then
                         If isPositive() Then Return True
                         Return False
-                    ElseIf bv2 < bv1 Then
+                    ElseIf ownDigit < otherDigit Then
                         If isPositive() Then Return False
                         Return True
                     End If
@@ -136,8 +136,8 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
             Return host.Substring(0, length)
         End Function
 
-        Private Function Str_Right(ByVal host As String, ByVal index As Integer) As String
-            Return host.Substring(host.Length - index)
+        Private Function Str_Right(ByVal host As String, ByVal length As Integer) As String
+            Return host.Substring(host.Length - length)
         End Function
 
         ''' <summary>
@@ -146,103 +146,103 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
         ''' Example: 1.25 + 3.5 gives "125" + "350" = "475", which becomes 4.75.
         ''' </summary>
         Public Function op_Add(ByVal pn As precisionNumber) As precisionNumber
-            Dim isnprefix As String = ""
-            Dim isdprefix As String = ""
-            Dim sndinteger As String = integerValue
-            Dim sndfraction As String = fraction
+            Dim ownSign As String = ""
+            Dim otherSign As String = ""
+            Dim ownInteger As String = integerValue
+            Dim ownFraction As String = fraction
 
             If Not isPositive() Then
-                isnprefix = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
-                If Str_Left(sndfraction, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then sndfraction = Str_Right(sndfraction, sndfraction.Length - 1)
-                If Str_Left(sndinteger, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then sndinteger = Str_Right(sndinteger, sndinteger.Length - 1)
+                ownSign = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
+                If Str_Left(ownFraction, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then ownFraction = Str_Right(ownFraction, ownFraction.Length - 1)
+                If Str_Left(ownInteger, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then ownInteger = Str_Right(ownInteger, ownInteger.Length - 1)
             End If
-            Dim fstinteger As String = pn.integerValue
-            Dim fstfraction As String = pn.fraction
+            Dim otherInteger As String = pn.integerValue
+            Dim otherFraction As String = pn.fraction
             If Not pn.isPositive() Then
-                isdprefix = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
-                If Str_Left(fstfraction, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then fstfraction = Str_Right(fstfraction, fstfraction.Length - 1)
-                If Str_Left(fstinteger, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then fstinteger = Str_Right(fstinteger, fstinteger.Length - 1)
+                otherSign = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
+                If Str_Left(otherFraction, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then otherFraction = Str_Right(otherFraction, otherFraction.Length - 1)
+                If Str_Left(otherInteger, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then otherInteger = Str_Right(otherInteger, otherInteger.Length - 1)
             End If
             ' A whole number reports its fraction as "0", which counts as one fractional digit
             ' here. Example: 2 + .25 gives "200" + "25" = "225", which becomes 2.25.
             Dim fractionDiff As Integer = pn.fraction.Length - fraction.Length
 
             Dim x As Integer
-            Dim f As String
-            Dim nprefix As String
-            Dim dprefix As String
+            Dim sum As String
+            Dim longerDigits As String
+            Dim paddedDigits As String
             If fractionDiff >= 0 Then
-                x = fstfraction.Length
-                nprefix = isdprefix & fstinteger & fstfraction
-                dprefix = isnprefix & sndinteger & sndfraction
+                x = otherFraction.Length
+                longerDigits = otherSign & otherInteger & otherFraction
+                paddedDigits = ownSign & ownInteger & ownFraction
             Else
-                x = sndfraction.Length
-                nprefix = isnprefix & sndinteger & sndfraction
-                dprefix = isdprefix & fstinteger & fstfraction
+                x = ownFraction.Length
+                longerDigits = ownSign & ownInteger & ownFraction
+                paddedDigits = otherSign & otherInteger & otherFraction
             End If
             For y As Integer = 0 To Math.Abs(fractionDiff) - 1
-                dprefix = dprefix & "0"
+                paddedDigits = paddedDigits & "0"
             Next
-            f = sumWholeNumbers(dprefix, nprefix)
+            sum = sumWholeNumbers(paddedDigits, longerDigits)
             ' The sum can be exactly x digits long, as with .25 + .5 giving "75", which becomes
             ' ".75". It never has fewer digits than that, so Str_Left gets a length of zero or
             ' more.
-            f = Str_Left(f, f.Length - x) & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Str_Right(f, x)
-            Return New precisionNumber(f)
+            sum = Str_Left(sum, sum.Length - x) & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Str_Right(sum, x)
+            Return New precisionNumber(sum)
         End Function
 
         ''' <summary>
         ''' Multiplies by repeated addition on separator-free digit strings, then puts the separator
         ''' back x digits from the right. x counts both operands' fraction digits, less one for each
-        ''' whole operand, whose "0" fraction is not appended. Example: 3 times 1.5 gives ft = 3 and
-        ''' ot = 15, so ot1 = 45 with x = 1, giving 4.5. The cost grows with the size of the
-        ''' receiver.
+        ''' whole operand, whose "0" fraction is not appended. Example: 3 times 1.5 gives
+        ''' multiplier = 3 and multiplicand = 15, so product = 45 with x = 1, giving 4.5. The cost
+        ''' grows with the size of the receiver.
         ''' </summary>
         Public Function op_Multiply(ByVal pn As precisionNumber) As precisionNumber
-            Dim isnprefix As String = ""
-            Dim isdprefix As String = ""
-            Dim sndinteger As String = integerValue
-            Dim sndfraction As String = fraction
+            Dim ownSign As String = ""
+            Dim otherSign As String = ""
+            Dim ownInteger As String = integerValue
+            Dim ownFraction As String = fraction
 
             If Not isPositive() Then
-                isnprefix = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
-                If Str_Left(sndfraction, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then sndfraction = Str_Right(sndfraction, sndfraction.Length - 1)
-                If Str_Left(sndinteger, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then sndinteger = Str_Right(sndinteger, sndinteger.Length - 1)
+                ownSign = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
+                If Str_Left(ownFraction, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then ownFraction = Str_Right(ownFraction, ownFraction.Length - 1)
+                If Str_Left(ownInteger, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then ownInteger = Str_Right(ownInteger, ownInteger.Length - 1)
             End If
-            Dim fstinteger As String = pn.integerValue
-            Dim fstfraction As String = pn.fraction
+            Dim otherInteger As String = pn.integerValue
+            Dim otherFraction As String = pn.fraction
             If Not pn.isPositive() Then
-                isdprefix = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
-                If Str_Left(fstfraction, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then fstfraction = Str_Right(fstfraction, fstfraction.Length - 1)
-                If Str_Left(fstinteger, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then fstinteger = Str_Right(fstinteger, fstinteger.Length - 1)
+                otherSign = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
+                If Str_Left(otherFraction, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then otherFraction = Str_Right(otherFraction, otherFraction.Length - 1)
+                If Str_Left(otherInteger, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then otherInteger = Str_Right(otherInteger, otherInteger.Length - 1)
             End If
-            Dim ot, ft, ot1 As precisionNumber
-            Dim x As Integer = fstfraction.Length + sndfraction.Length
-            If sndfraction <> "0" Then
-                ft = New precisionNumber(sndinteger & sndfraction)
+            Dim multiplicand, multiplier, product As precisionNumber
+            Dim x As Integer = otherFraction.Length + ownFraction.Length
+            If ownFraction <> "0" Then
+                multiplier = New precisionNumber(ownInteger & ownFraction)
             Else
-                ft = New precisionNumber(sndinteger)
+                multiplier = New precisionNumber(ownInteger)
                 x -= 1
             End If
-            If fstfraction <> "0" Then
-                ot = New precisionNumber(fstinteger & fstfraction)
-                ot1 = New precisionNumber(fstinteger & fstfraction)
+            If otherFraction <> "0" Then
+                multiplicand = New precisionNumber(otherInteger & otherFraction)
+                product = New precisionNumber(otherInteger & otherFraction)
             Else
-                ot = New precisionNumber(fstinteger)
-                ot1 = New precisionNumber(fstinteger)
+                multiplicand = New precisionNumber(otherInteger)
+                product = New precisionNumber(otherInteger)
                 x -= 1
             End If
-            ' The count-down stops only when ft's integer part reads "1", so the receiver's digits
-            ' with the separator removed must form a whole number of at least 1; a zero receiver
-            ' gives zero at once.
-            If ft.integerValue = "0" Then Return New precisionNumber("0")
-            Do Until ft.integerValue = "1"
-                ot1 = ot1.op_Add(ot)
-                ft = ft.op_Add(New precisionNumber("-1"))
+            ' The count-down stops only when multiplier's integer part reads "1", so the receiver's
+            ' digits with the separator removed must form a whole number of at least 1; a zero
+            ' receiver gives zero at once.
+            If multiplier.integerValue = "0" Then Return New precisionNumber("0")
+            Do Until multiplier.integerValue = "1"
+                product = product.op_Add(multiplicand)
+                multiplier = multiplier.op_Add(New precisionNumber("-1"))
             Loop
             ' A product with fewer than x digits gets leading zeros: .1 times .1 gives "1" with x = 2,
             ' read as "01", so .01.
-            Dim digits As String = ot1.Value.PadLeft(x, "0"c)
+            Dim digits As String = product.Value.PadLeft(x, "0"c)
             ' The result is negative when exactly one operand is negative.
             If (pn.isPositive AndAlso Not isPositive) OrElse (Not pn.isPositive And isPositive) Then
                 Return New precisionNumber(CultureInfo.CurrentCulture.NumberFormat.NegativeSign & Str_Left(digits, digits.Length - x) & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Str_Right(digits, x))
@@ -257,28 +257,28 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
         ''' "125" give "-225".
         ''' </summary>
         Private Function sumWholeNumbers(ByVal n1 As String, ByVal n2 As String) As String
-            Dim xStr As Integer
-            Dim yStr, x As Integer
+            Dim biggerLength As Integer
+            Dim smallerLength, x As Integer
             Dim valueTotal As String = ""
-            Dim n1first As String = ""
-            Dim n2first As String = ""
+            Dim biggerSign As String = ""
+            Dim smallerSign As String = ""
             Dim BiggerNum As String = ""
             Dim SmallerNum As String = ""
 
-            Dim lvn1 As String
+            Dim magnitude1 As String
             If Str_Left(n1, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
-                lvn1 = Str_Right(n1, n1.Length - 1)
+                magnitude1 = Str_Right(n1, n1.Length - 1)
             Else
-                lvn1 = n1
+                magnitude1 = n1
             End If
-            Dim lvn2 As String
+            Dim magnitude2 As String
             If Str_Left(n2, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
-                lvn2 = Str_Right(n2, n2.Length - 1)
+                magnitude2 = Str_Right(n2, n2.Length - 1)
             Else
-                lvn2 = n2
+                magnitude2 = n2
             End If
 
-            If (New precisionNumber(lvn1).greaterThan(New precisionNumber(lvn2))) Then
+            If (New precisionNumber(magnitude1).greaterThan(New precisionNumber(magnitude2))) Then
                 BiggerNum = n1
                 SmallerNum = n2
             Else
@@ -287,36 +287,36 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
             End If
 
             If Str_Left(BiggerNum, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
-                xStr = BiggerNum.Length - 1
-                BiggerNum = Str_Right(BiggerNum, xStr)
-                n1first = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
+                biggerLength = BiggerNum.Length - 1
+                BiggerNum = Str_Right(BiggerNum, biggerLength)
+                biggerSign = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
             Else
-                xStr = BiggerNum.Length
+                biggerLength = BiggerNum.Length
             End If
 
             If Str_Left(SmallerNum, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
-                yStr = SmallerNum.Length - 1
-                SmallerNum = Str_Right(SmallerNum, yStr)
-                n2first = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
+                smallerLength = SmallerNum.Length - 1
+                SmallerNum = Str_Right(SmallerNum, smallerLength)
+                smallerSign = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
             Else
-                yStr = SmallerNum.Length
+                smallerLength = SmallerNum.Length
             End If
 
-            Dim bFix As Boolean = False
-            Dim carryIsZero As Boolean = False
-            Dim by10 As Boolean = False 'if subtraction causes a need for adding by 10
+            Dim sameSign As Boolean = False
+            Dim carry As Boolean = False
+            Dim borrow As Boolean = False 'if subtraction causes a need for adding by 10
             Dim biggerInt As Integer
             Dim SmallerInt As Integer
 
-            If n1first = n2first Then
-                bFix = True
+            If biggerSign = smallerSign Then
+                sameSign = True
             End If
 
             ' y walks SmallerNum from the right in step with x, and digits past its left end count
             ' as 0. The loop runs over BiggerNum's length only, so BiggerNum must be at least as
             ' long as SmallerNum.
-            Dim y As Integer = yStr + 1
-            For x = xStr To 1 Step -1
+            Dim y As Integer = smallerLength + 1
+            For x = biggerLength To 1 Step -1
                 y = y - 1
                 If BiggerNum.Substring(x - 1, 1) = "" Then
                     biggerInt = 0
@@ -331,26 +331,26 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
                     SmallerInt = Convert.ToByte(SmallerNum.Substring(y - 1, 1))
                 End If
 
-                If by10 Then
+                If borrow Then
                     ' Borrowing from a 0 digit makes it 9 and passes the borrow on to the next
                     ' digit left.
                     If biggerInt = 0 Then
                         biggerInt = 9
                     Else
                         biggerInt -= 1
-                        by10 = False
+                        borrow = False
                     End If
                 End If
                 ' A digit sum above 9 leaves a one to add to the next digit left.
-                If carryIsZero Then
+                If carry Then
                     biggerInt += 1
-                    carryIsZero = False
+                    carry = False
                 End If
 
-                If bFix Then
+                If sameSign Then
                     If biggerInt + SmallerInt > 9 Then
                         valueTotal = Str_Right(Convert.ToString(biggerInt + SmallerInt), 1) & valueTotal
-                        carryIsZero = True
+                        carry = True
                     Else
                         valueTotal = (biggerInt + SmallerInt) & valueTotal
                     End If
@@ -358,16 +358,16 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
                     valueTotal = (biggerInt - SmallerInt) & valueTotal
                 Else
                     valueTotal = (10 + biggerInt - SmallerInt) & valueTotal
-                    by10 = True
+                    borrow = True
                 End If
             Next
 
             ' A carry left over after the last digit becomes a new leading digit, as in 95 + 7 =
             ' "102". Subtraction can leave leading zeros, such as "001", which the constructor of
             ' the result strips.
-            If carryIsZero Then valueTotal = "1" & valueTotal
+            If carry Then valueTotal = "1" & valueTotal
             ' The result takes the sign of the larger magnitude.
-            Return n1first & valueTotal
+            Return biggerSign & valueTotal
         End Function
 
         ''' <summary>
@@ -405,11 +405,9 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
         ''' Zero counts as positive. An empty stored value is replaced by "0" as a side effect.
         ''' </summary>
         Public Function isPositive() As Boolean
-            Dim xNum As String
             If Me.mAccurateNumber.Length = 0 Then Me.mAccurateNumber = "0"
-            xNum = mAccurateNumber
             Try
-                If Str_Left(xNum, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
+                If Str_Left(mAccurateNumber, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
                     Return False
                 Else
                     Return True
