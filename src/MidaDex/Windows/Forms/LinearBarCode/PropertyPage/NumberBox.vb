@@ -7,11 +7,11 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
         Public Event ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 #Region "Native VB methods"
         ''' <summary>
-        ''' Clamps, returning the whole string when it is shorter than index.
+        ''' Clamps, returning the whole string when it is shorter than length.
         ''' </summary>
-        Private Function Str_Left(ByVal host As String, ByVal index As Integer) As String
-            If host.Length > index Then
-                Return host.Substring(0, index)
+        Private Function Str_Left(ByVal host As String, ByVal length As Integer) As String
+            If host.Length > length Then
+                Return host.Substring(0, length)
             Else
                 Return host
             End If
@@ -114,7 +114,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
                 If value.fraction <> "0" Then
                     ' The fraction is cut, not rounded, to numberOfDecimalPlaces. Example: a
                     ' fraction of "98765" with 3 places shows "987".
-                    dataTextBoxField.Text = sign & value.integerValue & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Str_Left(Convert.ToString(value.fraction), Me.numberOfDecimalPlaces)
+                    dataTextBoxField.Text = sign & value.integerValue & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Str_Left(value.fraction, Me.numberOfDecimalPlaces)
                 Else
                     dataTextBoxField.Text = sign & value.integerValue
                 End If
@@ -143,7 +143,7 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
                         sign = CultureInfo.CurrentCulture.NumberFormat.NegativeSign
                     End If
                     If v.fraction <> "0" Then
-                        dataTextBoxField.Text = sign & v.integerValue & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Str_Left(Convert.ToString(v.fraction), numberOfDecimalPlaces)
+                        dataTextBoxField.Text = sign & v.integerValue & CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Str_Left(v.fraction, numberOfDecimalPlaces)
                     Else
                         dataTextBoxField.Text = sign & v.integerValue
                     End If
@@ -189,9 +189,9 @@ Namespace MidaDex.Windows.Forms.LinearBarCode.PropertyPage
                     If Str_Left(input, 1) = CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
                         If input.Length = 1 OrElse IsNumeric(Str_Right(input, input.Length - 1)) Then
                             If Me.numberOfDecimalPlaces = 0 Then
-                                Dim tmp As String = Str_Right(input, input.Length - 1)
-                                If tmp.Trim = "" Then tmp = "0"
-                                dataTextBoxField.Text = CultureInfo.CurrentCulture.NumberFormat.NegativeSign & Convert.ToString(Int32.Parse(tmp)) 'remove leading zero's
+                                Dim digits As String = Str_Right(input, input.Length - 1)
+                                If digits.Trim = "" Then digits = "0"
+                                dataTextBoxField.Text = CultureInfo.CurrentCulture.NumberFormat.NegativeSign & Convert.ToString(Int32.Parse(digits)) 'remove leading zero's
                             End If
                         Else
                             dataTextBoxField.Text = ""
