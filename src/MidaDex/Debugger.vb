@@ -275,8 +275,8 @@ Public Class Debugger
                 frmRep.Dispose()
                 Application.DoEvents()
             Catch ex2 As Exception
-                ' Failures during reporting are collected in reportingErrors and sent in the report's
-                ' ErrorsDuringReporing field.
+                ' Failures during reporting are collected in reportingErrors and sent in the
+                ' report's ErrorsDuringReporing field.
                 reportingErrors = reportingErrors & vbCrLf & produceErrorMessage(ex2, "none", "Debugger:errorOut(displaying Error Message)")
                 writeErrorOut(produceErrorMessage(ex2, "none", "Debugger:errorOut(displaying Error Message)"))
             End Try
